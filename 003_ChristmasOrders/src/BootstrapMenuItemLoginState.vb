@@ -1,0 +1,5 @@
+Public Enum BootstrapMenuItemLoginState
+    DontCare = 0
+    LoggedInOnly = 1
+    LoggedOutOnly = 2
+End Enum

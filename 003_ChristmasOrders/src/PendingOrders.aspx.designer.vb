@@ -1,0 +1,24 @@
+Option Strict On
+Option Explicit On
+
+
+Partial Public Class PendingOrders
+
+    '''<summary>
+    '''lvOrders control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents lvOrders As Global.System.Web.UI.WebControls.ListView
+
+    '''<summary>
+    '''butUploadNow control.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated field.
+    '''To modify move field declaration from designer file to code-behind file.
+    '''</remarks>
+    Protected WithEvents butUploadNow As Global.System.Web.UI.WebControls.Button
+End Class

@@ -1,0 +1,4 @@
+Public Enum SmtpServiceType
+    Basic = 0
+    MicrosoftOAuth2 = 1
+End Enum
