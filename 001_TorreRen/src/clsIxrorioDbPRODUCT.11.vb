@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Returns PRODUCT rows where every parameter must equal the column of the same name, sorted by
     ''' strOrderBy. With no parameters there is no WHERE clause and every row is returned.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDbPRODUCT.clsIxrorioDtPRODUCT
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDbPRODUCT.clsIxrorioDtPRODUCT
 
         Try
 
@@ -290,7 +290,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	''' Returns the rows whose fldProductCode equals strfldProductCode. The table is empty when no
 	''' product has that code.
 	''' </summary>
-	Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDbPRODUCT.clsIxrorioDtPRODUCT
+	Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDbPRODUCT.clsIxrorioDtPRODUCT
 
 		Try
 
@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	''' Single-code lookup with an ORDER BY. This overload takes a product code instead of a
 	''' parameter array, so callers choose between the two by the third argument's type.
 	''' </summary>
-	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDbPRODUCT.clsIxrorioDtPRODUCT
+	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDbPRODUCT.clsIxrorioDtPRODUCT
 
 		Try
 
@@ -416,7 +416,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	''' Returns every PRODUCT row in a typed DataSet rather than a lone typed table. There is no
 	''' filter and no order.
 	''' </summary>
-	Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsIxrorioDsPRODUCT
+	Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection) As clsIxrorioDsPRODUCT
 
 		Try
 
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	''' <summary>
 	''' Every PRODUCT row, sorted by strOrderBy, returned in a typed DataSet.
 	''' </summary>
-	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsIxrorioDsPRODUCT
+	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsIxrorioDsPRODUCT
 
 		Try
 

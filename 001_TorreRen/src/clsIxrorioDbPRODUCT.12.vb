@@ -8,7 +8,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Returns PRODUCT rows where each column named by a parameter equals that parameter's value.
     ''' Parameter names must start with '@' and match column names.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
         Try
             ' The column list below is repeated word for word in every query of this class. Keep
             ' the copies in step with each other and with the typed dataset. Ordinal sort terms
@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Same filtering as GetDataSet, then sorted by strOrderBy. The sort expression is required,
     ''' and Nothing or an empty string throws.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
         Try
             Dim lstrSQL As String
             Dim lasWhere As New List(Of String)
@@ -130,7 +130,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Like GetDataSet, except that string-valued parameters are matched with LIKE. Other types
     ''' still use equality.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
+    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
         Try
             Dim lstrSQL As String
             Dim lasWhere As New List(Of String)
@@ -186,7 +186,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' <summary>
     ''' GetDataSetLike with a required sort expression appended after the WHERE clause.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
+    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
         Try
             Dim lstrSQL As String
             Dim lasWhere As New List(Of String)
@@ -242,7 +242,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Fetches the rows whose fldProductCode equals the given code. The result is a dataset that
     ''' holds no row when the code is unknown.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDsPRODUCT
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDsPRODUCT
         Try
             Dim lstrSQL As String
 
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Filters by one product code and then sorts. The sort expression goes into the SQL text only
     ''' after CheckOrderBy accepts it.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDsPRODUCT
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDsPRODUCT
         Try
             Dim lstrSQL As String
 
@@ -324,7 +324,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Runs the same query as the code overload of GetDataSet. A missing code gives an empty
     ''' PRODUCT table rather than Nothing, so check the row count before reading.
     ''' </summary>
-    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDsPRODUCT
+    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDsPRODUCT
         Try
             Dim lstrSQL As String
 

@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Reads the whole table with no filter, sorted by strOrderBy. That string is placed after
     ''' ORDER BY exactly as given.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) _
         As clsIxrorioDtPRODUCT
 
         Try
@@ -69,7 +69,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' If no parameters are given, the result is the entire table.
     ''' If multiple parameters are given, they are combined with AND.
     ''' </param>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) _
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) _
         As clsIxrorioDtPRODUCT
 
         Try
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' If no parameters are given, the result is the entire table.
     ''' If multiple parameters are given, they are combined with AND.
     ''' </param>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) _
         As clsIxrorioDtPRODUCT
 
         Try
@@ -345,7 +345,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Looks up rows by exact product code. When no product has that code, the result is an empty
     ''' table.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String) _
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String) _
         As clsIxrorioDtPRODUCT
 
         Try
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Works like the code lookup above, with results sorted by strOrderBy. That string is appended
     ''' to the SQL text unchanged.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String) _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String) _
         As clsIxrorioDtPRODUCT
 
         Try

@@ -17,7 +17,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Returns every row of ProductRetailSpecial unfiltered and in no guaranteed order.
     ''' </summary>
-    Friend Shared Function GetDataTable( _
+    Friend Overloads Shared Function GetDataTable( _
         ByVal scConnection As System.Data.SqlClient.SqlConnection _
     ) As clsIxrorioDbProductRetailSpecial.clsIxrorioDtProductRetailSpecial
 
@@ -67,7 +67,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' Same as GetDataTable, but sorted by a caller-given ORDER BY clause that must pass
     ''' ValidateOrderBy.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
         ByVal scConnection As System.Data.SqlClient.SqlConnection _
     ) As clsIxrorioDbProductRetailSpecial.clsIxrorioDtProductRetailSpecial
 
@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' Filters by exact equality on each parameter. Each parameter name, minus its '@', must be a
     ''' column of ProductRetailSpecial.
     ''' </summary>
-    Friend Shared Function GetDataTable( _
+    Friend Overloads Shared Function GetDataTable( _
         ByVal scConnection As System.Data.SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter _
     ) As clsIxrorioDbProductRetailSpecial.clsIxrorioDtProductRetailSpecial
@@ -171,7 +171,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Exact-match filter as in GetDataTable with parameters, followed by a validated ORDER BY.
     ''' </summary>
-    Friend Shared Function GetDataTableSort( _
+    Friend Overloads Shared Function GetDataTableSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As System.Data.SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter _
@@ -227,7 +227,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Pattern filter. String parameters use LIKE and all other parameters use equality.
     ''' </summary>
-    Friend Shared Function GetDataTableLike( _
+    Friend Overloads Shared Function GetDataTableLike( _
         ByVal scConnection As System.Data.SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter _
     ) As clsIxrorioDbProductRetailSpecial.clsIxrorioDtProductRetailSpecial
@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Pattern filter as in GetDataTableLike, followed by a validated ORDER BY.
     ''' </summary>
-    Friend Shared Function GetDataTableLikeSort( _
+    Friend Overloads Shared Function GetDataTableLikeSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As System.Data.SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter _
@@ -348,7 +348,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Looks up the rows for one product code and one company ID.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
         ByVal strfldProductCode As String, _
         ByVal lngfldProductRetailSpecialCompanyID As Long _
     ) As clsIxrorioDbProductRetailSpecial.clsIxrorioDtProductRetailSpecial
@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Product and company lookup with a validated ORDER BY appended.
     ''' </summary>
-    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection, _
         ByVal strfldProductCode As String, _
         ByVal lngfldProductRetailSpecialCompanyID As Long _
     ) As clsIxrorioDbProductRetailSpecial.clsIxrorioDtProductRetailSpecial
@@ -446,7 +446,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Returns all rows, filled into the typed data set rather than a bare table.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection _
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection _
     ) As clsIxrorioDsProductRetailSpecial
 
         Try
@@ -487,7 +487,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Data set version of GetDataTableSort.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection _
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As System.Data.SqlClient.SqlConnection _
     ) As clsIxrorioDsProductRetailSpecial
 
         Try
@@ -526,7 +526,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Data set version of the exact-match parameter filter.
     ''' </summary>
-    Friend Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter _
     ) As clsIxrorioDsProductRetailSpecial
 
@@ -579,7 +579,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Data set version of the exact-match filter with a validated ORDER BY.
     ''' </summary>
-    Friend Shared Function GetDataSetSort( _
+    Friend Overloads Shared Function GetDataSetSort( _
         ByVal strOrderBy As String, _
         ByVal scConnection As System.Data.SqlClient.SqlConnection, _
         ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter _
@@ -634,7 +634,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
     ''' <summary>
     ''' Data set version of the LIKE filter. String values use LIKE and other values use equality.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsIxrorioDsProductRetailSpecial
+    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As System.Data.SqlClient.SqlParameter) As clsIxrorioDsProductRetailSpecial
 
         Try
             Dim lstrParams As New Generic.List(Of String)

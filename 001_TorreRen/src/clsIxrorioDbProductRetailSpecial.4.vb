@@ -7,11 +7,11 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' strOrderBy. When nothing matches, the data set holds an empty table rather than being
 	''' Nothing.
 	''' </summary>
-	Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As Data.SqlClient.SqlParameter) As clsIxrorioDsProductRetailSpecial
+	Friend Shared Overloads Function GetDataSetLikeSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsIxrorioDsProductRetailSpecial
 		Try
 			Dim aColumnsList As New List(Of String)
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial]"
-			For Each spParam As Data.SqlClient.SqlParameter In aspParams
+			For Each spParam As SqlClient.SqlParameter In aspParams
 				' The parameter name doubles as the column name. Every '@' is trimmed from both
 				' ends and the rest is bracketed, so "@fldProductCode" filters [fldProductCode]. A
 				' name without the leading '@' is rejected before any SQL is built.
@@ -39,7 +39,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 			' caller as the wrapped exception below.
 			sSQL &= " ORDER BY " & strOrderBy
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection)
 				' A query running longer than 15 seconds is cancelled and raises a timeout, which
 				' reaches the caller wrapped below.
 				cmdToExecute.CommandTimeout = 15
@@ -75,11 +75,11 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' Loads the rows for one product code and company. When there is no match, the returned data
 	''' set holds an empty table.
 	''' </summary>
-	Friend Shared Overloads Function GetDataSet(ByVal scConnection As Data.SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Int64) As clsIxrorioDsProductRetailSpecial
+	Friend Shared Overloads Function GetDataSet(ByVal scConnection As SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Int64) As clsIxrorioDsProductRetailSpecial
 		Try
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID"
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection)
 				cmdToExecute.CommandTimeout = 15
 
 				' AddWithValue infers the SQL type from the value: String gives nvarchar and Int64
@@ -107,11 +107,11 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' Same filter as GetDataSet, with the rows sorted by strOrderBy. That text goes into the SQL
 	''' as written, as in GetDataSetLikeSort.
 	''' </summary>
-	Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As Data.SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Int64) As clsIxrorioDsProductRetailSpecial
+	Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Int64) As clsIxrorioDsProductRetailSpecial
 		Try
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " & strOrderBy
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection)
 				cmdToExecute.CommandTimeout = 15
 
 				cmdToExecute.Parameters.AddWithValue("@fldProductCode", strfldProductCode)
@@ -136,11 +136,11 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' Same query as GetDataSet. The result is still a whole data set, so a caller reads the row
 	''' from its ProductRetailSpecial table.
 	''' </summary>
-	Friend Shared Overloads Function GetRecord(ByVal scConnection As Data.SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Int64) As clsIxrorioDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Int64) As clsIxrorioDsProductRetailSpecial
 		Try
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID"
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection)
 				cmdToExecute.CommandTimeout = 15
 
 				cmdToExecute.Parameters.AddWithValue("@fldProductCode", strfldProductCode)
@@ -165,11 +165,11 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' Exact-match filter on whatever columns the parameters name. Every value is compared with
 	''' "=", strings included, so wildcards have no effect here.
 	''' </summary>
-	Friend Shared Overloads Function GetRecord(ByVal scConnection As Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As Data.SqlClient.SqlParameter) As clsIxrorioDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecord(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsIxrorioDsProductRetailSpecial
 		Try
 			Dim aColumnsList As New List(Of String)
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial]"
-			For Each spParam As Data.SqlClient.SqlParameter In aspParams
+			For Each spParam As SqlClient.SqlParameter In aspParams
 				If Not spParam.ParameterName.StartsWith("@") Then
 					Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
 				End If
@@ -179,7 +179,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 				sSQL &= " WHERE " & Join(aColumnsList.ToArray, " AND ")
 			End If
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection)
 				cmdToExecute.CommandTimeout = 15
 
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -202,11 +202,11 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' <summary>
 	''' Same as the overload above, except that String values are matched with LIKE.
 	''' </summary>
-	Friend Shared Overloads Function GetRecordLike(ByVal scConnection As Data.SqlClient.SqlConnection, ByVal ParamArray aspParams() As Data.SqlClient.SqlParameter) As clsIxrorioDsProductRetailSpecial
+	Friend Shared Overloads Function GetRecordLike(ByVal scConnection As SqlClient.SqlConnection, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsIxrorioDsProductRetailSpecial
 		Try
 			Dim aColumnsList As New List(Of String)
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial]"
-			For Each spParam As Data.SqlClient.SqlParameter In aspParams
+			For Each spParam As SqlClient.SqlParameter In aspParams
 				If Not spParam.ParameterName.StartsWith("@") Then
 					Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
 				End If
@@ -220,7 +220,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 				sSQL &= " WHERE " & Join(aColumnsList.ToArray, " AND ")
 			End If
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection)
 				cmdToExecute.CommandTimeout = 15
 
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -244,7 +244,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' Reads the whole table and keeps only the first row, or returns Nothing when the table is
 	''' empty. Without ORDER BY, SQL Server does not define which row comes first.
 	''' </summary>
-	Friend Shared Overloads Function GetDataRow(ByVal scConnection As Data.SqlClient.SqlConnection, ByVal stTransaction As Data.SqlClient.SqlTransaction) As clsIxrorioDrProductRetailSpecial
+	Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsIxrorioDrProductRetailSpecial
 		' Declared outside the Try so it can be returned after it. It stays Nothing when no row is
 		' found.
 		Dim drFilled As clsIxrorioDrProductRetailSpecial = Nothing
@@ -254,7 +254,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 			' The transaction is attached because SqlCommand refuses to run on a connection with a
 			' pending local transaction unless given that transaction. Nothing is accepted when no
 			' transaction is open.
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 
 				Using daAdapter As System.Data.SqlClient.SqlDataAdapter = New System.Data.SqlClient.SqlDataAdapter(cmdToExecute)
@@ -281,12 +281,12 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' <summary>
 	''' Exact-match filter that returns the first matching row, or Nothing when there is none.
 	''' </summary>
-	Friend Shared Overloads Function GetDataRow(ByVal scConnection As Data.SqlClient.SqlConnection, ByVal stTransaction As Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As Data.SqlClient.SqlParameter) As clsIxrorioDrProductRetailSpecial
+	Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsIxrorioDrProductRetailSpecial
 		Dim drFilled As clsIxrorioDrProductRetailSpecial = Nothing
 		Try
 			Dim aColumnsList As New List(Of String)
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial]"
-			For Each spParam As Data.SqlClient.SqlParameter In aspParams
+			For Each spParam As SqlClient.SqlParameter In aspParams
 				If Not spParam.ParameterName.StartsWith("@") Then
 					Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
 				End If
@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 				sSQL &= " WHERE " & Join(aColumnsList.ToArray, " AND ")
 			End If
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -323,12 +323,12 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' LIKE variant of GetDataRow. String values match as patterns, so one call can hit several
 	''' rows, and only the first is returned.
 	''' </summary>
-	Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As Data.SqlClient.SqlConnection, ByVal stTransaction As Data.SqlClient.SqlTransaction, ByVal ParamArray aspParams() As Data.SqlClient.SqlParameter) As clsIxrorioDrProductRetailSpecial
+	Friend Shared Overloads Function GetDataRowLike(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal ParamArray aspParams() As SqlClient.SqlParameter) As clsIxrorioDrProductRetailSpecial
 		Dim drFilled As clsIxrorioDrProductRetailSpecial = Nothing
 		Try
 			Dim aColumnsList As New List(Of String)
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial]"
-			For Each spParam As Data.SqlClient.SqlParameter In aspParams
+			For Each spParam As SqlClient.SqlParameter In aspParams
 				If Not spParam.ParameterName.StartsWith("@") Then
 					Throw New ApplicationException("Parameter name missing leading '@'. Parameter: " & spParam.ParameterName)
 				End If
@@ -342,7 +342,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 				sSQL &= " WHERE " & Join(aColumnsList.ToArray, " AND ")
 			End If
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 
 				cmdToExecute.Parameters.AddRange(aspParams)
@@ -369,12 +369,12 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' Returns the row for one product code and company, or Nothing when that pair has no
 	''' special-price record.
 	''' </summary>
-	Friend Shared Overloads Function GetDataRow(ByVal scConnection As Data.SqlClient.SqlConnection, ByVal stTransaction As Data.SqlClient.SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Int64) As clsIxrorioDrProductRetailSpecial
+	Friend Shared Overloads Function GetDataRow(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Int64) As clsIxrorioDrProductRetailSpecial
 		Dim drFilled As clsIxrorioDrProductRetailSpecial = Nothing
 		Try
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID"
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 
 				cmdToExecute.Parameters.AddWithValue("@fldProductCode", strfldProductCode)
@@ -401,11 +401,11 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' <summary>
 	''' Returns every row of the table in a new typed table, in no defined order.
 	''' </summary>
-	Friend Shared Overloads Function GetDataTable(ByVal scConnection As Data.SqlClient.SqlConnection, ByVal stTransaction As Data.SqlClient.SqlTransaction) As clsIxrorioDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTable(ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsIxrorioDtProductRetailSpecial
 		Try
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial]"
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 
 				Using daAdapter As System.Data.SqlClient.SqlDataAdapter = New System.Data.SqlClient.SqlDataAdapter(cmdToExecute)
@@ -425,11 +425,11 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' <summary>
 	''' Returns every row sorted by strOrderBy, which goes into the SQL text as written.
 	''' </summary>
-	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As Data.SqlClient.SqlConnection, ByVal stTransaction As Data.SqlClient.SqlTransaction) As clsIxrorioDtProductRetailSpecial
+	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsIxrorioDtProductRetailSpecial
 		Try
 			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] ORDER BY " & strOrderBy
 
-			Using cmdToExecute As Data.SqlClient.SqlCommand = New Data.SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
+			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
 
 				Using daAdapter As System.Data.SqlClient.SqlDataAdapter = New System.Data.SqlClient.SqlDataAdapter(cmdToExecute)

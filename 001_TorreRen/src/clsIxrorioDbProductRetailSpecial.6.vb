@@ -10,7 +10,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' gives an empty table, not Nothing. The transaction may be Nothing only when the connection
 	''' has no pending local transaction.
 	''' </summary>
-	Friend Shared Function GetDataSet( _
+	Friend Overloads Shared Function GetDataSet( _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _
 		ByVal strfldProductCode As String, _
@@ -89,7 +89,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' <summary>
 	''' Runs the same query and returns the same result as GetDataSet.
 	''' </summary>
-	Friend Shared Function GetRecord( _
+	Friend Overloads Shared Function GetRecord( _
 		ByVal scConnection As SqlConnection, _
 		ByVal stTransaction As SqlTransaction, _
 		ByVal strfldProductCode As String, _
@@ -155,7 +155,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' Each parameter filters the column named after it, and the filters are combined with AND.
 	''' With no parameters there is no WHERE clause, and every row in the table comes back.
 	''' </summary>
-	Friend Shared Function GetRecord( _
+	Friend Overloads Shared Function GetRecord( _
 	  ByVal scConnection As SqlConnection, _
 	  ByVal stTransaction As SqlTransaction, _
 	  ByVal ParamArray aspParams() As SqlClient.SqlParameter _
@@ -245,7 +245,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' Like GetRecord with parameters, but String values are compared with LIKE. All other values
 	''' use =.
 	''' </summary>
-	Friend Shared Function GetRecordLike( _
+	Friend Overloads Shared Function GetRecordLike( _
 	  ByVal scConnection As SqlConnection, _
 	  ByVal stTransaction As SqlTransaction, _
 	  ByVal ParamArray aspParams() As SqlClient.SqlParameter _

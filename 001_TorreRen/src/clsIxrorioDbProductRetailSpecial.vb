@@ -303,7 +303,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' select rows and are never changed themselves, so an offer cannot be moved to another product
 	''' or company here.
 	''' </summary>
-	Friend Shared Sub Update(ByVal scConnection As SqlConnection,
+	Friend Overloads Shared Sub Update(ByVal scConnection As SqlConnection,
 	 ByVal strfldProductCode As String,
 	 ByVal lngfldProductRetailSpecialCompanyID As Long,
 	 ByVal dtfldProductRetailSpecialStartDate As Date,

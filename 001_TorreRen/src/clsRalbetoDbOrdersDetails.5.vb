@@ -206,7 +206,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             sSql = _
                 "SELECT [OrderID], [ProductID], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemWeight], [OrderItemQuantity], [ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderDetailsID], [OrderItemPickInfo], [OrderItemCost], [OrderItemStatusCode], [OrderItemReady], [OrderItemIsProduced], [OrdersDetailMinBBD], [OrdersDetailMaxBBD], [OrdersDetailBatchNo], [OrdersDetailLock], [OrdersDetailLockDate], [OrdersDetailLockMachine], [OrdersDetailLevelUpdated], [OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] " & _
                 "FROM [OrdersDetails] " & _
-                "ORDER BY " & CheckOrderBy(strOrderBy)
+                "ORDER BY " & CheckOrderByTerms(strOrderBy)
             Using cmdThis As New SqlCommand(sSql, scConnection)
                 cmdThis.CommandTimeout = 15
                 Using daThis As New SqlDataAdapter(cmdThis)
@@ -390,7 +390,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             End If
             ' ORDER BY must follow the WHERE clause, so it is appended after the filter is
             ' complete.
-            sSql &= " ORDER BY " & CheckOrderBy(strOrderBy)
+            sSql &= " ORDER BY " & CheckOrderByTerms(strOrderBy)
             Using cmdThis As New SqlCommand(sSql, scConnection)
                 cmdThis.CommandTimeout = 15
                 cmdThis.Parameters.AddRange(aspParams)
@@ -585,7 +585,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             End If
             ' Appended after the WHERE clause, as SQL requires; a clause that fails the check
             ' stops the call before the command is created.
-            sSql &= " ORDER BY " & CheckOrderBy(strOrderBy)
+            sSql &= " ORDER BY " & CheckOrderByTerms(strOrderBy)
             Using cmdThis As New SqlCommand(sSql, scConnection)
                 cmdThis.CommandTimeout = 15
                 ' These are the caller's parameter instances; each can belong to only one
@@ -731,7 +731,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 "SELECT [OrderID], [ProductID], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemWeight], [OrderItemQuantity], [ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderDetailsID], [OrderItemPickInfo], [OrderItemCost], [OrderItemStatusCode], [OrderItemReady], [OrderItemIsProduced], [OrdersDetailMinBBD], [OrdersDetailMaxBBD], [OrdersDetailBatchNo], [OrdersDetailLock], [OrdersDetailLockDate], [OrdersDetailLockMachine], [OrdersDetailLevelUpdated], [OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] " & _
                 "FROM [OrdersDetails] " & _
                 "WHERE [OrderID] = @OrderID " & _
-                "AND [ProductID] = @ProductID ORDER BY " & CheckOrderBy(strOrderBy)
+                "AND [ProductID] = @ProductID ORDER BY " & CheckOrderByTerms(strOrderBy)
             Using cmdThis As New SqlCommand(sSql, scConnection)
                 cmdThis.CommandTimeout = 15
                 cmdThis.Parameters.AddWithValue("@OrderID", intOrderID)
@@ -811,7 +811,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             sSql = _
                 "SELECT [OrderID], [ProductID], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemWeight], [OrderItemQuantity], [ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderDetailsID], [OrderItemPickInfo], [OrderItemCost], [OrderItemStatusCode], [OrderItemReady], [OrderItemIsProduced], [OrdersDetailMinBBD], [OrdersDetailMaxBBD], [OrdersDetailBatchNo], [OrdersDetailLock], [OrdersDetailLockDate], [OrdersDetailLockMachine], [OrdersDetailLevelUpdated], [OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] " & _
                 "FROM [OrdersDetails] " & _
-                "ORDER BY " & CheckOrderBy(strOrderBy)
+                "ORDER BY " & CheckOrderByTerms(strOrderBy)
             Using cmdThis As New SqlCommand(sSql, scConnection)
                 cmdThis.CommandTimeout = 15
                 Using daThis As New SqlDataAdapter(cmdThis)
@@ -899,7 +899,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     '   The clause unchanged.
     ' Throws -
     '   Argument Exception.
-    Private Shared Function CheckOrderBy( _
+    Private Shared Function CheckOrderByTerms( _
         ByVal strOrderBy As String _
         ) As String
         ' A term is a plain word or a bracketed name, optionally joined to further parts with dots

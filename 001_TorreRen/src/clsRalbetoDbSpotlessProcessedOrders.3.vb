@@ -8,14 +8,14 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 #Region " Methods "
 
     ''' <summary>
-    ''' These are the only column names CheckOrderBy accepts, and they match the columns every
+    ''' These are the only column names CheckOrderByColumns accepts, and they match the columns every
     ''' SELECT here reads. A column added to the SELECTs cannot be sorted on until it is listed here
     ''' as well.
     ''' </summary>
     Private Shared ReadOnly astrOrderByColumns() As String = {"SpotlessID", "PayloadID", "OrderID", "BuyerOrderID", "SpotlessBranchID", "MincomAxis"}
 
     ' Accepts only known column names, each optionally followed by ASC or DESC.
-    Private Shared Function CheckOrderBy(ByVal strOrderBy As String) As String
+    Private Shared Function CheckOrderByColumns(ByVal strOrderBy As String) As String
         ' Nothing is rejected rather than treated as "no sort", because every caller has already
         ' written " ORDER BY " in front of the returned text.
         If strOrderBy Is Nothing Then
@@ -47,9 +47,9 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
     ''' Returns the whole table sorted by strOrderBy. Nothing or an unlisted column throws before
     ''' any query is sent.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                       ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsRalbetoDsSpotlessProcessedOrders
-        ' CheckOrderBy runs inside this Try. An invalid ORDER BY therefore reaches the caller as
+        ' CheckOrderByColumns runs inside this Try. An invalid ORDER BY therefore reaches the caller as
         ' the inner exception of the wrapping ApplicationException, and no command is built or
         ' sent.
         Try
@@ -61,7 +61,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 "[SpotlessBranchID], " & _
                 "[MincomAxis] " & _
                 "FROM [SpotlessProcessedOrders]" & _
-                " ORDER BY " & CheckOrderBy(strOrderBy)
+                " ORDER BY " & CheckOrderByColumns(strOrderBy)
 
             Using commDS As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 ' The 15-second limit applies to each execution of this command, and is half the
@@ -83,7 +83,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         End Try
     End Function
 
-    Friend Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ParamArray ByVal aspParams() As System.Data.SqlClient.SqlParameter) As clsRalbetoDsSpotlessProcessedOrders
         Try
             Dim lstWhere As New List(Of String)
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
     ''' <summary>
     ''' Same filter as GetDataSet with parameters, followed by the validated ORDER BY.
     ''' </summary>
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                       ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ParamArray ByVal aspParams() As System.Data.SqlClient.SqlParameter) As clsRalbetoDsSpotlessProcessedOrders
         Try
@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
             ' ORDER BY must come after the WHERE clause in SQL, so it is appended only once the
             ' conditions are in place.
-            strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
+            strSQL &= " ORDER BY " & CheckOrderByColumns(strOrderBy)
 
             Using commDS As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 commDS.CommandTimeout = 15    ' seconds
@@ -189,7 +189,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
     ''' Filters like GetDataSet with parameters, but String values use LIKE. The result is an
     ''' unsorted data set.
     ''' </summary>
-    Friend Shared Function GetDataSetLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataSetLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ParamArray ByVal aspParams() As System.Data.SqlClient.SqlParameter) As clsRalbetoDsSpotlessProcessedOrders
         Try
             Dim lstWhere As New List(Of String)
@@ -241,7 +241,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
     ''' Combines the LIKE filter of GetDataSetLike with the validated ORDER BY, which is appended
     ''' after WHERE.
     ''' </summary>
-    Friend Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetLikeSort(ByVal strOrderBy As String, _
                                       ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ParamArray ByVal aspParams() As System.Data.SqlClient.SqlParameter) As clsRalbetoDsSpotlessProcessedOrders
         Try
@@ -270,7 +270,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 strSQL &= " WHERE " & Join(lstWhere.ToArray, " AND ")
             End If
 
-            strSQL &= " ORDER BY " & CheckOrderBy(strOrderBy)
+            strSQL &= " ORDER BY " & CheckOrderByColumns(strOrderBy)
 
             Using commDS As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 commDS.CommandTimeout = 15    ' seconds
@@ -289,7 +289,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         End Try
     End Function
 
-    Friend Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataSet(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ByVal intSpotlessID As Integer) As clsRalbetoDsSpotlessProcessedOrders
         Try
             Dim strSQL As String = "SELECT " & _
@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         End Try
     End Function
 
-    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                       ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ByVal intSpotlessID As Integer) As clsRalbetoDsSpotlessProcessedOrders
         Try
@@ -334,7 +334,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 "[MincomAxis] " & _
                 "FROM [SpotlessProcessedOrders]" & _
                 " WHERE [SpotlessID] = @SpotlessID" & _
-                " ORDER BY " & CheckOrderBy(strOrderBy)
+                " ORDER BY " & CheckOrderByColumns(strOrderBy)
 
             Using commDS As System.Data.SqlClient.SqlCommand = New System.Data.SqlClient.SqlCommand(strSQL, scConnection)
                 commDS.CommandTimeout = 15    ' seconds
@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
     ''' Nothing when the table is empty. There is no ORDER BY, so SQL Server does not define which
     ''' row comes first.
     ''' </summary>
-    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                        ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsRalbetoDrSpotlessProcessedOrders
         Dim drResult As clsRalbetoDrSpotlessProcessedOrders = Nothing
 
@@ -524,7 +524,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
     End Function
 
-    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                        ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                        ParamArray ByVal aspParams() As System.Data.SqlClient.SqlParameter) As clsRalbetoDrSpotlessProcessedOrders
         Dim drResult As clsRalbetoDrSpotlessProcessedOrders = Nothing
@@ -581,7 +581,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
     ''' Like GetDataRow with parameters, except that String values are matched with LIKE. Only the
     ''' first matching row is returned, or Nothing.
     ''' </summary>
-    Friend Shared Function GetDataRowLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataRowLike(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                       ParamArray ByVal aspParams() As System.Data.SqlClient.SqlParameter) As clsRalbetoDrSpotlessProcessedOrders
         Dim drResult As clsRalbetoDrSpotlessProcessedOrders = Nothing
@@ -636,7 +636,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
     End Function
 
-    Friend Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataRow(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                        ByVal stTransaction As System.Data.SqlClient.SqlTransaction, _
                                        ByVal intSpotlessID As Integer) As clsRalbetoDrSpotlessProcessedOrders
         Dim drResult As clsRalbetoDrSpotlessProcessedOrders = Nothing
@@ -680,7 +680,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
     ''' Reads the whole table inside the given transaction into a new typed table. When the table
     ''' has no rows, the result is empty rather than Nothing.
     ''' </summary>
-    Friend Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
+    Friend Overloads Shared Function GetDataTable(ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                         ByVal stTransaction As System.Data.SqlClient.SqlTransaction) As clsRalbetoDtSpotlessProcessedOrders
         Try
             Dim strSQL As String = "SELECT " & _
