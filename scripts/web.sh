@@ -27,7 +27,9 @@ start() {
   if alive "$STATE/fastcgi.pid"; then
     echo "web: fastcgi-mono-server4 already running (pid $(cat "$STATE/fastcgi.pid"))"
   else
-    # vbnc shim first on PATH: Mono compiles the VB markup at run time.
+    # vbnc shim first on PATH: Mono compiles the VB markup at run time. The working folder is
+    # the repository root, so a relative LogLocalPath (Web.config: .state/logs) lands there.
+    cd "$ROOT"
     PATH="$ROOT/tools:$PATH" TMPDIR="$STATE/tmp" MONO_IOMAP=all \
       nohup fastcgi-mono-server4 --applications="/:$SITE" --socket="tcp:127.0.0.1:$FCGI_PORT" \
             --printlog --loglevels=Standard >> "$LOGS/fastcgi.log" 2>&1 &

@@ -1,0 +1,1 @@
+<%@ WebHandler Language="VB" CodeBehind="Email.ashx.vb" Class="ChristmasOrders.Email" %>

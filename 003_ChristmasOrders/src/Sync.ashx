@@ -1,0 +1,1 @@
+<%@ WebHandler Language="VB" CodeBehind="Sync.ashx.vb" Class="ChristmasOrders.Sync" %>
