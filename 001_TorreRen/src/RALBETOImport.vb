@@ -1034,7 +1034,7 @@ Public Class RALBETOImport
                     blnAdded = False
                     For Each soItemNew As RALBETOOrderItem In soOrder.OrderItems
                         If soItemNew.ProductID = soItem.ProductID Then
-                            Database.UpdateOrderItem(scRALBETOConnection, stRALBETOTransaction, soItem, soOrder.OrderID)
+                            Database.UpdateOrderItem(scRALBETOConnection, stRALBETOTransaction, soItemNew, soOrder.OrderID)
                             blnAdded = True
                             Exit For
                         End If
