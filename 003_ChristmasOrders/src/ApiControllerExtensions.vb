@@ -10,19 +10,19 @@ Imports Newtonsoft.Json
 ''' </summary>
 Module ApiControllerExtensions
 
-    Public Function NotFound(acController As ApiController, Optional objJson As Object = Nothing) As CustomHttpActionResult
+    <Runtime.CompilerServices.Extension()> Public Function NotFound(acController As ApiController, Optional objJson As Object = Nothing) As CustomHttpActionResult
         Return New CustomHttpActionResult(acController, HttpStatusCode.NotFound, objJson)
     End Function
 
-    Public Function Unauthorized(acController As ApiController, Optional objJson As Object = Nothing) As CustomHttpActionResult
+    <Runtime.CompilerServices.Extension()> Public Function Unauthorized(acController As ApiController, Optional objJson As Object = Nothing) As CustomHttpActionResult
         Return New CustomHttpActionResult(acController, HttpStatusCode.Unauthorized, objJson)
     End Function
 
-    Public Function NoContent(acController As ApiController) As StatusCodeResult
+    <Runtime.CompilerServices.Extension()> Public Function NoContent(acController As ApiController) As StatusCodeResult
         Return New StatusCodeResult(HttpStatusCode.NoContent, acController)
     End Function
 
-    Public Function InternalError(acController As ApiController, Optional objJson As Object = Nothing) As CustomHttpActionResult
+    <Runtime.CompilerServices.Extension()> Public Function InternalError(acController As ApiController, Optional objJson As Object = Nothing) As CustomHttpActionResult
         Return New CustomHttpActionResult(acController, HttpStatusCode.InternalServerError, objJson)
     End Function
 

@@ -10,7 +10,7 @@ Public Class EmailProcessor
   ''' One token holder is shared by every send in the process, so a token is reused across emails
   ''' until it is fetched again.
   ''' </summary>
-  Private Shared ms_moaAuth As New Valtatia.OAuth2.MicrosoftOAuth2
+  Private Shared ms_moaAuth As New MicrosoftOAuth2
 
   ''' <summary>
   ''' Builds the order's XML, renders it through the template and queues the result. Nothing is sent
@@ -21,8 +21,8 @@ Public Class EmailProcessor
     Dim etEmail As EmailTemplate
     Dim eqEmail As New EmailQueue
     Dim xeEmail, xeBody, xeOrder, xeConfig As XElement
-    Dim dctProducts As Dictionary(Of Integer, Orders.Data.Product) = Data.Product.Load
-    Dim pProduct As Orders.Data.Product
+    Dim dctProducts As Dictionary(Of Integer, Product) = Product.Load
+    Dim pProduct As Product
 
 
     'Load config section
@@ -112,7 +112,7 @@ Public Class EmailProcessor
   ''' line in the kilo unit gives "1" even for a product not flagged weight-based, and a line in the
   ''' each unit gives "0". Any other unit falls back to the product's flag.
   ''' </summary>
-  Private Shared Function GetWeightBased(olLine As OrderLine, pProduct As Data.Product) As String
+  Private Shared Function GetWeightBased(olLine As OrderLine, pProduct As Product) As String
     If olLine.Unit = Config.RALBETOItemTypeKilo Then
       Return "1"
     ElseIf olLine.Unit = Config.RALBETOItemTypeEach Then
@@ -122,7 +122,7 @@ Public Class EmailProcessor
     End If
   End Function
 
-  Public Shared Sub SendPasswordReset(uaUser As Data.UserAccount)
+  Public Shared Sub SendPasswordReset(uaUser As UserAccount)
     Dim xdEmail As New XDocument
     Dim etEmail As EmailTemplate
     Dim eqEmail As New EmailQueue
@@ -165,7 +165,7 @@ Public Class EmailProcessor
   ''' Fills the same User data as SendPasswordReset, including the reset key. Only the template
   ''' differs.
   ''' </summary>
-  Public Shared Sub SendInvitation(uaUser As Data.UserAccount)
+  Public Shared Sub SendInvitation(uaUser As UserAccount)
     Dim xdEmail As New XDocument
     Dim etEmail As EmailTemplate
     Dim eqEmail As New EmailQueue
@@ -338,13 +338,13 @@ Public Class EmailProcessor
 
     'Create client
     Select Case Config.SmtpServiceType
-      Case Orders.Data.SmtpServiceType.Basic
+      Case SmtpServiceType.Basic
         smServer = New ExtendedSmtpClient(Config.SmtpHost, Config.SmtpPort) With {
           .EnableSsl = Config.SmtpUseSsl,
           .AuthProvider = New SmtpAuthProviderUserPass(Config.SmtpUser, Config.SmtpPass)
         }
-      Case Orders.Data.SmtpServiceType.MicrosoftOAuth2
-        If String.IsNullOrEmpty(ms_moaAuth.Token) OrElse ms_moaAuth.TokenExpiryUtc <= DateTime.UtcNow.AddMinutes(-1) Then
+      Case SmtpServiceType.MicrosoftOAuth2
+        If String.IsNullOrEmpty(ms_moaAuth.Token) OrElse ms_moaAuth.TokenExpiryUtc <= DateTime.UtcNow.AddMinutes(1) Then
           Await ms_moaAuth.AcquireEmailTokenAsync(Config.SmtpUser, Config.SmtpPass)
         End If
         smServer = New ExtendedSmtpClient(Config.SmtpHost, Config.SmtpPort) With {

@@ -217,7 +217,7 @@ Public Class EmailTemplate
             If fiFile.Directory.FullName.ToLower().StartsWith(der.FullName.ToLower()) Then
                 Return strFile
             Else
-                Throw New Security.SecurityException("Attachment tried to nvaigate outside of the attachments source folder.")
+                Throw New System.Security.SecurityException("Attachment tried to nvaigate outside of the attachments source folder.")
             End If
         End Function
     End Class

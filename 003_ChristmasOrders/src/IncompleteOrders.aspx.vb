@@ -28,7 +28,7 @@ Public Class IncompleteOrders
                 Dim theOrder As OrderHeader = OrderHeader.LoadByID(orderId)
                 ' The order is reloaded and rechecked because it may have been completed or
                 ' entered payment since the list was drawn.
-                If theOrder IsNot Nothing AndAlso Not theOrder.Complete AndAlso theOrder.PaymentStatus = PaymentStatusEnum._0_NotApplicable Then
+                If theOrder IsNot Nothing AndAlso Not theOrder.Complete AndAlso theOrder.PaymentStatus = PaymentStatusEnum.Unpaid Then
                     State.CurrentOrder = theOrder
                     Response.Redirect("~/EnterOrder.aspx")
                     Response.End()

@@ -60,8 +60,8 @@ Public Class PaymentsLog
     ''' The ID and timestamp are generated here, not by the caller or the database. The object
     ''' is built before the insert, so if the insert throws, nothing is returned.
     ''' </summary>
-    Public Shared Function CreateLog(gOrderID As Guid, strFirstName As String, strLastName As String, decAmount As Decimal, strPaymentReference As String, strStatus As String, blnSuccess As Boolean, guidPaymentTypeID As Guid) As PaymentsLog
-        Dim pl As New PaymentsLog(Guid.NewGuid, gOrderID, strFirstName, strLastName, DateTime.UtcNow, decAmount, strPaymentReference, strStatus, blnSuccess, guidPaymentTypeID)
+    Public Shared Function CreateLog(ID As Guid, FirstName As String, LastName As String, Amount As Decimal, Reference As String, Status As String, IsSuccess As Boolean, PaymentTypeId As Guid) As PaymentsLog
+        Dim pl As New PaymentsLog(Guid.NewGuid, ID, FirstName, LastName, DateTime.UtcNow, Amount, Reference, Status, IsSuccess, PaymentTypeId)
 
         Dim strSQL As String = "INSERT INTO [PaymentsLog] ([ID], [OrderID], [FirstName], [LastName], [TimestampUTC], [Amount], [PaymentReference], [Status], [Success], [PaymentTypeID]) VALUES (@ID, @OrderID, @FirstName, @LastName, @TimestampUTC, @Amount, @PaymentReference, @Status, @Success, @PaymentTypeID)"
         Using scCommand As New SqlCommand(strSQL, Connection)
