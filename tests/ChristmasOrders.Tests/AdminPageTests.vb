@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-''' <summary>W11 products, W12 settings, W13 order lists and W14 pending e-mails.</summary>
+''' <summary>W11 products, W12 settings, W13 order lists and W14 pending e-mails (Send now is in EmailTests).</summary>
 Public Class AdminPageTests
 
     <Fact>
@@ -109,23 +109,17 @@ Public Class AdminPageTests
     End Sub
 
     <Fact>
-    Public Sub PendingEmails_SendNowSends_AndDeleteEmailDeletes()
-        Dim toSend = UniqueName().ToLowerInvariant() & "@example.com"
-        Dim toDelete = UniqueName().ToLowerInvariant() & "@example.com"
-        For Each address In {toSend, toDelete}
-            Site.Scalar("INSERT INTO [EmailQueue] ([ID], [EmailFrom], [EmailTo], [Subject], [Body], [SubmitTimestampUTC], [SendTimestampUTC], [SendTryCount], [LastSendError]) " &
-                        "VALUES (@p0, 'shop@example.com', @p1, 'Test mail', '<p>Hello</p>', @p2, NULL, 0, NULL)", Guid.NewGuid(), address, Date.UtcNow)
-        Next
+    Public Sub PendingEmails_DeleteEmailTakesTheMailOutOfTheQueue()
+        Dim address = UniqueName().ToLowerInvariant() & "@example.com"
+        Site.Scalar("INSERT INTO [EmailQueue] ([ID], [EmailFrom], [EmailTo], [Subject], [Body], [SubmitTimestampUTC], [SendTimestampUTC], [SendTryCount], [LastSendError]) " &
+                    "VALUES (@p0, 'shop@example.com', @p1, 'Test mail', '<p>Hello</p>', @p2, NULL, 0, NULL)", Guid.NewGuid(), address, Date.UtcNow)
         Dim s = LoggedIn()
         s.Get("/admin/PendingEmails.aspx")
 
-        s.Click(RowButton(s, toSend, "Send now"))
-        Assert.Contains("Successfully sent e-mail.", s.Alerts())
-        Assert.DoesNotContain(toSend, s.Html)
-        Assert.IsType(Of Date)(Site.Scalar("SELECT [SendTimestampUTC] FROM [EmailQueue] WHERE [EmailTo] = @p0", toSend))
+        s.Click(RowButton(s, address, "Delete"))
 
-        s.Click(RowButton(s, toDelete, "Delete"))
         Assert.Contains("Deleted e-mail.", s.Alerts())
-        Assert.Equal(0, CInt(Site.Scalar("SELECT COUNT(*) FROM [EmailQueue] WHERE [EmailTo] = @p0", toDelete)))
+        Assert.DoesNotContain(address, s.Html)
+        Assert.Equal(0, CInt(Site.Scalar("SELECT COUNT(*) FROM [EmailQueue] WHERE [EmailTo] = @p0", address)))
     End Sub
 End Class
