@@ -49,8 +49,9 @@
     </div>
     <div class="form-row">
         <div class="form-group col-md-6">
-            <label for="dpDeliveryDate">Delivery date</label>
-            <input type="date" id="dpDeliveryDate" runat="server" class="form-control" />
+            <label for="<%= dpDeliveryDate.ClientID %>">Delivery date</label>
+            <%-- type="text": Mono's System.Web has no HtmlInputGenericControl, so it cannot map type="date". --%>
+            <input type="text" id="dpDeliveryDate" runat="server" class="form-control" placeholder="yyyy-mm-dd" />
         </div>
     </div>
     <asp:Button ID="butCancel" runat="server" Text="Cancel" CssClass="btn btn-secondary" />

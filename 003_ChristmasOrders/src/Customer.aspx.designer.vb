@@ -92,5 +92,5 @@ Partial Public Class Customer
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents dpDeliveryDate As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents dpDeliveryDate As Global.System.Web.UI.HtmlControls.HtmlInputText
 End Class
