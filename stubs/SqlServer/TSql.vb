@@ -806,7 +806,7 @@ Public Class Translator
                         If k < z AndAlso toks(k).IsOp("(") Then k = Match(toks, k) + 1
                     End If
                     Dim dsql = Tr(toks, st, k)
-                    If dsql.Contains("__ident(") Then
+                    If dsql.Contains("__ident") Then
                         c.Type.Identity = True
                     Else
                         c.DefaultSql = StripParens(dsql) : c.DefaultName = cname

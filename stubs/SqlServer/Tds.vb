@@ -543,6 +543,7 @@ Public Class Tds
         Dim w As New TdsWriter
         Dim results As List(Of Result) = Nothing
         Dim err As SqlError = Nothing
+        S.Results = New List(Of Result)
         Try
             results = work()
         Catch ex As SqlError
@@ -554,6 +555,17 @@ Public Class Tds
             results = S.Results
         End Try
         If err IsNot Nothing Then Session.Log("[" & S.Id & "] error " & err.Number & ": " & err.Message & " | " & what)
+        Try
+            WriteResults(w, results, err, inProc)
+        Catch ex As Exception
+            Session.Log("[" & S.Id & "] could not send the results of " & what & ": " & ex.ToString())
+            w = New TdsWriter
+            WriteResults(w, Nothing, New SqlError(50000, "SQL Server stand-in could not send a value: " & ex.Message), inProc)
+        End Try
+        Send(w)
+    End Sub
+
+    Private Sub WriteResults(w As TdsWriter, results As List(Of Result), err As SqlError, inProc As Boolean)
         Dim doneTok = If(inProc, &HFF, &HFD)
         If results IsNot Nothing Then
             For k = 0 To results.Count - 1
@@ -577,7 +589,6 @@ Public Class Tds
             w.B(&H79) : w.I32(If(err Is Nothing, 0, 1))
             Done(w, &HFE, If(err Is Nothing, 0, 2), &HE0, 0)
         End If
-        Send(w)
     End Sub
 
     ' ---------------------------------------------------------------- tokens
@@ -681,7 +692,7 @@ Public Class Tds
                 w.Bytes(buf)
             Case "money"
                 Dim m = CLng(Decimal.Round(CDec(v) * 10000D))
-                w.B(8) : w.I32(CInt(m >> 32)) : w.I32(CInt(m And &HFFFFFFFFL))
+                w.B(8) : w.I32(CInt(m >> 32)) : w.Bytes(BitConverter.GetBytes(CUInt(m And &HFFFFFFFFL)))
             Case "smallmoney" : w.B(4) : w.I32(CInt(Decimal.Round(CDec(v) * 10000D)))
             Case "float" : w.B(8) : w.Bytes(BitConverter.GetBytes(CDbl(v)))
             Case "real" : w.B(4) : w.Bytes(BitConverter.GetBytes(CSng(v)))
