@@ -8,8 +8,8 @@
     <% If ShowOrderSummary Then %>
     <asp:ListView ID="lvOrderLines" runat="server">
         <LayoutTemplate>
+            <%-- No code blocks in here: with one, Mono's ListView renders only the first item. --%>
             <table class="table table-sm">
-                <thead><tr><th>Quantity</th><th>Unit</th><th>Code</th><th>Product</th><th class="text-right"><%= If(ChristmasOrders.Config.ShowPrices, "Total", "") %></th></tr></thead>
                 <tbody><asp:PlaceHolder ID="itemPlaceholder" runat="server" /></tbody>
             </table>
         </LayoutTemplate>
