@@ -53,6 +53,8 @@ Public Class Global_asax
     End Sub
 
     Private Sub Application_PostRequestHandlerExecute(sender As Object, e As EventArgs) Handles Me.PostRequestHandlerExecute
+        ' Mono goes on after an async handler (Email.ashx, async API actions) without HttpContext.Current.
+        HttpContext.Current = Context
         Database.OnEndRequest()
     End Sub
 

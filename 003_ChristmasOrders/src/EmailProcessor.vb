@@ -285,6 +285,8 @@ Public Class EmailProcessor
 
   Public Shared Async Function ProcessAllMailAsync() As Task
     Dim lstEmails As List(Of EmailQueue)
+    ' Mono does not carry HttpContext.Current across an Await; Save needs it for the connection.
+    Dim hcContext As HttpContext = HttpContext.Current
 
     'Load emails
     lstEmails = EmailQueue.LoadUnsent(Config.EmailSendTryLimit)
@@ -303,6 +305,7 @@ Public Class EmailProcessor
           eq.LastSendError = e.GetType().Name & ": " & e.Message
         End Try
         ' The email is saved on both success and failure, so the try count and error persist.
+        HttpContext.Current = hcContext
         eq.Save()
       Next
     End If
@@ -310,6 +313,7 @@ Public Class EmailProcessor
 
   Public Shared Async Function ProcessSingleEmailAsync(gID As Guid) As Task
     Dim eq As EmailQueue
+    Dim hcContext As HttpContext = HttpContext.Current
 
     'Load email
     eq = EmailQueue.LoadByID(gID)
@@ -319,9 +323,11 @@ Public Class EmailProcessor
     Else
       Try
         Await SendAsync(eq)
+        HttpContext.Current = hcContext
         eq.SendTimestampUTC = DateTime.UtcNow
         eq.Save()
       Catch e As Exception
+        HttpContext.Current = hcContext
         eq.SendTryCount += 1
         eq.LastSendError = e.GetType().Name & ": " & e.Message
         eq.Save()

@@ -147,15 +147,17 @@ Public Class EmailTests
     Public Sub OrderMail_TemplateFollowsShowPrices()
         Dim admin = EmailShop.Admin()
         Dim occasion = EmailShop.ConfigValue("OrderEmailOccasion")
+        Dim stripe = If(CBool(EmailShop.ConfigValue("EnableStripePayments")), "on", Nothing)
 
-        EmailShop.ChangeSettings(admin, New Dictionary(Of String, String) From {{"chkShowPrices", Nothing}})
-        Dim plain = OrderMail()
-        EmailShop.ChangeSettings(admin, New Dictionary(Of String, String) From {{"chkShowPrices", "on"}})
-        Dim priced As SentMail
+        ' With Stripe payments off, Deposit's Finish marks the order Paid and queues its mail.
+        EmailShop.ChangeSettings(admin, New Dictionary(Of String, String) From {{"chkShowPrices", Nothing}, {"chkEnableStripePayments", Nothing}})
+        Dim plain, priced As SentMail
         Try
+            plain = OrderMail()
+            EmailShop.ChangeSettings(admin, New Dictionary(Of String, String) From {{"chkShowPrices", "on"}})
             priced = OrderMail()
         Finally
-            EmailShop.ChangeSettings(admin, New Dictionary(Of String, String) From {{"chkShowPrices", Nothing}})
+            EmailShop.ChangeSettings(admin, New Dictionary(Of String, String) From {{"chkShowPrices", Nothing}, {"chkEnableStripePayments", stripe}})
         End Try
 
         For Each sent In {plain, priced}
