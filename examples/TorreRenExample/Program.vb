@@ -34,7 +34,7 @@ Module Program
             Run("Import, unknown customer 999", Function() RALBETOImport.Import(R, X, NewOrder(999, "HAM1")))
             Run("Import, unknown product", Function() RALBETOImport.Import(R, X, NewOrder(1, "HAM1", "NOSUCH")))
             Run("Import, inactive product", Function() RALBETOImport.Import(R, X, NewOrder(1, "PRAWNS1")))
-            Run("Import, inactive product ignored", Function() RALBETOImport.Import(R, X, NewOrder(1, "PRAWNS1"), True))
+            Run("Import, inactive product, ignoreInactive", Function() RALBETOImport.Import(R, X, NewOrder(1, "PRAWNS1"), True))
             Run("ImportIgnoreMissing", Function() RALBETOImport.ImportIgnoreMissing(R, X, NewOrder(1, "HAM1", "NOSUCH")))
 
             soOrder.OrderItems(0).Qty = 3

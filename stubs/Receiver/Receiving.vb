@@ -72,19 +72,20 @@ Module Receiving
     ''' </summary>
     Private Function Upload(strNonce As String, strAuth As String, soOrder As RALBETOOrder, fnImport As Func(Of SqlConnection, SqlConnection, RALBETOImport.ImportResult)) As Receiver_General.UploadResult
         Dim urResult As New Receiver_General.UploadResult With {.FailedProducts = New List(Of String)}
-        If Not Authenticated(strNonce, strAuth) Then
-            Return Failed(urResult, Receiver_General.UploadErrorEnum.AuthenticationFailure, "Authentication failed.")
-        End If
         Try
-            Using scRalbeto As New SqlConnection(ConfigurationManager.ConnectionStrings("RALBETO").ConnectionString),
-                  scIxrorio As New SqlConnection(ConfigurationManager.ConnectionStrings("IXRORIO").ConnectionString)
-                scRalbeto.Open()
-                scIxrorio.Open()
-                Dim irResult As RALBETOImport.ImportResult = fnImport(scRalbeto, scIxrorio)
-                urResult.Successful = True
-                urResult.OrderID = irResult.OrderID
-                urResult.FailedProducts.AddRange(irResult.FailedItems.Select(AddressOf ProductKey))
-            End Using
+            If Not Authenticated(strNonce, strAuth) Then
+                Failed(urResult, Receiver_General.UploadErrorEnum.AuthenticationFailure, "Authentication failed.")
+            Else
+                Using scRalbeto As New SqlConnection(ConfigurationManager.ConnectionStrings("RALBETO").ConnectionString),
+                      scIxrorio As New SqlConnection(ConfigurationManager.ConnectionStrings("IXRORIO").ConnectionString)
+                    scRalbeto.Open()
+                    scIxrorio.Open()
+                    Dim irResult As RALBETOImport.ImportResult = fnImport(scRalbeto, scIxrorio)
+                    urResult.Successful = True
+                    urResult.OrderID = irResult.OrderID
+                    urResult.FailedProducts.AddRange(irResult.FailedItems.Select(AddressOf ProductKey))
+                End Using
+            End If
         Catch ex As RALBETOImportPayloadAlreadyProcessedException
             Failed(urResult, Receiver_General.UploadErrorEnum.PayloadAlreadyProcessed, ex.Message)
         Catch ex As RALBETOImportCustomerNotFoundException
@@ -99,12 +100,11 @@ Module Receiving
         Return urResult
     End Function
 
-    Private Function Failed(urResult As Receiver_General.UploadResult, ueType As Receiver_General.UploadErrorEnum, strMessage As String) As Receiver_General.UploadResult
+    Private Sub Failed(urResult As Receiver_General.UploadResult, ueType As Receiver_General.UploadErrorEnum, strMessage As String)
         urResult.Successful = False
         urResult.ErrorType = ueType
         urResult.ErrorMessage = strMessage
-        Return urResult
-    End Function
+    End Sub
 
     Private Function ProductKey(soItem As RALBETOOrderItem) As String
         Return If(String.IsNullOrEmpty(soItem.ProductCode), "ID:" & soItem.ProductID, soItem.ProductCode)
