@@ -1,9 +1,10 @@
 #!/bin/sh
-# Stand-in service control for the web-log receiver stand-in (weblog_stub.py).
+# Stand-in service control for the web-log receiver stand-in (stubs/WebLog, a small VB server).
 #   stubs/WebLog/service.sh start [--port N] | stop [--port N] | status
 # Default port 8095 (or $WEBLOG_STUB_PORT) on 127.0.0.1; entries go to .state/logs/weblog.txt.
 # "start --port 80" runs a second receiver on port 80 for http://weblog.example/Log.ashx once
 # weblog.example maps to 127.0.0.1 in /etc/hosts. Pids: .state/weblog-<port>.pid.
+# It must be built first (dotnet build Backend.slnx).
 ROOT=$(cd "$(dirname "$0")/../.." && pwd)
 CMD=$1
 PORT=${WEBLOG_STUB_PORT:-8095}
@@ -11,11 +12,9 @@ ALL=1
 if [ "$2" = "--port" ] && [ -n "$3" ]; then PORT=$3; ALL=0; fi
 PIDFILE="$ROOT/.state/weblog-$PORT.pid"
 LOG="$ROOT/.state/logs/weblog-stub.log"
-PY=/usr/bin/python3
+DLL="$ROOT/stubs/WebLog/bin/WebLog.dll"
 
-port_open() {
-  "$PY" -c "import socket,sys; s=socket.socket(); s.settimeout(1); sys.exit(s.connect_ex(('127.0.0.1', $PORT)))"
-}
+port_open() { bash -c "exec 3<>/dev/tcp/127.0.0.1/$PORT" 2>/dev/null; }
 
 alive() {  # pidfile
   [ -f "$1" ] && kill -0 "$(cat "$1")" 2>/dev/null
@@ -36,7 +35,8 @@ case "$CMD" in
   start)
     mkdir -p "$ROOT/.state/logs"
     if alive "$PIDFILE"; then echo "web-log receiver already running on $PORT (pid $(cat "$PIDFILE"))"; exit 0; fi
-    nohup "$PY" "$ROOT/stubs/WebLog/weblog_stub.py" --port "$PORT" --file "$ROOT/.state/logs/weblog.txt" >>"$LOG" 2>&1 &
+    if [ ! -f "$DLL" ]; then echo "web-log receiver: $DLL is missing; build first (dotnet build Backend.slnx)" >&2; exit 1; fi
+    nohup dotnet "$DLL" --port "$PORT" --file "$ROOT/.state/logs/weblog.txt" >>"$LOG" 2>&1 &
     echo $! >"$PIDFILE"
     i=0
     until port_open; do
