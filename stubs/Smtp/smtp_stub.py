@@ -16,7 +16,7 @@ import base64
 import os
 import signal
 import sys
-import time
+from datetime import datetime
 
 from aiosmtpd.controller import Controller
 from aiosmtpd.smtp import MISSING, AuthResult, LoginPassword
@@ -75,7 +75,7 @@ class Handler:
     async def handle_DATA(self, server, session, envelope):
         auth = session.auth_data
         self.count += 1
-        name = "%s-%06d-%s.eml" % (time.strftime("%Y%m%d-%H%M%S"), self.count, auth.mechanism if auth else "NOAUTH")
+        name = "%s-%06d-%s.eml" % (datetime.now().strftime("%Y%m%d-%H%M%S-%f"), self.count, auth.mechanism if auth else "NOAUTH")
         head = "X-Stub-Auth: %s %s\r\nX-Stub-Mail-From: %s\r\nX-Stub-Rcpt-To: %s\r\n" % (
             auth.mechanism if auth else "NONE", auth.login if auth else "",
             envelope.mail_from, ", ".join(envelope.rcpt_tos))
