@@ -23,13 +23,15 @@ Public Class PendingEmails
     End Sub
 
 
-    Private Async Sub lvEmails_ItemCommand(sender As Object, e As ListViewCommandEventArgs) Handles lvEmails.ItemCommand
+    Private Sub lvEmails_ItemCommand(sender As Object, e As ListViewCommandEventArgs) Handles lvEmails.ItemCommand
         If e.CommandName = "SendNow" Then
             Dim emailId As Guid
             ' An ID that fails to parse is ignored, with no banner and no refresh.
             If Guid.TryParse(e.CommandArgument, emailId) Then
                 Try
-                    Await EmailProcessor.ProcessSingleEmailAsync(emailId)
+                    ' Mono neither compiles VB pages with Async="true" nor waits for an Async Sub handler,
+                    ' so the send is waited for here.
+                    EmailProcessor.ProcessSingleEmailAsync(emailId).GetAwaiter().GetResult()
                     BannerAlertRenderer.Alerts.Add(New BannerAlertRenderer.Alert("Successfully sent e-mail.", BannerAlertRenderer.AlertSeverityEnum.SeveritySuccess))
                 Catch ex As Exception
                     BannerAlertRenderer.Alerts.Add(New BannerAlertRenderer.Alert("Error sending e-mail: " & ex.Message, BannerAlertRenderer.AlertSeverityEnum.SeverityError))

@@ -139,14 +139,11 @@ Public Class SentMail
 End Class
 
 ''' <summary>
-''' The shop side of the e-mail tests: queue rows in EmailQueue, run the senders, sign in an admin and
-''' change settings on admin/Settings.aspx (Config is loaded once at start-up, so the page is the way to
-''' change it while the site runs).
+''' The shop side of the e-mail tests: queue rows in EmailQueue, run the senders and change settings on
+''' admin/Settings.aspx (Config is loaded once at start-up, so the page is the way to change it while the
+''' site runs).
 ''' </summary>
 Public Class EmailShop
-    Private Shared ms_strAdminEmail As String
-    Private Const ADMIN_PASSWORD As String = "Email-tests-1"
-
     ''' <summary>A recipient address no other test uses.</summary>
     Public Shared Function NewAddress(Optional domain As String = "example.com") As String
         Return "mail-" & Guid.NewGuid().ToString("N").Substring(0, 12) & "@" & domain
@@ -171,31 +168,6 @@ Public Class EmailShop
         s.Get("/Email.ashx")
         Xunit.Assert.Equal(200, s.Status)
     End Sub
-
-    ''' <summary>
-    ''' A browser signed in as an admin made for these tests: the account row gets a reset key, the
-    ''' password is set on admin/ResetPassword.aspx, then admin/Login.aspx.
-    ''' </summary>
-    Public Shared Function Admin() As Site
-        Dim s As New Site()
-        If ms_strAdminEmail Is Nothing Then
-            Dim email = NewAddress()
-            Dim key = Guid.NewGuid().ToString("N")
-            Site.Scalar("INSERT INTO [UserAccounts] ([ID], [DisplayName], [Email], [PasswordSalt], [PasswordHash], [Enabled], [LockedOut], [LoginAttempts], [PasswordResetKey], [IsAdmin]) " &
-                        "VALUES (@p0, @p1, @p2, NULL, NULL, 1, 0, 0, @p3, 1)", Guid.NewGuid(), "E-mail tests", email, key)
-            s.Get("/admin/ResetPassword.aspx?key=" & key)
-            s.SetField("txtPassword1", ADMIN_PASSWORD)
-            s.SetField("txtPassword2", ADMIN_PASSWORD)
-            s.Click("butResetPassword")
-            ms_strAdminEmail = email
-        End If
-        s.Get("/admin/Login.aspx")
-        s.SetField("txtUsername", ms_strAdminEmail)
-        s.SetField("txtPassword", ADMIN_PASSWORD)
-        s.Click("butLogIn")
-        Xunit.Assert.Equal("/admin/Default.aspx", s.Path)
-        Return s
-    End Function
 
     ''' <summary>
     ''' Saves admin/Settings.aspx with the given controls changed: text boxes and lists by value, check

@@ -42,15 +42,12 @@ Public Class EmailTests
 
     <Fact>
     Public Sub PendingEmails_SendNow_SendsThatMail()
-        Dim admin = EmailShop.Admin()
+        Dim admin = AdminSupport.LoggedIn()
         Dim address = EmailShop.NewAddress()
         Dim id = EmailShop.Queue(address)
 
         admin.Get("/admin/PendingEmails.aspx")
-        Dim row = Regex.Match(admin.Html, "<tr>(?:(?!</tr>).)*" & Regex.Escape(address) & "(?:(?!</tr>).)*</tr>", RegexOptions.Singleline)
-        Assert.True(row.Success, "the queued mail is listed")
-        Dim button = Regex.Match(row.Value, "<input[^>]*\bname=""([^""]+)""[^>]*\bvalue=""Send now""")
-        admin.Click(button.Groups(1).Value)
+        admin.Click(AdminSupport.RowButton(admin, address, "Send now"))
 
         Assert.Contains("Successfully sent e-mail.", admin.Alerts())
         SentMail.WaitFor(address)
@@ -80,7 +77,7 @@ Public Class EmailTests
 
     <Fact>
     Public Sub OrderEmailBcc_IsAddedToTheEnvelopeOnly()
-        Dim admin = EmailShop.Admin()
+        Dim admin = AdminSupport.LoggedIn()
         Dim bcc = EmailShop.NewAddress()
         Dim address = EmailShop.NewAddress()
         EmailShop.ChangeSettings(admin, New Dictionary(Of String, String) From {{"txtOrderEmailBcc", bcc}})
@@ -99,7 +96,7 @@ Public Class EmailTests
 
     <Fact>
     Public Sub MicrosoftOAuth2_SendsWithXOAuth2()
-        Dim admin = EmailShop.Admin()
+        Dim admin = AdminSupport.LoggedIn()
         Dim address = EmailShop.NewAddress()
         EmailShop.ChangeSettings(admin, New Dictionary(Of String, String) From {{"cmbServiceType", "MicrosoftOAuth2"}})
         Try
@@ -145,7 +142,7 @@ Public Class EmailTests
 
     <Fact>
     Public Sub OrderMail_TemplateFollowsShowPrices()
-        Dim admin = EmailShop.Admin()
+        Dim admin = AdminSupport.LoggedIn()
         Dim occasion = EmailShop.ConfigValue("OrderEmailOccasion")
         Dim stripe = If(CBool(EmailShop.ConfigValue("EnableStripePayments")), "on", Nothing)
 
@@ -190,7 +187,7 @@ Public Class EmailTests
 
     <Fact>
     Public Sub Invite_MailCarriesTheRegisterLink()
-        Dim admin = EmailShop.Admin()
+        Dim admin = AdminSupport.LoggedIn()
         Dim address = EmailShop.NewAddress()
         admin.Get("/admin/Invite.aspx")
         admin.SetField("txtDisplayName", "Invited Mailtest")

@@ -1,4 +1,4 @@
-<%@ Page Title="Pending E-mails" Language="VB" MasterPageFile="~/Admin.Master" AutoEventWireup="false" Async="true" CodeBehind="../PendingEmails.aspx.vb" Inherits="ChristmasOrders.PendingEmails" %>
+<%@ Page Title="Pending E-mails" Language="VB" MasterPageFile="~/Admin.Master" AutoEventWireup="false" CodeBehind="../PendingEmails.aspx.vb" Inherits="ChristmasOrders.PendingEmails" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="head" runat="server">
 </asp:Content>
 <asp:Content ID="Content2" ContentPlaceHolderID="body" runat="server">
