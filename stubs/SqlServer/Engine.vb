@@ -43,6 +43,8 @@ Public Class Session
     Public Db As sqlite3
     Private FileKey As String
     Public TranCount As Integer
+    Private PendingBegin As Boolean              ' BEGIN TRAN seen; SQLite's BEGIN waits for the first statement, as SQL Server takes locks only then
+    Public Cancelled As Func(Of Boolean)         ' True when the client sent something (an attention) while a statement waits for a lock
     Public TranId As Long
     Public LastIdentity As Object
     Public LastRowCount As Long
@@ -86,7 +88,8 @@ Public Class Session
         Db = Conn.Handle
         DbName = name
         FileKey = file.ToLowerInvariant()
-        Exec1("PRAGMA busy_timeout = 20000")
+        ' Short waits here; Run retries for up to 10 s (under the 15 s and 30 s command timeouts the project uses: Mono's SqlClient drops a connection that times out), and stops at once when the client cancels.
+        Exec1("PRAGMA busy_timeout = 200")
         Try
             Exec1("PRAGMA journal_mode = WAL")
         Catch ex As SqlError
@@ -123,6 +126,7 @@ Public Class Session
             Conn = Nothing
         End If
         TranCount = 0
+        PendingBegin = False
     End Sub
 
     ''' <summary>A pooled connection is handed out again: roll back, drop #temp tables, back to the login database.</summary>
@@ -166,6 +170,15 @@ Public Class Session
 
     ''' <summary>Prepares, binds the batch's variables, steps; rows with their columns' declared types.</summary>
     Public Function Run(sql As String, wantRows As Boolean, Optional hints As SqlType() = Nothing, Optional names As String() = Nothing, Optional args As Object() = Nothing) As Result
+        If PendingBegin Then
+            PendingBegin = False
+            Try
+                Exec1("BEGIN IMMEDIATE")
+            Catch
+                PendingBegin = True
+                Throw
+            End Try
+        End If
         If Trace Then Log("  sqlite: " & sql)
         Dim stmt As sqlite3_stmt = Nothing
         Dim rc = raw.sqlite3_prepare_v2(Db, sql, stmt)
@@ -209,8 +222,13 @@ Public Class Session
                     Return r
                 End If
             End If
+            Dim started = DateTime.UtcNow
             Do
                 rc = raw.sqlite3_step(stmt)
+                If rc = raw.SQLITE_BUSY AndAlso r.Rows.Count = 0 AndAlso (DateTime.UtcNow - started).TotalSeconds < 10 AndAlso Not (Cancelled IsNot Nothing AndAlso Cancelled()) Then
+                    raw.sqlite3_reset(stmt)
+                    Continue Do
+                End If
                 If rc = raw.SQLITE_DONE Then Exit Do
                 If rc <> raw.SQLITE_ROW Then Throw MapError(rc, sql)
                 If r.Cols Is Nothing Then Continue Do
@@ -372,7 +390,7 @@ Public Class Session
     Public Function BeginTran() As Byte()
         TranCount += 1
         If TranCount > 1 Then Return Nothing
-        Exec1("BEGIN IMMEDIATE")
+        PendingBegin = True
         TranId = Threading.Interlocked.Increment(NextTranId)
         Return EnvTran(8, TranId, 0)
     End Function
@@ -382,9 +400,10 @@ Public Class Session
         TranCount -= 1
         If TranCount > 0 Then Return Nothing
         Try
-            If Not AutoCommit() Then Exec1("COMMIT")
+            If Not PendingBegin AndAlso Not AutoCommit() Then Exec1("COMMIT")
         Finally
             TranCount = 0
+            PendingBegin = False
         End Try
         Return EnvTran(9, 0, TranId)
     End Function
@@ -392,7 +411,8 @@ Public Class Session
     Public Function RollbackTran() As Byte()
         If TranCount = 0 Then Throw New SqlError(3903, "The ROLLBACK TRANSACTION request has no corresponding BEGIN TRANSACTION.")
         TranCount = 0
-        If Not AutoCommit() Then Exec1("ROLLBACK")
+        If Not PendingBegin AndAlso Not AutoCommit() Then Exec1("ROLLBACK")
+        PendingBegin = False
         Return EnvTran(10, 0, TranId)
     End Function
 

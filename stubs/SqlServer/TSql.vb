@@ -485,8 +485,10 @@ Public Class Parser
                             cont = prev.Is_("THEN", "ON", "FOR", "INSTEAD", "AFTER") OrElse prev.IsOp(",") OrElse st.Kind = "WITH"
                         Case "SET"
                             cont = st.Kind = "UPDATE" OrElse st.Kind = "MERGE" OrElse prev.Is_("DELETE", "UPDATE")
-                        Case "DROP", "ALTER"
-                            cont = st.Kind = "ALTER"
+                        Case "ALTER"
+                            cont = st.Kind = "ALTER" AndAlso Pos + 1 < Ts.Count AndAlso Ts(Pos + 1).Is_("COLUMN")
+                        Case "DROP"
+                            cont = st.Kind = "ALTER" AndAlso Pos + 1 < Ts.Count AndAlso Not Ts(Pos + 1).Is_("TABLE", "INDEX", "VIEW", "PROCEDURE", "PROC", "FUNCTION", "TRIGGER", "DATABASE", "SCHEMA")
                         Case "WITH"
                             cont = True
                         Case Else
@@ -657,7 +659,9 @@ Public Class Translator
                         If limits.ContainsKey(depth) Then sb.Append(" LIMIT ").Append(limits(depth)) : limits.Remove(depth)
                         depth -= 1
                     End If
-                    If t.Text = "!<" Then
+                    If t.Text = "+" AndAlso ((i > a AndAlso (toks(i - 1).Kind = TK.Str OrElse toks(i - 1).Kind = TK.NStr)) OrElse (nxt IsNot Nothing AndAlso (nxt.Kind = TK.Str OrElse nxt.Kind = TK.NStr))) Then
+                        sb.Append("||") ' string concatenation next to a string literal
+                    ElseIf t.Text = "!<" Then
                         sb.Append(">=")
                     ElseIf t.Text = "!>" Then
                         sb.Append("<=")

@@ -249,6 +249,7 @@ Public Class Tds
     Public Sub New(c As TcpClient)
         Client = c
         Net = c.GetStream()
+        S.Cancelled = Function() Client.Available > 0
     End Sub
 
     Public Sub Serve()
@@ -267,6 +268,7 @@ Public Class Tds
                     Case &HE : TransactionManager(msg)
                     Case &H7 : BulkLoad(msg)
                     Case &H6
+                        If Session.Trace Then Session.Log("[" & S.Id & "] attention")
                         Dim w As New TdsWriter
                         Done(w, &HFD, &H20, 0, 0)
                         Send(w)
