@@ -14,7 +14,7 @@
     <xsl:message>Your <xsl:value-of select="Header/Occasion"/> order with <xsl:value-of select="Config/CompanyName"/> (<xsl:value-of select="Header/PurchaseOrderNo"/>)</xsl:message>
     <html>
       <body>
-        <p>Dear <xsl:value-of select="Header/FirstName"/>&#160;<xsl:value-of select="Header/LastName"/>,</p>
+        <p>Dear <xsl:value-of select="concat(Header/FirstName, ' ', Header/LastName)"/>,</p>
         <p>Thank you for your <xsl:value-of select="Header/Occasion"/> order with <xsl:value-of select="Config/CompanyName"/>.</p>
         <p>
           Order number: <xsl:value-of select="Header/PurchaseOrderNo"/><br/>
@@ -30,7 +30,7 @@
           </tr>
           <xsl:for-each select="Body/Line">
             <tr>
-              <td><xsl:value-of select="ext:FormatQuantity(number(Quantity), string(WeightBased))"/>&#160;<xsl:value-of select="ext:GetMeasure(string(WeightBased))"/></td>
+              <td><xsl:value-of select="concat(ext:FormatQuantity(number(Quantity), string(WeightBased)), ' ', ext:GetMeasure(string(WeightBased)))"/></td>
               <td><xsl:value-of select="Code"/></td>
               <td><xsl:value-of select="Name"/></td>
               <td><xsl:value-of select="Notes"/></td>
