@@ -29,8 +29,10 @@ start() {
   else
     # vbnc shim first on PATH: Mono compiles the VB markup at run time. The working folder is
     # the repository root, so a relative LogLocalPath (Web.config: .state/logs) lands there.
+    # MONO_ASPNET_INHIBIT_SETTINGSMAP: Mono's settings.map mapper hashes every section it hands
+    # out, and hashing applicationSettings throws NotImplementedException (SettingValueElement).
     cd "$ROOT"
-    PATH="$ROOT/tools:$PATH" TMPDIR="$STATE/tmp" MONO_IOMAP=all \
+    PATH="$ROOT/tools:$PATH" TMPDIR="$STATE/tmp" MONO_IOMAP=all MONO_ASPNET_INHIBIT_SETTINGSMAP=1 \
       nohup fastcgi-mono-server4 --applications="/:$SITE" --socket="tcp:127.0.0.1:$FCGI_PORT" \
             --printlog --loglevels=Standard >> "$LOGS/fastcgi.log" 2>&1 &
     echo $! > "$STATE/fastcgi.pid"
