@@ -90,6 +90,7 @@ Public Class TypeInfo
 	Public MaxLen As Integer
 	Public Prec As Integer, Scale As Integer
 	Public Plp As Boolean
+	Public InRow As Boolean    ' text/ntext/image in a row carry a text pointer; as parameters they do not
 	Public Function ToSqlType() As SqlType
 		Select Case Code
 			Case &H26, &H30, &H34, &H38, &H7F
@@ -213,7 +214,7 @@ Public Module Values
 				ElseIf TypeOf v Is Double Then
 					Dim x = CDbl(v)
 					If Double.IsNaN(x) OrElse Double.IsInfinity(x) Then Return Nothing
-					d = CDec(x)
+					d = Decimal.Parse(x.ToString("R", CultureInfo.InvariantCulture), NumberStyles.Float, CultureInfo.InvariantCulture)
 				Else
 					d = Decimal.Parse(CStr(v), NumberStyles.Float, CultureInfo.InvariantCulture)
 				End If
@@ -745,7 +746,7 @@ Public Class Tds
 	' ---------------------------------------------------------------- reading values
 
 	Public Shared Function ReadTypeInfo(r As TdsReader, withTable As Boolean) As TypeInfo
-		Dim ti As New TypeInfo With {.Code = r.B()}
+		Dim ti As New TypeInfo With {.Code = r.B(), .InRow = withTable}
 		Select Case ti.Code
 			Case &H30, &H32 : ti.MaxLen = 1
 			Case &H34 : ti.MaxLen = 2
@@ -798,10 +799,14 @@ Public Class Tds
 		End If
 		Select Case ti.Code
 			Case &H23, &H63, &H22
-				Dim ptr = r.B()
-				If ptr = 0 Then Return Nothing
-				r.Bytes(ptr) : r.Bytes(8)
-				Dim b = r.Bytes(r.I32())
+				If ti.InRow Then
+					Dim ptr = r.B()
+					If ptr = 0 Then Return Nothing
+					r.Bytes(ptr) : r.Bytes(8)
+				End If
+				Dim n0 = r.I32()
+				If n0 = -1 Then Return Nothing
+				Dim b = r.Bytes(n0)
 				Return If(isText, CType(Str(b, unicode), Object), b)
 			Case &HA5, &HA7, &HAD, &HAF, &HE7, &HEF
 				Dim n = r.U16()
