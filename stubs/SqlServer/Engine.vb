@@ -565,7 +565,7 @@ Public Class Session
 			Dim s = items(k).Item1, e = items(k).Item2
 			If toks.Skip(s).Take(e - s).Any(Function(t) t.IsOp("*")) AndAlso e - s <= 3 Then Exit For
 			Dim hasAlias = False
-			If e - s >= 2 AndAlso toks(e - 1).IsName AndAlso (toks(e - 2).Is_("AS") OrElse toks(e - 2).IsOp(")") OrElse toks(e - 2).Is_("END") OrElse toks(e - 2).Kind = TK.Num OrElse toks(e - 2).Kind = TK.Str OrElse toks(e - 2).Kind = TK.Var OrElse (toks(e - 2).IsName AndAlso Not toks(e - 2).IsOp("."))) Then
+			If e - s >= 2 AndAlso toks(e - 1).IsName AndAlso Not toks(e - 1).Is_("END", "NULL") AndAlso (toks(e - 2).Is_("AS") OrElse toks(e - 2).IsOp(")") OrElse toks(e - 2).Is_("END") OrElse toks(e - 2).Kind = TK.Num OrElse toks(e - 2).Kind = TK.Str OrElse toks(e - 2).Kind = TK.Var OrElse (toks(e - 2).IsName AndAlso Not toks(e - 2).IsOp("."))) Then
 				hasAlias = True
 				e -= If(toks(e - 2).Is_("AS"), 2, 1)
 			End If

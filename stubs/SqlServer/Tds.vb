@@ -452,13 +452,15 @@ Public Class Tds
 		End If
 		r.U16() ' option flags
 		Dim pars As New List(Of Tuple(Of String, Object, SqlType))
+		Dim missing As String = Nothing
 		While Not r.AtEnd
 			Dim b = r.Data(r.Pos)
 			If b = &H80 OrElse b = &HFF OrElse b = &HFE Then Exit While ' next RPC in a batch: not used by the project
 			Dim pname = r.BVarChar()
-			r.B() ' status flags
+			Dim flags = r.B()
 			Dim ti = ReadTypeInfo(r, False)
 			Dim v = ReadValue(r, ti)
+			If (flags And 2) <> 0 AndAlso pars.Count >= 2 AndAlso missing Is Nothing Then missing = pname ' Value = Nothing: SQL Server refuses it
 			pars.Add(Tuple.Create(pname, v, ti.ToSqlType()))
 		End While
 		S.Vars.Clear() : S.VarTypes.Clear()
@@ -470,6 +472,13 @@ Public Class Tds
 			Return
 		End If
 		Dim sql = CStr(pars(0).Item2)
+		If missing IsNot Nothing Then
+			Dim e0 As New SqlError(8178, "The parameterized query '(" & CStr(pars(1).Item2) & ")" & sql & "' expects the parameter '" & missing & "', which was not supplied.")
+			Run(Function()
+					Throw e0
+				End Function, True, sql)
+			Return
+		End If
 		For k = 2 To pars.Count - 1
 			Dim nm = pars(k).Item1.ToLowerInvariant()
 			If Not nm.StartsWith("@") Then nm = "@" & nm
