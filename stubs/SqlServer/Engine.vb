@@ -587,7 +587,7 @@ Public Class Session
 				Select Case t0.U
 					Case "SCOPE_IDENTITY", "IDENT_CURRENT" : hints(k) = SqlType.Of_("numeric", 0, 38, 0)
 					Case "CAST"
-						Dim j = e - 2
+						Dim j As Integer
 						Dim d = 0
 						For j = s + 2 To e - 1
 							If toks(j).IsOp("(") Then d += 1
@@ -1012,7 +1012,6 @@ Public Class Session
 	Private Sub RunSet(toks As List(Of Tok))
 		If toks.Count >= 3 AndAlso toks(1).Kind = TK.Var Then
 			Dim tr = NewTr()
-			Dim eq = 2
 			Dim expr = tr.Tr(toks, 3, toks.Count)
 			Dim nm = toks(1).Text.ToLowerInvariant()
 			If Not Vars.ContainsKey(nm) Then Throw New SqlError(137, "Must declare the scalar variable """ & toks(1).Text & """.")

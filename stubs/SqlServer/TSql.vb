@@ -639,9 +639,6 @@ Public Class Translator
 									i = Match(toks, i + 1) + 1 : Continue While
 								End If
 								sb.Append("WITH")
-							Case "NOLOCK"
-								' bare (NOLOCK) after a table: skip
-								sb.Append("NOLOCK")
 							Case "COLLATE"
 								Dim cn = If(nxt IsNot Nothing, nxt.Text, "")
 								sb.Append(If(cn.IndexOf("_CS_", StringComparison.OrdinalIgnoreCase) >= 0 OrElse cn.EndsWith("BIN", StringComparison.OrdinalIgnoreCase) OrElse cn.EndsWith("BIN2", StringComparison.OrdinalIgnoreCase), "COLLATE BINARY", "COLLATE NOCASE"))

@@ -366,7 +366,6 @@ Public Class Tds
 	End Sub
 
 	Private Sub Login(msg As Byte())
-		Dim r As New TdsReader(msg)
 		Dim str = Function(at As Integer)
 					  Dim o = BitConverter.ToUInt16(msg, at), n = BitConverter.ToUInt16(msg, at + 2)
 					  Return Encoding.Unicode.GetString(msg, o, n * 2)
