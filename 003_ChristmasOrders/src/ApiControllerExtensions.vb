@@ -41,18 +41,14 @@ Module ApiControllerExtensions
         End Sub
 
         Public Function ExecuteAsync(cancellationToken As Threading.CancellationToken) As Threading.Tasks.Task(Of System.Net.Http.HttpResponseMessage) Implements IHttpActionResult.ExecuteAsync
-            ' The body is always labelled application/json. A null object gives an empty body, not
-            ' the text "null".
+            ' A body is labelled application/json. A null object gives no content at all, not the
+            ' text "null": under Mono a zero-length content loses the status (the reply goes out as
+            ' 200 with no headers).
             Dim hrmReply As HttpResponseMessage = New HttpResponseMessage(m_hscCode)
 
-            Dim strContents As String
             If m_objJson IsNot Nothing Then
-                strContents = JsonConvert.SerializeObject(m_objJson)
-            Else
-                strContents = String.Empty
+                hrmReply.Content = New StringContent(JsonConvert.SerializeObject(m_objJson), Encoding.UTF8, "application/json")
             End If
-
-            hrmReply.Content = New StringContent(strContents, Encoding.UTF8, "application/json")
             ' Ties the reply to the request that produced it.
             hrmReply.RequestMessage = m_hrmMessage
             Return Threading.Tasks.Task.FromResult(Of HttpResponseMessage)(hrmReply)
