@@ -8,6 +8,7 @@
         <div class="form-group">
             <label for="<%= txtEmail.ClientID %>">E-mail</label>
             <asp:TextBox ID="txtEmail" runat="server" CssClass="form-control" TextMode="Email" />
+            <asp:RequiredFieldValidator runat="server" ControlToValidate="txtEmail" Display="Dynamic" CssClass="text-danger" ErrorMessage="Enter your e-mail address." />
         </div>
         <asp:Button ID="butSendResetLink" runat="server" Text="Send Reset Link" CssClass="btn btn-primary" />
     </asp:Panel>

@@ -12,6 +12,7 @@
         <div class="form-group">
             <label for="<%= txtPassword1.ClientID %>">New password</label>
             <asp:TextBox ID="txtPassword1" runat="server" CssClass="form-control" TextMode="Password" />
+            <asp:RequiredFieldValidator runat="server" ControlToValidate="txtPassword1" Display="Dynamic" CssClass="text-danger" ErrorMessage="Enter a new password." />
         </div>
         <div class="form-group">
             <label for="<%= txtPassword2.ClientID %>">Confirm new password</label>
