@@ -7,7 +7,7 @@
     <asp:Panel runat="server" DefaultButton="butSendResetLink" CssClass="col-md-6 px-0">
         <div class="form-group">
             <label for="<%= txtEmail.ClientID %>">E-mail</label>
-            <asp:TextBox ID="txtEmail" runat="server" CssClass="form-control" TextMode="Email" />
+            <asp:TextBox ID="txtEmail" runat="server" CssClass="form-control" />
             <asp:RequiredFieldValidator runat="server" ControlToValidate="txtEmail" Display="Dynamic" CssClass="text-danger" ErrorMessage="Enter your e-mail address." />
         </div>
         <asp:Button ID="butSendResetLink" runat="server" Text="Send Reset Link" CssClass="btn btn-primary" />

@@ -11,7 +11,7 @@
         </div>
         <div class="form-group">
             <label for="<%= txtEmail.ClientID %>">E-mail</label>
-            <asp:TextBox ID="txtEmail" runat="server" CssClass="form-control" TextMode="Email" />
+            <asp:TextBox ID="txtEmail" runat="server" CssClass="form-control" />
         </div>
         <asp:Button ID="butInvite" runat="server" Text="Send Invitation" CssClass="btn btn-primary" />
     </asp:Panel>

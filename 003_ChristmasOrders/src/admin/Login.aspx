@@ -6,7 +6,7 @@
     <asp:Panel runat="server" DefaultButton="butLogIn" CssClass="col-md-6 px-0">
         <div class="form-group">
             <label for="<%= txtUsername.ClientID %>">E-mail</label>
-            <asp:TextBox ID="txtUsername" runat="server" CssClass="form-control" TextMode="Email" />
+            <asp:TextBox ID="txtUsername" runat="server" CssClass="form-control" />
         </div>
         <div class="form-group">
             <label for="<%= txtPassword.ClientID %>">Password</label>

@@ -67,5 +67,11 @@
                 </td>
             </tr>
         </InsertItemTemplate>
+        <%-- Mono's ListView shows only this template for an empty list, without the insert row; any
+             postback brings the insert row back, so the button below is a plain submit. --%>
+        <EmptyDataTemplate>
+            <p class="text-muted mt-3">There are no products yet.</p>
+            <input type="submit" value="Add a product" class="btn btn-primary" />
+        </EmptyDataTemplate>
     </asp:ListView>
 </asp:Content>
