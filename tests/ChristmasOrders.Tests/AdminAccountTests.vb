@@ -115,5 +115,9 @@ Public Class AdminAccountTests
         Assert.Contains("User invitation sent.", s.Alerts())
         Assert.False(String.IsNullOrEmpty(CStr(Site.Scalar("SELECT [PasswordResetKey] FROM [UserAccounts] WHERE [Email] = @p0 AND [DisplayName] = 'Invited Person'", email))))
         Assert.Equal(1, CInt(Site.Scalar("SELECT COUNT(*) FROM [EmailQueue] WHERE [EmailTo] LIKE @p0", "%" & email & "%")))
+
+        s.Click("butInvite")
+        Assert.Contains("E-mail address already exists as a user.", s.Alerts())
+        Assert.Equal(1, CInt(Site.Scalar("SELECT COUNT(*) FROM [UserAccounts] WHERE [Email] = @p0", email)))
     End Sub
 End Class
