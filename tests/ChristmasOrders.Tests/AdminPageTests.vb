@@ -39,6 +39,7 @@ Public Class AdminPageTests
         Assert.Equal(CStr(Site.Scalar("SELECT [Value] FROM [Config] WHERE [Key] = 'CompanyName'")), s.InputValue("txtCompanyName"))
         Dim oldPrefix = s.InputValue("txtRALBETOOrderNoPrefix")
         Dim oldLevel = s.Fields(s.FieldNames("cmbLogLocalLevel")(0))
+        Dim oldKey = CStr(Site.Scalar("SELECT [Value] FROM [Config] WHERE [Key] = 'StripeClientApiKey'"))
         Dim prefix = UniqueName()
         Dim key = "pk_test_" & UniqueName()
 
@@ -58,6 +59,9 @@ Public Class AdminPageTests
 
         Assert.Equal(oldPrefix, CStr(Site.Scalar("SELECT [Value] FROM [Config] WHERE [Key] = 'RALBETOOrderNoPrefix'")))
         Assert.Equal(key, CStr(Site.Scalar("SELECT [Value] FROM [Config] WHERE [Key] = 'StripeClientApiKey'")))
+        s.Get("/admin/Settings.aspx")
+        s.SetField("txtStripeClientApiKey", oldKey)
+        s.Click("butSave")
     End Sub
 
     <Fact>
