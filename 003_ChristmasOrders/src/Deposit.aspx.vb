@@ -85,8 +85,8 @@ Public Class Deposit
             Decimal.TryParse(txtDeposit.Text, decAmount)
 
             ' The minimum is capped at the order total, e.g. a minimum of 50 on a 30 order gives
-            ' 30.
-            Dim decMin As Decimal = Math.Min(Config.DepositMinAmount, ohOrder.TotalIncTax)
+            ' 30; below DepositRequiredMinOrderAmount no deposit is required, as in CheckDepositAmount.
+            Dim decMin As Decimal = If(ohOrder.TotalIncTax >= Config.DepositRequiredMinOrderAmount, Math.Min(Config.DepositMinAmount, ohOrder.TotalIncTax), 0D)
             If decAmount < decMin Or (decAmount > ohOrder.TotalIncTax AndAlso Config.LimitDepositMaxToOrderTotal) Then
                 BannerAlertRenderer.Alerts.Add(New BannerAlertRenderer.Alert(String.Format("Warning! Deposit amount must be between {0} and {1}.", decMin, ohOrder.TotalIncTax), BannerAlertRenderer.AlertSeverityEnum.SeverityWarning))
                 Exit Sub

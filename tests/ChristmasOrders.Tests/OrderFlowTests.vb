@@ -126,6 +126,16 @@ Public Class OrderFlowTests
     End Sub
 
     <Fact>
+    Public Sub Deposit_OrderBelowTheDepositThresholdFinishesWithNoDeposit()
+        Dim s = OrderAtDeposit("0.1", "0")     ' 2.00, below DepositRequiredMinOrderAmount
+        Dim id = OrderID(s)
+        Assert.Equal(0D, Decimal.Parse(s.InputValue("txtDeposit")))
+        s.Click("butNext")
+        Assert.Equal("/Complete.aspx", s.Path)
+        Assert.Equal(2, CInt(OrderValue(id, "PaymentStatus")))
+    End Sub
+
+    <Fact>
     Public Sub W6_Payment_RewardleAndSkipMarkTheOrderPaid()
         ' Payment.aspx takes any complete, unpaid order, so it is opened directly (Stripe stays off).
         Dim s = OrderAtDeposit("1", "0")
