@@ -16,3 +16,17 @@ WHERE NOT EXISTS (SELECT 1 FROM [PaymentType] WHERE [Name] = N'Rewardle Payment'
 INSERT INTO [UserAccounts] ([ID], [DisplayName], [Email], [PasswordSalt], [PasswordHash], [Enabled], [LockedOut], [LoginAttempts], [PasswordResetKey], [IsAdmin])
 SELECT '9C0B5E4A-3A51-4C39-9D55-3F3A1E0C0001', N'Administrator', N'admin@example.com', NULL, NULL, 1, 0, 0, NULL, 1
 WHERE NOT EXISTS (SELECT 1 FROM [UserAccounts] WHERE LOWER([Email]) = N'admin@example.com');
+
+-- Sample products, under codes the RALBETO sample data knows, so an uploaded order resolves
+-- (admins change them on /admin/Products.aspx).
+INSERT INTO [Product] ([Category], [Code], [Name], [WeightBased], [Tax], [Price], [SortOrder])
+SELECT N'Meat', N'HAM1', N'Leg ham', 1, 0, 12.50, 0
+WHERE NOT EXISTS (SELECT 1 FROM [Product] WHERE [Code] = N'HAM1');
+
+INSERT INTO [Product] ([Category], [Code], [Name], [WeightBased], [Tax], [Price], [SortOrder])
+SELECT N'Meat', N'TURKEY1', N'Whole turkey', 1, 0, 25.00, 1
+WHERE NOT EXISTS (SELECT 1 FROM [Product] WHERE [Code] = N'TURKEY1');
+
+INSERT INTO [Product] ([Category], [Code], [Name], [WeightBased], [Tax], [Price], [SortOrder])
+SELECT N'Desserts', N'PUDDING1', N'Christmas pudding', 0, 1, 9.95, 2
+WHERE NOT EXISTS (SELECT 1 FROM [Product] WHERE [Code] = N'PUDDING1');
