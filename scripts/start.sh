@@ -4,7 +4,7 @@
 #     --fresh  wipe the SQL stand-in's data folder (.state/sql) first
 #     --build  run `dotnet build Backend.slnx` first (otherwise the solution must be built)
 # Order: SQL Server stand-in (14330; on a new data folder the RALBETO/IXRORIO schemas and
-# samples are loaded) -> the other stand-ins found under stubs/ (Smtp 2525, WebLog 8095,
+# samples are loaded) -> the other stand-ins under stubs/ (Smtp 2525, WebLog 8095,
 # Receiver 8090) -> the site (nginx 8080 -> fastcgi-mono-server4 9000) -> seed data.
 # Stop with scripts/stop.sh. Running it again while things run is harmless.
 set -e
@@ -46,19 +46,12 @@ sh "$ROOT/stubs/SqlServer/service.sh" start
 
 if [ $NEWDATA = 1 ]; then
   for f in RALBETO IXRORIO RALBETO-sample IXRORIO-sample; do
-    file="$ROOT/001_TorreRen/sql/$f.sql"
-    if [ -f "$file" ]; then
-      run_script "${f%-sample}" "$file"
-    else
-      echo "sql: $file not found, skipped"
-    fi
+    run_script "${f%-sample}" "$ROOT/001_TorreRen/sql/$f.sql"
   done
 fi
 
 for s in Smtp WebLog Receiver; do
-  if [ -f "$ROOT/stubs/$s/service.sh" ]; then
-    sh "$ROOT/stubs/$s/service.sh" start
-  fi
+  sh "$ROOT/stubs/$s/service.sh" start
 done
 
 "$ROOT/scripts/web.sh" start

@@ -4,7 +4,5 @@
 ROOT=$(cd "$(dirname "$0")/.." && pwd)
 "$ROOT/scripts/web.sh" stop
 for s in Receiver WebLog Smtp SqlServer; do
-  if [ -f "$ROOT/stubs/$s/service.sh" ]; then
-    sh "$ROOT/stubs/$s/service.sh" stop || true
-  fi
+  sh "$ROOT/stubs/$s/service.sh" stop || true
 done
