@@ -60,12 +60,6 @@ Public Class Session
 		Id = Threading.Interlocked.Increment(NextSession)
 	End Sub
 
-	Public ReadOnly Property DatabaseName As String Implements ISession.DatabaseName
-		Get
-			Return DbName
-		End Get
-	End Property
-
 	' ---------------------------------------------------------------- connection
 
 	Public Shared Function FileFor(name As String) As String
@@ -108,12 +102,6 @@ Public Class Session
 											  Return Fmt(Values.ToDate(v))
 										  End Function, True)
 		Conn.CreateFunction("__object_id", Function(n As String) ObjectId(n), False)
-		Conn.CreateFunction("__col_length", Function(t As String, c As String) As Object
-												Dim td = GetTable(Translator.NameFromText(t))
-												Dim cd = If(td Is Nothing, Nothing, td.Col(c))
-												If cd Is Nothing Then Return DBNull.Value
-												Return CLng(Values.ByteLength(cd.Type))
-											End Function, False)
 	End Sub
 
 	Public Sub CloseDb()
@@ -585,7 +573,7 @@ Public Class Session
 				End If
 			ElseIf e - s >= 3 AndAlso toks(s + 1).IsOp("(") AndAlso Translator.Match(toks, s + 1) = e - 1 Then
 				Select Case t0.U
-					Case "SCOPE_IDENTITY", "IDENT_CURRENT" : hints(k) = SqlType.Of_("numeric", 0, 38, 0)
+					Case "SCOPE_IDENTITY" : hints(k) = SqlType.Of_("numeric", 0, 38, 0)
 					Case "CAST"
 						Dim j As Integer
 						Dim d = 0
@@ -822,9 +810,8 @@ Public Class Session
 	Private Sub RunCreate(toks As List(Of Tok))
 		Dim i = 1
 		Dim unique = False
-		While toks(i).Is_("UNIQUE", "CLUSTERED", "NONCLUSTERED", "OR")
+		While toks(i).Is_("UNIQUE", "CLUSTERED", "NONCLUSTERED")
 			If toks(i).Is_("UNIQUE") Then unique = True
-			If toks(i).Is_("OR") Then i += 1 ' CREATE OR ALTER
 			i += 1
 		End While
 		Dim what = toks(i).U
@@ -842,11 +829,6 @@ Public Class Session
 				Dim e = Translator.Match(toks, i)
 				Dim cols = Translator.SplitArgs(toks, i + 1, e).Select(Function(r) TableDef.Q(toks(r.Item1).Text) & If(toks(r.Item2 - 1).Is_("DESC"), " DESC", ""))
 				Exec1("CREATE " & If(unique, "UNIQUE ", "") & "INDEX " & TableDef.Q(tbl & "." & ix) & " ON " & TableDef.Q(tbl) & " (" & String.Join(", ", cols) & ")")
-			Case "VIEW"
-				Dim nm = Translator.ReadName(toks, i)
-				While Not toks(i).Is_("AS") : i += 1 : End While
-				Dim tr = NewTr()
-				Exec1("CREATE VIEW " & TableDef.Q(nm) & " AS " & tr.Tr(toks, i + 1, toks.Count))
 			Case "DATABASE", "SCHEMA", "LOGIN", "USER"
 			Case Else
 				Throw New SqlError(40000, "CREATE " & what & " is not supported by the SQL Server stand-in.")
@@ -977,7 +959,7 @@ Public Class Session
 		For Each r In Translator.SplitArgs(toks, i, toks.Count)
 			Dim j = r.Item1
 			Select Case what
-				Case "TABLE", "VIEW"
+				Case "TABLE"
 					Dim nm = Translator.ReadName(toks, j)
 					Dim master = If(nm.StartsWith("#"), "sqlite_temp_master", "sqlite_master")
 					Dim real = Scalar("SELECT name FROM " & master & " WHERE type = " & Translator.Lit(what.ToLowerInvariant()) & " AND name = " & Translator.Lit(nm) & " COLLATE NOCASE")
@@ -1105,32 +1087,19 @@ Public Class Session
 
 	Private Shared ReadOnly ViewDdl As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
 		{"INFORMATION_SCHEMA.TABLES", "TABLE_CATALOG NVARCHAR(128) COLLATE NOCASE, TABLE_SCHEMA NVARCHAR(128) COLLATE NOCASE, TABLE_NAME NVARCHAR(128) COLLATE NOCASE, TABLE_TYPE VARCHAR(10) COLLATE NOCASE"},
-		{"INFORMATION_SCHEMA.VIEWS", "TABLE_CATALOG NVARCHAR(128) COLLATE NOCASE, TABLE_SCHEMA NVARCHAR(128) COLLATE NOCASE, TABLE_NAME NVARCHAR(128) COLLATE NOCASE, VIEW_DEFINITION NVARCHAR(4000)"},
-		{"INFORMATION_SCHEMA.COLUMNS", "TABLE_CATALOG NVARCHAR(128) COLLATE NOCASE, TABLE_SCHEMA NVARCHAR(128) COLLATE NOCASE, TABLE_NAME NVARCHAR(128) COLLATE NOCASE, COLUMN_NAME NVARCHAR(128) COLLATE NOCASE, ORDINAL_POSITION INT, COLUMN_DEFAULT NVARCHAR(4000), IS_NULLABLE VARCHAR(3), DATA_TYPE NVARCHAR(128) COLLATE NOCASE, CHARACTER_MAXIMUM_LENGTH INT, CHARACTER_OCTET_LENGTH INT, NUMERIC_PRECISION TINYINT, NUMERIC_PRECISION_RADIX SMALLINT, NUMERIC_SCALE INT, DATETIME_PRECISION SMALLINT, CHARACTER_SET_NAME NVARCHAR(128), COLLATION_NAME NVARCHAR(128)"},
-		{"INFORMATION_SCHEMA.TABLE_CONSTRAINTS", "CONSTRAINT_CATALOG NVARCHAR(128), CONSTRAINT_SCHEMA NVARCHAR(128), CONSTRAINT_NAME NVARCHAR(128) COLLATE NOCASE, TABLE_CATALOG NVARCHAR(128), TABLE_SCHEMA NVARCHAR(128), TABLE_NAME NVARCHAR(128) COLLATE NOCASE, CONSTRAINT_TYPE VARCHAR(11) COLLATE NOCASE, IS_DEFERRABLE VARCHAR(2), INITIALLY_DEFERRED VARCHAR(2)"},
-		{"INFORMATION_SCHEMA.KEY_COLUMN_USAGE", "CONSTRAINT_CATALOG NVARCHAR(128), CONSTRAINT_SCHEMA NVARCHAR(128), CONSTRAINT_NAME NVARCHAR(128) COLLATE NOCASE, TABLE_CATALOG NVARCHAR(128), TABLE_SCHEMA NVARCHAR(128), TABLE_NAME NVARCHAR(128) COLLATE NOCASE, COLUMN_NAME NVARCHAR(128) COLLATE NOCASE, ORDINAL_POSITION INT"},
-		{"sys.tables", "name NVARCHAR(128) COLLATE NOCASE, object_id INT, schema_id INT, type CHAR(2), type_desc NVARCHAR(60)"},
-		{"sys.objects", "name NVARCHAR(128) COLLATE NOCASE, object_id INT, schema_id INT, type CHAR(2) COLLATE NOCASE, type_desc NVARCHAR(60)"},
-		{"sys.columns", "object_id INT, name NVARCHAR(128) COLLATE NOCASE, column_id INT, max_length SMALLINT, precision TINYINT, scale TINYINT, is_nullable BIT, is_identity BIT"},
-		{"sys.indexes", "object_id INT, name NVARCHAR(128) COLLATE NOCASE, index_id INT, is_unique BIT, is_primary_key BIT"}}
+		{"INFORMATION_SCHEMA.COLUMNS", "TABLE_CATALOG NVARCHAR(128) COLLATE NOCASE, TABLE_SCHEMA NVARCHAR(128) COLLATE NOCASE, TABLE_NAME NVARCHAR(128) COLLATE NOCASE, COLUMN_NAME NVARCHAR(128) COLLATE NOCASE, ORDINAL_POSITION INT, COLUMN_DEFAULT NVARCHAR(4000), IS_NULLABLE VARCHAR(3), DATA_TYPE NVARCHAR(128) COLLATE NOCASE, CHARACTER_MAXIMUM_LENGTH INT, CHARACTER_OCTET_LENGTH INT, NUMERIC_PRECISION TINYINT, NUMERIC_PRECISION_RADIX SMALLINT, NUMERIC_SCALE INT, DATETIME_PRECISION SMALLINT, CHARACTER_SET_NAME NVARCHAR(128), COLLATION_NAME NVARCHAR(128)"}}
 
-	''' <summary>Fills the temp tables that stand in for the INFORMATION_SCHEMA and sys views, from the declared tables.</summary>
+	''' <summary>Fills the temp tables that stand in for the INFORMATION_SCHEMA views, from the declared tables.</summary>
 	Private Sub RefreshCatalog(views As IEnumerable(Of String))
-		Dim tables = Run("SELECT name, type, rowid, sql FROM sqlite_master WHERE type IN ('table', 'view') AND name NOT LIKE 'sqlite\_%' ESCAPE '\' AND name NOT LIKE '\_\_%' ESCAPE '\' ORDER BY name", True).Rows
+		Dim tables = TableNames()
 		For Each v In views
 			Dim q = TableDef.Q(v)
 			Exec1("CREATE TEMP TABLE IF NOT EXISTS " & q & " (" & ViewDdl(v) & ")")
 			Exec1("DELETE FROM " & q)
 			Dim rows As New List(Of Object())
-			For Each t In tables
-				Dim name = CStr(t(0)), isView = CStr(t(1)) = "view", oid = t(2)
-				Dim td = If(isView, Nothing, GetTable(name))
-				Select Case v.ToUpperInvariant()
-					Case "INFORMATION_SCHEMA.TABLES" : rows.Add({DbName, "dbo", name, If(isView, "VIEW", "BASE TABLE")})
-					Case "INFORMATION_SCHEMA.VIEWS" : If isView Then rows.Add({DbName, "dbo", name, CStr(t(3))})
-					Case "SYS.TABLES" : If Not isView Then rows.Add({name, oid, 1L, "U ", "USER_TABLE"})
-					Case "SYS.OBJECTS" : rows.Add({name, oid, 1L, If(isView, "V ", "U "), If(isView, "VIEW", "USER_TABLE")})
-				End Select
+			For Each name In tables
+				Dim td = GetTable(name)
+				If v.ToUpperInvariant() = "INFORMATION_SCHEMA.TABLES" Then rows.Add({DbName, "dbo", name, "BASE TABLE"})
 				If td Is Nothing Then Continue For
 				Dim pos = 0
 				For Each c In td.Columns
@@ -1146,21 +1115,6 @@ Public Class Session
 									  If(prec > 0 AndAlso ty.Name <> "float" AndAlso ty.Name <> "real", CType(CLng(If(ty.Name.Contains("money"), 4, ty.Scale)), Object), Nothing),
 									  If(ty.IsDate, CType(CLng(If(ty.Name = "datetime", 3, If(ty.Name = "date" OrElse ty.Name = "smalldatetime", 0, ty.Scale))), Object), Nothing),
 									  If(ty.IsChar, If(ty.IsUnicode, "UNICODE", "iso_1"), Nothing), If(ty.IsChar, If(c.CaseSensitive, "Latin1_General_CS_AS", "SQL_Latin1_General_CP1_CI_AS"), Nothing)})
-						Case "SYS.COLUMNS"
-							rows.Add({oid, c.Name, CLng(pos), CLng(Values.ByteLength(ty)), CLng(Values.NumPrecision(ty)), CLng(ty.Scale), If(c.Nullable, 1L, 0L), If(ty.Identity, 1L, 0L)})
-					End Select
-				Next
-				Dim n = 0
-				For Each k In td.Constraints
-					n += 1
-					Dim kn = If(k.Name, If(k.Kind = "PRIMARY KEY", "PK_", If(k.Kind = "UNIQUE", "UQ_", If(k.Kind = "CHECK", "CK_", "FK_"))) & name & If(n > 1, "_" & n, ""))
-					Select Case v.ToUpperInvariant()
-						Case "INFORMATION_SCHEMA.TABLE_CONSTRAINTS" : rows.Add({DbName, "dbo", kn, DbName, "dbo", name, k.Kind, "NO", "NO"})
-						Case "INFORMATION_SCHEMA.KEY_COLUMN_USAGE"
-							For p = 0 To k.Columns.Count - 1
-								rows.Add({DbName, "dbo", kn, DbName, "dbo", name, k.Columns(p), CLng(p + 1)})
-							Next
-						Case "SYS.INDEXES" : If k.Kind = "PRIMARY KEY" OrElse k.Kind = "UNIQUE" Then rows.Add({oid, kn, CLng(n), 1L, If(k.Kind = "PRIMARY KEY", 1L, 0L)})
 					End Select
 				Next
 			Next

@@ -479,7 +479,7 @@ Public Class Parser
 					Dim cont As Boolean
 					Select Case u
 						Case "SELECT"
-							cont = prev.Is_("UNION", "ALL", "EXCEPT", "INTERSECT", "AS") OrElse (st.Kind = "INSERT" AndAlso Not sawValues) OrElse st.Kind = "WITH"
+							cont = prev.Is_("UNION", "ALL", "EXCEPT", "INTERSECT") OrElse (st.Kind = "INSERT" AndAlso Not sawValues) OrElse st.Kind = "WITH"
 							If st.Kind = "INSERT" Then sawValues = True
 						Case "INSERT", "UPDATE", "DELETE"
 							cont = prev.Is_("THEN", "ON", "FOR", "INSTEAD", "AFTER") OrElse prev.IsOp(",") OrElse st.Kind = "WITH"
@@ -512,7 +512,7 @@ Public Class Translator
 		Me.Ctx = ctx
 	End Sub
 
-	Public Shared ReadOnly CatalogViews As String() = {"INFORMATION_SCHEMA.TABLES", "INFORMATION_SCHEMA.COLUMNS", "INFORMATION_SCHEMA.TABLE_CONSTRAINTS", "INFORMATION_SCHEMA.KEY_COLUMN_USAGE", "INFORMATION_SCHEMA.VIEWS", "sys.tables", "sys.objects", "sys.columns", "sys.indexes"}
+	Public Shared ReadOnly CatalogViews As String() = {"INFORMATION_SCHEMA.TABLES", "INFORMATION_SCHEMA.COLUMNS"}
 
 	Public Shared Function Q(name As String) As String
 		Return TableDef.Q(name)
@@ -695,8 +695,7 @@ Public Class Translator
 				Else
 					sb.Append("instr(").Append(A(1)).Append(", ").Append(A(0)).Append(")")
 				End If
-			Case "SCOPE_IDENTITY", "IDENT_CURRENT" : sb.Append(Ctx.GlobalVar("IDENTITY"))
-			Case "DB_NAME" : sb.Append(Lit(Ctx.DatabaseName))
+			Case "SCOPE_IDENTITY" : sb.Append(Ctx.GlobalVar("IDENTITY"))
 			Case "NEWID", "GETDATE", "GETUTCDATE", "SYSDATETIME", "SYSUTCDATETIME", "SYSDATETIMEOFFSET" : sb.Append(u.ToLowerInvariant()).Append("()")
 			Case "OBJECT_ID"
 				Dim nameTok = toks(args(0).Item1)
@@ -706,8 +705,6 @@ Public Class Translator
 				Else
 					sb.Append("__object_id(").Append(A(0)).Append(")")
 				End If
-			Case "COL_LENGTH"
-				sb.Append("__col_length(").Append(A(0)).Append(", ").Append(A(1)).Append(")")
 			Case "CAST"
 				' CAST(x AS type)
 				Dim asAt = -1, d = 0
@@ -911,5 +908,4 @@ End Class
 
 Public Interface ISession
 	Function GlobalVar(name As String) As String
-	ReadOnly Property DatabaseName As String
 End Interface

@@ -159,21 +159,6 @@ Public Module Values
 		Return d.Date.AddTicks(CLng(Math.Round(n * TimeSpan.TicksPerSecond / 300.0)))
 	End Function
 
-	Public Function ByteLength(t As SqlType) As Integer
-		Select Case t.Name
-			Case "tinyint", "bit" : Return 1
-			Case "smallint" : Return 2
-			Case "int", "real", "smallmoney", "smalldatetime" : Return 4
-			Case "bigint", "float", "money", "datetime", "datetime2" : Return 8
-			Case "date" : Return 3
-			Case "time" : Return 5
-			Case "datetimeoffset" : Return 10
-			Case "uniqueidentifier" : Return 16
-			Case "decimal", "numeric" : Return DecLen(t.Precision)
-			Case Else : Return If(t.Length = -1, -1, t.Length * If(t.IsUnicode, 2, 1))
-		End Select
-	End Function
-
 	Public Function NumPrecision(t As SqlType) As Integer
 		Select Case t.Name
 			Case "tinyint" : Return 3
