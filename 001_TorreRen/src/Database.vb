@@ -174,13 +174,17 @@ Friend NotInheritable Class Database
 
     ''' <summary>
     ''' Rewrites the unit, quantity, price and note of the order's line for soItem.ProductID.
+    ''' A price within half a cent of zero is unset, as for Import: the stored unit price stays.
     ''' </summary>
     Friend Shared Sub UpdateOrderItem(scConnection As SqlConnection, stTransaction As SqlTransaction, soItem As RALBETOOrderItem, intOrderID As Integer)
-        clsRalbetoDbOrdersDetails.Update(scConnection, stTransaction, intOrderID, soItem.ProductID,
-                                         clsRalbetoDbOrdersDetails.ParamOrderItemType(If(soItem.ItemType, String.Empty)),
-                                         clsRalbetoDbOrdersDetails.ParamItemQuantity(soItem.Qty),
-                                         clsRalbetoDbOrdersDetails.ParamItemUnitPrice(soItem.Price),
-                                         clsRalbetoDbOrdersDetails.ParamOrderItemNote(If(soItem.ItemNotes, String.Empty)))
+        Dim lstParams As New List(Of SqlParameter) From {
+            clsRalbetoDbOrdersDetails.ParamOrderItemType(If(soItem.ItemType, String.Empty)),
+            clsRalbetoDbOrdersDetails.ParamItemQuantity(soItem.Qty),
+            clsRalbetoDbOrdersDetails.ParamOrderItemNote(If(soItem.ItemNotes, String.Empty))}
+        If Convert.ToDouble(Math.Abs(soItem.Price)) >= 0.005 Then
+            lstParams.Add(clsRalbetoDbOrdersDetails.ParamItemUnitPrice(soItem.Price))
+        End If
+        clsRalbetoDbOrdersDetails.Update(scConnection, stTransaction, intOrderID, soItem.ProductID, lstParams.ToArray())
     End Sub
 
     Friend Shared Sub DeleteOrderItem(scConnection As SqlConnection, stTransaction As SqlTransaction, soItem As RALBETOOrderItem, intOrderID As Integer)

@@ -16,11 +16,11 @@
     <div class="form-row">
         <div class="form-group col-md-6">
             <label for="<%= txtEmail.ClientID %>">E-mail</label>
-            <asp:TextBox ID="txtEmail" runat="server" CssClass="form-control" TextMode="Email" />
+            <asp:TextBox ID="txtEmail" runat="server" CssClass="form-control" />
         </div>
         <div class="form-group col-md-6">
             <label for="<%= txtPhone.ClientID %>">Phone</label>
-            <asp:TextBox ID="txtPhone" runat="server" CssClass="form-control" TextMode="Phone" />
+            <asp:TextBox ID="txtPhone" runat="server" CssClass="form-control" />
         </div>
     </div>
     <div class="form-row">

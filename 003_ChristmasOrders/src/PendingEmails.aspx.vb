@@ -23,6 +23,16 @@ Public Class PendingEmails
     End Sub
 
 
+    Private Sub butSendAllNow_Click(sender As Object, e As EventArgs) Handles butSendAllNow.Click
+        Try
+            EmailProcessor.ProcessAllMailAsync().GetAwaiter().GetResult()
+            BannerAlertRenderer.Alerts.Add(New BannerAlertRenderer.Alert("Successfully sent e-mails.", BannerAlertRenderer.AlertSeverityEnum.SeveritySuccess))
+        Catch ex As Exception
+            BannerAlertRenderer.Alerts.Add(New BannerAlertRenderer.Alert("Error sending e-mails: " & ex.Message, BannerAlertRenderer.AlertSeverityEnum.SeverityError))
+        End Try
+        PopulateEmails()
+    End Sub
+
     Private Sub lvEmails_ItemCommand(sender As Object, e As ListViewCommandEventArgs) Handles lvEmails.ItemCommand
         If e.CommandName = "SendNow" Then
             Dim emailId As Guid

@@ -55,6 +55,24 @@ Public Class EmailTests
     End Sub
 
     <Fact>
+    Public Sub PendingEmails_SendAllNow_SendsTheQueue()
+        Dim admin = AdminSupport.LoggedIn()
+        Dim addresses = {EmailShop.NewAddress(), EmailShop.NewAddress()}
+        For Each address In addresses
+            EmailShop.Queue(address)
+        Next
+
+        admin.Get("/admin/PendingEmails.aspx")
+        admin.Click("butSendAllNow")
+
+        Assert.Contains("Successfully sent e-mails.", admin.Alerts())
+        For Each address In addresses
+            SentMail.WaitFor(address)
+            Assert.DoesNotContain(address, admin.Html)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub FailedSend_CountsTry_KeepsError_AndTryLimitStopsRetries()
         Dim limit = CInt(EmailShop.ConfigValue("EmailSendTryLimit"))
         ' The SMTP stand-in refuses recipients in reject.invalid, so this send fails.

@@ -8,7 +8,7 @@ Public Class OrderFlowTests
     <Fact>
     Public Sub W1_StartUp_CreatesSchemaWritesConfigBackAndLogsToFile()
         For Each table In {"Config", "UserSessions", "UserAccounts", "OrderHeader", "OrderLine", "Product", "EmailQueue", "EmailQueueImage", "PaymentsLog", "PaymentType"}
-            Assert.True(CInt(Site.Scalar("SELECT COUNT(*) FROM [" & table & "]")) >= 0)
+            Assert.NotNull(Site.Scalar("SELECT [TABLE_NAME] FROM [INFORMATION_SCHEMA].[TABLES] WHERE [TABLE_NAME] = @p0", table))
         Next
         Assert.False(String.IsNullOrEmpty(ConfigValue("DatabaseVersion")))
         ' Keys in neither the table nor Web.config were written back with their defaults.
@@ -19,7 +19,10 @@ Public Class OrderFlowTests
         While Not File.Exists(Path.Combine(root.FullName, "Backend.slnx"))
             root = root.Parent
         End While
-        Assert.NotEmpty(Directory.GetFiles(Path.Combine(root.FullName, ".state", "logs"), "website-*.log"))
+        ' Start-up logs "Server online" after scripts/web.sh has started the web server and written its pid file.
+        Dim started = File.GetLastWriteTime(Path.Combine(root.FullName, ".state", "web", "fastcgi.pid")).AddSeconds(-1)
+        Assert.Contains(Directory.GetFiles(Path.Combine(root.FullName, ".state", "logs"), "website-*.log").SelectMany(AddressOf File.ReadAllLines),
+                        Function(l) l.EndsWith(" Server online") AndAlso Date.ParseExact(l.Substring(0, 23), "yyyy-MM-dd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) >= started)
     End Sub
 
     <Fact>
@@ -42,6 +45,13 @@ Public Class OrderFlowTests
         Assert.Equal("/EnterOrder.aspx", s.Path)
         Assert.Equal(email, OrderValue(OrderID(s), "Email"))
         Assert.Equal(Date.Today.AddDays(7), CDate(OrderValue(OrderID(s), "DeliveryDate")))
+        ' Back from EnterOrder, and a refused form, show the typed e-mail and phone again.
+        s.Click("butBack")
+        Assert.Equal({email, "0400 000 000"}, {s.InputValue("txtEmail"), s.InputValue("txtPhone")})
+        s.SetField("txtCity", "")
+        s.Click("butNext")
+        Assert.Equal({"City cannot be empty."}, s.Alerts())
+        Assert.Equal({email, "0400 000 000"}, {s.InputValue("txtEmail"), s.InputValue("txtPhone")})
     End Sub
 
     <Fact>

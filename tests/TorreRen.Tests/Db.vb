@@ -16,6 +16,7 @@ Friend Module Db
     Friend Const HamID As Integer = 101
     Friend Const TurkeyID As Integer = 102
     Friend Const PuddingID As Integer = 103
+    Friend Const DepositID As Integer = 104
 
     Friend Function Open(strConnectionString As String) As SqlConnection
         Dim scConnection As New SqlConnection(strConnectionString)

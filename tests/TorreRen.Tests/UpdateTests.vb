@@ -6,10 +6,11 @@ Imports Xunit
 Public Class UpdateTests
 
     ' Stores ham and turkey, then sends the order again with a new ham quantity, price and note,
-    ' the turkey gone and a pudding added.
+    ' the turkey gone, a pudding added and a new delivery city.
     Private Shared Function Changed(intOrderID As Integer, strOrderNumber As String, ParamArray aExtra() As RALBETOOrderItem) As RALBETOOrder
         Dim soChanged As RALBETOOrder = NewOrder(1, Item("HAM1", 3D, 11D), Item("PUDDING1", 1D, 9D))
         soChanged.OrderItems(0).ItemNotes = "Sliced"
+        soChanged.DeliveryDetails.City = "Launceston"
         soChanged.OrderItems.AddRange(aExtra)
         soChanged.OrderID = intOrderID
         soChanged.OrderNumber = strOrderNumber
@@ -17,19 +18,21 @@ Public Class UpdateTests
     End Function
 
     <Fact>
-    Public Sub Update_RewritesChangedLines_DeletesDroppedAndAddsNew()
-        Dim soOrder As RALBETOOrder = NewOrder(1, Item("HAM1", 1D, 12D), Item("TURKEY1", 1D, 25D))
+    Public Sub Update_RewritesChangedLines_KeepsAStoredPriceSentAsUnset_DeletesDroppedAndAddsNew()
+        Dim soOrder As RALBETOOrder = NewOrder(1, Item("HAM1", 1D, 12D), Item("TURKEY1", 1D, 25D), Item("DEPOSIT", 1D, 5D))
 
         Using scR As SqlConnection = Open(RalbetoConnectionString), scX As SqlConnection = Open(IxrorioConnectionString)
             RALBETOImport.Import(scR, scX, soOrder)
-            RALBETOImport.Update(scR, scX, Changed(soOrder.OrderID, soOrder.OrderNumber))
+            RALBETOImport.Update(scR, scX, Changed(soOrder.OrderID, soOrder.OrderNumber, Item("DEPOSIT", 2D, 0.004D)))
         End Using
 
         Dim dicLines As Dictionary(Of Integer, DataRow) = Lines(soOrder.OrderID)
-        Assert.Equal({HamID, PuddingID}, dicLines.Keys.OrderBy(Function(i) i).ToArray())
+        Assert.Equal({HamID, PuddingID, DepositID}, dicLines.Keys.OrderBy(Function(i) i).ToArray())
+        Assert.Equal({2D, 5D}, {CDec(dicLines(DepositID)("ItemQuantity")), CDec(dicLines(DepositID)("ItemUnitPrice"))})
         Assert.Equal(3D, CDec(dicLines(HamID)("ItemQuantity")))
         Assert.Equal(11D, CDec(dicLines(HamID)("ItemUnitPrice")))
         Assert.Equal("Sliced", CStr(dicLines(HamID)("OrderItemNote")))
+        Assert.Equal("Launceston", CStr(Query(RalbetoConnectionString, "SELECT [City] FROM [OrdersDelivery] WHERE [OrderID] = @OrderID", New SqlParameter("@OrderID", soOrder.OrderID)).Rows(0)(0)))
     End Sub
 
     <Fact>
