@@ -4,7 +4,7 @@
 #     --fresh  wipe the SQL stand-in's data folder (.state/sql) first
 #     --build  run `dotnet build Backend.slnx` first (otherwise the solution must be built)
 # Order: SQL Server stand-in (14330; on a new data folder the RALBETO/IXRORIO schemas and
-# samples are loaded) -> the other stand-ins under stubs/ (Smtp 2525, WebLog 8095,
+# samples are loaded) -> the other stand-ins under stubs/ (Smtp 2525,
 # Receiver 8090) -> the site (nginx 8080 -> fastcgi-mono-server4 9000) -> seed data.
 # Stop with scripts/stop.sh. Running it again while things run is harmless.
 set -e
@@ -50,7 +50,7 @@ if [ $NEWDATA = 1 ]; then
   done
 fi
 
-for s in Smtp WebLog Receiver; do
+for s in Smtp Receiver; do
   sh "$ROOT/stubs/$s/service.sh" start
 done
 

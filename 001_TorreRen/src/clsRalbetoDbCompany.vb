@@ -12,13 +12,9 @@ Friend NotInheritable Class clsRalbetoDbCompany
 
     ' Table: Company
     Public Const FieldNameCompanyID As String = "CompanyID"
-    Public Const FieldTypeCompanyID As SqlDbType = SqlDbType.Int
     Public Const FieldNameCompanyPricingLevel As String = "CompanyPricingLevel"
-    Public Const FieldTypeCompanyPricingLevel As SqlDbType = SqlDbType.Int
     Public Const FieldNameCompanyRebate As String = "CompanyRebate"
-    Public Const FieldTypeCompanyRebate As SqlDbType = SqlDbType.Money
     Public Const FieldNameGroupID As String = "GroupID"
-    Public Const FieldTypeGroupID As SqlDbType = SqlDbType.Int
 
     ' Fills a data table with the whole table from the database.
     Friend Shared Function GetDataTable( _

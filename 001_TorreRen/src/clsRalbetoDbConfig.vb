@@ -11,9 +11,7 @@ Friend NotInheritable Class clsRalbetoDbConfig
 
     ' Table: Config
     Public Const FieldNameConfigName As String = "ConfigName"
-    Public Const FieldTypeConfigName As SqlDbType = SqlDbType.VarChar
     Public Const FieldNameConfigValue As String = "ConfigValue"
-    Public Const FieldTypeConfigValue As SqlDbType = SqlDbType.VarChar
 
     ' Returns every config row as a name to value dictionary.
     Friend Shared Function GetConfigDictionary( _

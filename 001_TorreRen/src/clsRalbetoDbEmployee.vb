@@ -11,7 +11,6 @@ Friend NotInheritable Class clsRalbetoDbEmployee
 
     ' Table: Employee
     Public Const FieldNameEmployeeID As String = "EmployeeID"
-    Public Const FieldTypeEmployeeID As SqlDbType = SqlDbType.Int
 
     ' Returns the row with the lowest EmployeeID, or Nothing when the table is empty.
     Friend Shared Function GetDataRow( _

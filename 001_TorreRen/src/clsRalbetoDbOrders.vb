@@ -11,31 +11,18 @@ Friend NotInheritable Class clsRalbetoDbOrders
 
     ' Table: Orders
     Public Const FieldNameOrderID As String = "OrderID"
-    Public Const FieldTypeOrderID As SqlDbType = SqlDbType.Int
     Public Const FieldNameEmployeeID As String = "EmployeeID"
-    Public Const FieldTypeEmployeeID As SqlDbType = SqlDbType.Int
     Public Const FieldNameCompanyID As String = "CompanyID"
-    Public Const FieldTypeCompanyID As SqlDbType = SqlDbType.Int
     Public Const FieldNameSalesRepID As String = "SalesRepID"
-    Public Const FieldTypeSalesRepID As SqlDbType = SqlDbType.Int
     Public Const FieldNameOrderedDate As String = "OrderedDate"
-    Public Const FieldTypeOrderedDate As SqlDbType = SqlDbType.DateTime2
     Public Const FieldNameOrderCheckoutDate As String = "OrderCheckoutDate"
-    Public Const FieldTypeOrderCheckoutDate As SqlDbType = SqlDbType.DateTime2
     Public Const FieldNameOrderNo As String = "OrderNo"
-    Public Const FieldTypeOrderNo As SqlDbType = SqlDbType.VarChar
     Public Const FieldNameOrderNote As String = "OrderNote"
-    Public Const FieldTypeOrderNote As SqlDbType = SqlDbType.VarChar
     Public Const FieldNameOrderInstructions As String = "OrderInstructions"
-    Public Const FieldTypeOrderInstructions As SqlDbType = SqlDbType.VarChar
     Public Const FieldNameOrderSource As String = "OrderSource"
-    Public Const FieldTypeOrderSource As SqlDbType = SqlDbType.VarChar
     Public Const FieldNameOrderCreatedSource As String = "OrderCreatedSource"
-    Public Const FieldTypeOrderCreatedSource As SqlDbType = SqlDbType.VarChar
     Public Const FieldNameOrderInactive As String = "OrderInactive"
-    Public Const FieldTypeOrderInactive As SqlDbType = SqlDbType.Bit
     Public Const FieldNameOrderAccountID As String = "OrderAccountID"
-    Public Const FieldTypeOrderAccountID As SqlDbType = SqlDbType.VarChar
 
     ' Returns the row with the given OrderID within a transaction, or Nothing when there is none.
     Friend Shared Function GetDataRow( _

@@ -13,39 +13,22 @@ Friend NotInheritable Class clsRalbetoDbProduct
 
     ' Table: Product
     Public Const FieldNameProductID As String = "ProductID"
-    Public Const FieldTypeProductID As SqlDbType = SqlDbType.Int
     Public Const FieldNameProductPLUCode As String = "ProductPLUCode"
-    Public Const FieldTypeProductPLUCode As SqlDbType = SqlDbType.VarChar
     Public Const FieldNameProductInactive As String = "ProductInactive"
-    Public Const FieldTypeProductInactive As SqlDbType = SqlDbType.Bit
     Public Const FieldNameProductPrice As String = "ProductPrice"
-    Public Const FieldTypeProductPrice As SqlDbType = SqlDbType.Money
     Public Const FieldNameProductCost As String = "ProductCost"
-    Public Const FieldTypeProductCost As SqlDbType = SqlDbType.Money
     Public Const FieldNameProductWeightBased As String = "ProductWeightBased"
-    Public Const FieldTypeProductWeightBased As SqlDbType = SqlDbType.Bit
     Public Const FieldNameProductCustomText5 As String = "ProductCustomText5"
-    Public Const FieldTypeProductCustomText5 As SqlDbType = SqlDbType.VarChar
     Public Const FieldNamePriceLvl1 As String = "PriceLvl1"
-    Public Const FieldTypePriceLvl1 As SqlDbType = SqlDbType.Money
     Public Const FieldNamePriceLvl2 As String = "PriceLvl2"
-    Public Const FieldTypePriceLvl2 As SqlDbType = SqlDbType.Money
     Public Const FieldNamePriceLvl3 As String = "PriceLvl3"
-    Public Const FieldTypePriceLvl3 As SqlDbType = SqlDbType.Money
     Public Const FieldNamePriceLvl4 As String = "PriceLvl4"
-    Public Const FieldTypePriceLvl4 As SqlDbType = SqlDbType.Money
     Public Const FieldNamePriceLvl5 As String = "PriceLvl5"
-    Public Const FieldTypePriceLvl5 As SqlDbType = SqlDbType.Money
     Public Const FieldNamePriceLvl6 As String = "PriceLvl6"
-    Public Const FieldTypePriceLvl6 As SqlDbType = SqlDbType.Money
     Public Const FieldNamePriceLvl7 As String = "PriceLvl7"
-    Public Const FieldTypePriceLvl7 As SqlDbType = SqlDbType.Money
     Public Const FieldNamePriceLvl8 As String = "PriceLvl8"
-    Public Const FieldTypePriceLvl8 As SqlDbType = SqlDbType.Money
     Public Const FieldNamePriceLvl9 As String = "PriceLvl9"
-    Public Const FieldTypePriceLvl9 As SqlDbType = SqlDbType.Money
     Public Const FieldNamePriceLvl10 As String = "PriceLvl10"
-    Public Const FieldTypePriceLvl10 As SqlDbType = SqlDbType.Money
 
     ' Fills a data table with the whole table from the database.
     Friend Shared Function GetDataTable( _

@@ -12,19 +12,12 @@ Friend NotInheritable Class clsRalbetoDbProductException
 
     ' Table: ProductException
     Public Const FieldNameCompanyID As String = "CompanyID"
-    Public Const FieldTypeCompanyID As SqlDbType = SqlDbType.Int
     Public Const FieldNameProductID As String = "ProductID"
-    Public Const FieldTypeProductID As SqlDbType = SqlDbType.Int
     Public Const FieldNameExceptionActive As String = "ExceptionActive"
-    Public Const FieldTypeExceptionActive As SqlDbType = SqlDbType.Bit
     Public Const FieldNameExceptionDateRequired As String = "ExceptionDateRequired"
-    Public Const FieldTypeExceptionDateRequired As SqlDbType = SqlDbType.Bit
     Public Const FieldNameExceptionStartDate As String = "ExceptionStartDate"
-    Public Const FieldTypeExceptionStartDate As SqlDbType = SqlDbType.DateTime
     Public Const FieldNameExceptionEndDate As String = "ExceptionEndDate"
-    Public Const FieldTypeExceptionEndDate As SqlDbType = SqlDbType.DateTime
     Public Const FieldNameExceptionPrice As String = "ExceptionPrice"
-    Public Const FieldTypeExceptionPrice As SqlDbType = SqlDbType.Money
 
     ' Fills a data table from the database based on field-comparison parameters.
     Friend Shared Function GetDataTable( _

@@ -11,7 +11,6 @@ Friend NotInheritable Class clsRalbetoDbProductLocation
 
     ' Table: ProductLocation
     Public Const FieldNameProductLocationID As String = "ProductLocationID"
-    Public Const FieldTypeProductLocationID As SqlDbType = SqlDbType.Int
 
     ' Returns the row with the lowest ProductLocationID, or Nothing when the table is empty.
     Friend Shared Function GetDataRow( _

@@ -1,6 +1,6 @@
 ' Stand-in for the remote receiving service that TorreRen's RALBETOImport.ImportRemote and
 ' ImportSpotlessRemote post to. It speaks SOAP 1.1 over HTTP on 127.0.0.1 (port from App.config):
-'   POST /General   GetChallenge, Receive, ReceiveIgnoreMissing (contract Receiver_General.ReceiveSoap)
+'   POST /General   GetChallenge, Receive (contract Receiver_General.ReceiveSoap)
 '   POST /Spotless  GetChallenge, Receive (contract Receiver_Spotless.SpotlessReceiveSoap)
 '   GET  /          a line of text, to see that it is up
 ' Requests and answers are read and written with TorreRen's own message contract types, so the
@@ -58,10 +58,7 @@ Module Program
                 oResponse = New Receiver_General.GetChallengeResponse(New Receiver_General.Challenge With {.Nonce = astrChallenge(0), .ChallengeMember = astrChallenge(1)})
             Case "general/receive"
                 Dim rq As Receiver_General.ReceiveRequest = Read(Of Receiver_General.ReceiveRequest)(msgRequest, strAction)
-                oResponse = New Receiver_General.ReceiveResponse(Receiving.ReceiveGeneral(rq.nonce, rq.auth, rq.order, False))
-            Case "general/receiveignoremissing"
-                Dim rq As Receiver_General.ReceiveIgnoreMissingRequest = Read(Of Receiver_General.ReceiveIgnoreMissingRequest)(msgRequest, strAction)
-                oResponse = New Receiver_General.ReceiveIgnoreMissingResponse(Receiving.ReceiveGeneral(rq.nonce, rq.auth, rq.order, True))
+                oResponse = New Receiver_General.ReceiveResponse(Receiving.ReceiveGeneral(rq.nonce, rq.auth, rq.order))
             Case "spotless/getchallenge"
                 Dim astrChallenge As String() = Receiving.NewChallenge()
                 oResponse = New Receiver_Spotless.GetChallengeResponse(New Receiver_Spotless.Challenge With {.Nonce = astrChallenge(0), .ChallengeMember = astrChallenge(1)})

@@ -1,6 +1,6 @@
 ' Stand-in for the remote receiving service (see Program.vb): hands out challenges, checks the
 ' auth a client computed from one, and hands the order to TorreRen's own local import
-' (RALBETOImport.Import / ImportIgnoreMissing / ImportSpotless) on the databases named in
+' (RALBETOImport.Import / ImportSpotless) on the databases named in
 ' App.config, answering with the UploadResult the client maps to its exceptions.
 Option Strict On
 
@@ -50,27 +50,26 @@ Module Receiving
         Return String.Equals(sb.ToString(), strAuth, StringComparison.Ordinal)
     End Function
 
-    Function ReceiveGeneral(strNonce As String, strAuth As String, soRemote As Receiver_General.RALBETOOrder, blnIgnoreMissing As Boolean) As Receiver_General.UploadResult
+    Function ReceiveGeneral(strNonce As String, strAuth As String, soRemote As Receiver_General.RALBETOOrder) As Receiver_General.UploadResult
         Dim soOrder As RALBETOOrder = ToOrder(soRemote, soRemote.DeliveryDetails, soRemote.OrderItems)
         Return Upload(strNonce, strAuth, soOrder,
-            Function(R, X) If(blnIgnoreMissing, RALBETOImport.ImportIgnoreMissing(R, X, soOrder),
-                              New RALBETOImport.ImportResult(RALBETOImport.Import(R, X, soOrder), New List(Of RALBETOOrderItem))))
+            Function(R, X) RALBETOImport.Import(R, X, soOrder))
     End Function
 
     Function ReceiveSpotless(strNonce As String, strAuth As String, soRemote As Receiver_Spotless.RALBETOOrder, strPayloadID As String, strBranchID As String, strMincomAxis As String) As Receiver_Spotless.UploadResult
         Dim soOrder As RALBETOOrder = ToOrder(soRemote, soRemote.DeliveryDetails, soRemote.OrderItems)
         Dim urGeneral As Receiver_General.UploadResult = Upload(strNonce, strAuth, soOrder,
-            Function(R, X) New RALBETOImport.ImportResult(RALBETOImport.ImportSpotless(R, X, soOrder, strPayloadID, strBranchID, strMincomAxis), New List(Of RALBETOOrderItem)))
+            Function(R, X) RALBETOImport.ImportSpotless(R, X, soOrder, strPayloadID, strBranchID, strMincomAxis))
         Return New Receiver_Spotless.UploadResult With {
             .Successful = urGeneral.Successful, .ErrorType = CType(urGeneral.ErrorType, Receiver_Spotless.UploadErrorEnum),
             .ErrorMessage = urGeneral.ErrorMessage, .FailedProducts = urGeneral.FailedProducts, .OrderID = urGeneral.OrderID}
     End Function
 
     ''' <summary>
-    ''' Checks the auth, then runs the import on fresh connections. Skipped or missing products
+    ''' Checks the auth, then runs the import on fresh connections. Missing products
     ''' are listed by code, or as "ID:" plus the ProductID for an item without a code.
     ''' </summary>
-    Private Function Upload(strNonce As String, strAuth As String, soOrder As RALBETOOrder, fnImport As Func(Of SqlConnection, SqlConnection, RALBETOImport.ImportResult)) As Receiver_General.UploadResult
+    Private Function Upload(strNonce As String, strAuth As String, soOrder As RALBETOOrder, fnImport As Func(Of SqlConnection, SqlConnection, Integer)) As Receiver_General.UploadResult
         Dim urResult As New Receiver_General.UploadResult With {.FailedProducts = New List(Of String)}
         Try
             If Not Authenticated(strNonce, strAuth) Then
@@ -80,10 +79,8 @@ Module Receiving
                       scIxrorio As New SqlConnection(ConfigurationManager.ConnectionStrings("IXRORIO").ConnectionString)
                     scRalbeto.Open()
                     scIxrorio.Open()
-                    Dim irResult As RALBETOImport.ImportResult = fnImport(scRalbeto, scIxrorio)
+                    urResult.OrderID = fnImport(scRalbeto, scIxrorio)
                     urResult.Successful = True
-                    urResult.OrderID = irResult.OrderID
-                    urResult.FailedProducts.AddRange(irResult.FailedItems.Select(AddressOf ProductKey))
                 End Using
             End If
         Catch ex As RALBETOImportPayloadAlreadyProcessedException

@@ -1,7 +1,6 @@
 ' Stand-in for Stripe.net (Stripe billing), with only the members StripePayment.ascx.vb uses.
-' Payment intents live in this process's memory, never at Stripe. A new intent has status
-' "requires_payment_method" and no charge, so every payment reads as unpaid; only a test's own call
-' to AddTestCharge adds a charge.
+' Payment intents live in this process's memory, never at Stripe. A new intent has no charge, so
+' every payment reads as unpaid.
 Option Strict On
 
 Public Class PaymentIntentService
@@ -12,8 +11,7 @@ Public Class PaymentIntentService
         Dim strID As String = "pi_" & Guid.NewGuid().ToString("N").Substring(0, 24)
         Dim piIntent As New PaymentIntent With {
             .Id = strID,
-            .ClientSecret = strID & "_secret_" & Guid.NewGuid().ToString("N").Substring(0, 24),
-            .Status = "requires_payment_method"}
+            .ClientSecret = strID & "_secret_" & Guid.NewGuid().ToString("N").Substring(0, 24)}
 
         SyncLock ms_dicIntents
             ms_dicIntents.Add(strID, piIntent)
@@ -28,25 +26,5 @@ Public Class PaymentIntentService
             Return ms_dicIntents(id)
         End SyncLock
     End Function
-
-    ''' <summary>
-    ''' Test-only: adds a charge with the given status ("succeeded", "pending" or "failed") to an
-    ''' intent made by Create, as if the customer's card had been charged.
-    ''' </summary>
-    Public Shared Sub AddTestCharge(id As String, status As String, Optional failureCode As String = Nothing, Optional failureMessage As String = Nothing)
-        SyncLock ms_dicIntents
-            Dim piIntent As PaymentIntent = ms_dicIntents(id)
-
-            piIntent.Charges.Data.Add(New Charge With {.Status = status, .FailureCode = failureCode, .FailureMessage = failureMessage})
-            Select Case status
-                Case "succeeded"
-                    piIntent.Status = "succeeded"
-                Case "pending"
-                    piIntent.Status = "processing"
-                Case Else
-                    piIntent.Status = "requires_payment_method"
-            End Select
-        End SyncLock
-    End Sub
 
 End Class

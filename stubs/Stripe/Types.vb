@@ -24,7 +24,6 @@ End Class
 Public Class PaymentIntent
     Public Property Id As String
     Public Property ClientSecret As String
-    Public Property Status As String
     Public ReadOnly Property Charges As New StripeList(Of Charge)
 End Class
 

@@ -1,9 +1,9 @@
 ' Stand-in for the web-log receiver that Valtatia.Logging.WebListener posts to (Global_asax names
 ' http://weblog.example/Log.ashx). Not the real log service: it takes every HTTP POST on 127.0.0.1
-' (any path, any Host), answers 200 and appends the entry to the log file; a GET answers with the file.
+' (any path, any Host), answers 200 and appends the entry to the log file.
 ' WebListener posts a form with AppID, Level, Timestamp, Machine, Message and Exception.
-'   dotnet stubs/WebLog/bin/WebLog.dll [--port 8095] [--file .state/logs/weblog.txt]
-' With weblog.example mapped to 127.0.0.1 in /etc/hosts, run it with --port 80 to receive the site's log.
+'   dotnet stubs/WebLog/bin/WebLog.dll [--port 80] [--file .state/logs/weblog.txt]
+' With weblog.example mapped to 127.0.0.1 in /etc/hosts it receives the site's log.
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
@@ -16,7 +16,7 @@ Module Program
     Private m_strFile As String
 
     Function Main(args As String()) As Integer
-        Dim intPort = 8095
+        Dim intPort = 80
         m_strFile = Path.Combine(Directory.GetCurrentDirectory(), ".state", "logs", "weblog.txt")
         For i = 0 To args.Length - 2
             If args(i) = "--port" Then intPort = Integer.Parse(args(i + 1))
@@ -37,7 +37,7 @@ Module Program
         Try
             Using tcClient
                 Dim nsStream = tcClient.GetStream()
-                Dim strMethod = "", strPath = "", strType = ""
+                Dim strMethod = "", strPath = ""
                 Dim intLength = 0
                 Dim blnExpect = False
                 Dim strLine = ReadLine(nsStream)
@@ -52,13 +52,12 @@ Module Program
                         Dim strName = strLine.Substring(0, intColon).Trim().ToLowerInvariant()
                         Dim strValue = strLine.Substring(intColon + 1).Trim()
                         If strName = "content-length" Then intLength = Integer.Parse(strValue)
-                        If strName = "content-type" Then strType = strValue
                         If strName = "expect" Then blnExpect = strValue.ToLowerInvariant() = "100-continue"
                     End If
                     strLine = ReadLine(nsStream)
                 Loop
 
-                Dim abytReply As Byte()
+                Dim abytReply = Array.Empty(Of Byte)()
                 If strMethod = "POST" Then
                     If blnExpect Then Send(nsStream, "HTTP/1.1 100 Continue" & vbCrLf & vbCrLf)
                     Dim abytBody(intLength - 1) As Byte
@@ -68,12 +67,8 @@ Module Program
                         If n = 0 Then Exit Do
                         intRead += n
                     Loop
-                    Append(strPath, strType, Encoding.UTF8.GetString(abytBody, 0, intRead))
+                    Append(strPath, Encoding.UTF8.GetString(abytBody, 0, intRead))
                     abytReply = Encoding.UTF8.GetBytes("OK")
-                Else
-                    SyncLock ms_objLock
-                        abytReply = If(File.Exists(m_strFile), File.ReadAllBytes(m_strFile), Array.Empty(Of Byte)())
-                    End SyncLock
                 End If
                 Send(nsStream, "HTTP/1.1 200 OK" & vbCrLf & "Content-Type: text/plain; charset=utf-8" & vbCrLf &
                                "Content-Length: " & abytReply.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
@@ -85,16 +80,11 @@ Module Program
     End Sub
 
     ''' <summary>One line per entry: timestamp [level] machine app=… path: message, then the exception indented.</summary>
-    Private Sub Append(strPath As String, strType As String, strBody As String)
-        Dim strEntry As String
-        If strType.StartsWith("application/x-www-form-urlencoded", StringComparison.OrdinalIgnoreCase) Then
-            Dim nvcForm = HttpUtility.ParseQueryString(strBody)
-            strEntry = String.Format("{0} [{1}] {2} app={3} {4}: {5}", nvcForm("Timestamp"), nvcForm("Level"), nvcForm("Machine"), nvcForm("AppID"), strPath, nvcForm("Message"))
-            If Not String.IsNullOrEmpty(nvcForm("Exception")) Then
-                strEntry &= vbLf & "    " & nvcForm("Exception").Replace(vbCr, "").Replace(vbLf, vbLf & "    ")
-            End If
-        Else
-            strEntry = String.Format("{0:o} {1}: {2}", Date.Now, strPath, strBody)
+    Private Sub Append(strPath As String, strBody As String)
+        Dim nvcForm = HttpUtility.ParseQueryString(strBody)
+        Dim strEntry = String.Format("{0} [{1}] {2} app={3} {4}: {5}", nvcForm("Timestamp"), nvcForm("Level"), nvcForm("Machine"), nvcForm("AppID"), strPath, nvcForm("Message"))
+        If Not String.IsNullOrEmpty(nvcForm("Exception")) Then
+            strEntry &= vbLf & "    " & nvcForm("Exception").Replace(vbCr, "").Replace(vbLf, vbLf & "    ")
         End If
         SyncLock ms_objLock
             File.AppendAllText(m_strFile, strEntry.TrimEnd(ChrW(13), ChrW(10)) & vbLf)

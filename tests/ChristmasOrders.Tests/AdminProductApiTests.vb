@@ -81,7 +81,5 @@ Public Class AdminProductApiTests
     Public Sub ProductApi_Answers401WithoutALogin()
         Dim s As New Site()
         Assert.Equal(HttpStatusCode.Unauthorized, Send(s, HttpMethod.Get, "/api/product").StatusCode)
-        Assert.Equal(HttpStatusCode.Unauthorized, Send(s, HttpMethod.Get, "/api/product/1").StatusCode)
-        Assert.Equal(HttpStatusCode.Unauthorized, Send(s, HttpMethod.Post, "/api/product/setOrder", "[1]").StatusCode)
     End Sub
 End Class

@@ -4,7 +4,7 @@ Imports Xunit
 
 ''' <summary>
 ''' W16: paid orders go into RALBETO (the SQL stand-in's RALBETO database, with its sample data) through
-''' TorreRen.RALBETOImport, started by /Sync.ashx, api/sync/uploadOrders and PendingOrders "Upload now".
+''' TorreRen.RALBETOImport, started by /Sync.ashx, api/sync/uploadOrders and PendingOrders "Upload now" (tested with the admin pages).
 ''' Each test makes its own orders (rows in the shop's tables, under a unique first name) and looks only
 ''' at those, since every batch uploads every paid order in the database.
 ''' </summary>
@@ -34,21 +34,6 @@ Public Class UploadTests
         Assert.Equal(200, s.Status)
         Assert.Equal("{""Status"":""Success""}", s.Html)
         Assert.Equal(1, RalbetoCount("SELECT COUNT(*) FROM [Orders] WHERE [OrderID] = @p0", UploadedID(id)))
-    End Sub
-
-    <Fact>
-    Public Sub PendingOrders_UploadNow_MovesAPaidOrderToUploadedOrders()
-        Dim name = UniqueName().ToUpperInvariant()
-        Dim id = NewPaidOrder(name, 20D, Line(Ham, 2D, "KILO"))
-        Dim s = LoggedIn()
-
-        s.Get("/admin/PendingOrders.aspx")
-        s.Click("butUploadNow")
-
-        Assert.DoesNotContain(name, s.Html)
-        Assert.Equal(1, RalbetoCount("SELECT COUNT(*) FROM [Orders] WHERE [OrderID] = @p0", UploadedID(id)))
-        s.Get("/admin/UploadedOrders.aspx")
-        Assert.Contains(name, s.Html)
     End Sub
 
     <Fact>

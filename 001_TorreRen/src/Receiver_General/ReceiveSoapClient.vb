@@ -44,11 +44,6 @@ Namespace Receiver_General
             Return MyBase.Channel.ReceiveIgnoreMissing(request)
         End Function
 
-        Public Function ReceiveIgnoreMissing(ByVal nonce As String, ByVal auth As String, ByVal order As RALBETOOrder) As UploadResult
-            Dim retVal As ReceiveIgnoreMissingResponse = CType(Me, ReceiveSoap).ReceiveIgnoreMissing(New ReceiveIgnoreMissingRequest(nonce, auth, order))
-            Return retVal.ReceiveIgnoreMissingResult
-        End Function
-
     End Class
 
 End Namespace
