@@ -272,12 +272,11 @@ Public Class Session
 		Dim ext = raw.sqlite3_extended_errcode(Db)
 		Log("  sqlite error " & ext & ": " & msg & " in: " & sql)
 		Dim after = Function(p As String) If(msg.Contains(p), msg.Substring(msg.IndexOf(p) + p.Length).Trim(), "")
-		Dim tbl = after("failed:").Split("."c)(0).Trim()
+		Dim parts = after("failed:").Split("."c)
 		Select Case ext
 			Case 1555, 2067
-				Return New SqlError(2627, "Violation of " & If(ext = 1555, "PRIMARY KEY", "UNIQUE KEY") & " constraint. Cannot insert duplicate key in object 'dbo." & tbl & "'. (" & msg & ")")
+				Return New SqlError(2627, "Violation of " & If(ext = 1555, "PRIMARY KEY", "UNIQUE KEY") & " constraint. Cannot insert duplicate key in object 'dbo." & parts(0).Trim() & "'. (" & msg & ")")
 			Case 1299
-				Dim parts = after("failed:").Split("."c)
 				Return New SqlError(515, "Cannot insert the value NULL into column '" & parts(parts.Length - 1) & "', table '" & DbName & ".dbo." & parts(0) & "'; column does not allow nulls. INSERT fails.")
 			Case 275
 				If msg.Contains("__len_") Then Return New SqlError(8152, "String or binary data would be truncated. (column " & after("__len_") & ")")
@@ -316,7 +315,6 @@ Public Class Session
 		Dim i = 0
 		While Not toks(i).Is_("TABLE") : i += 1 : End While
 		Dim def = New Translator(Me).ParseCreateTable(toks, i + 1)
-		def.Temp = name.StartsWith("#")
 		If Not fresh Then
 			SyncLock DefCache
 				DefCache(sql) = def
@@ -332,8 +330,7 @@ Public Class Session
 
 	Private Function ObjectId(n As String) As Object
 		If n Is Nothing Then Return DBNull.Value
-		Dim nm = Translator.NameFromText(n)
-		Dim v = Scalar("SELECT rowid" & If(nm.StartsWith("#"), " + 1000000000 FROM sqlite_temp_master", " FROM sqlite_master") & " WHERE type IN ('table', 'view') AND name = " & Translator.Lit(nm) & " COLLATE NOCASE")
+		Dim v = Scalar(Translator.ObjectIdQuery(Translator.NameFromText(n)))
 		Return If(v, DBNull.Value)
 	End Function
 
@@ -479,9 +476,7 @@ Public Class Session
 		Dim old = DbName
 		If TranCount > 0 Then Throw New SqlError(226, "USE statement not allowed within a transaction by the SQL Server stand-in.")
 		Open(nm)
-		Dim w As New TdsWriter
-		w.B(1) : w.BVarChar(nm) : w.BVarChar(old)
-		Return w.ToArray()
+		Return Tds.Env(1, nm, old)
 	End Function
 
 	Private Function NewTr() As Translator
@@ -505,10 +500,11 @@ Public Class Session
 	Private Sub RunSelect(toks As List(Of Tok))
 		' SELECT @v = expr assigns variables
 		If toks.Count > 2 AndAlso toks(1).Kind = TK.Var AndAlso toks(2).IsOp("=") AndAlso Not toks(1).Text.StartsWith("@@") Then
-			Dim items = Translator.SplitArgs(toks, 1, FindFrom(toks))
+			Dim f = FindFrom(toks)
+			Dim items = Translator.SplitArgs(toks, 1, f)
 			Dim tr0 = NewTr()
 			Dim sel = String.Join(", ", items.Select(Function(x) tr0.Tr(toks, x.Item1 + 2, x.Item2)))
-			Dim r0 = RunTr(tr0, "SELECT " & sel & " " & tr0.Tr(toks, FindFrom(toks), toks.Count), True)
+			Dim r0 = RunTr(tr0, "SELECT " & sel & " " & tr0.Tr(toks, f, toks.Count), True)
 			If r0.Rows.Count > 0 Then
 				Dim last = r0.Rows(r0.Rows.Count - 1)
 				For k = 0 To items.Count - 1
@@ -527,13 +523,7 @@ Public Class Session
 	End Sub
 
 	Private Shared Function FindFrom(toks As List(Of Tok)) As Integer
-		Dim d = 0
-		For j = 1 To toks.Count - 1
-			If toks(j).IsOp("(") Then d += 1
-			If toks(j).IsOp(")") Then d -= 1
-			If d = 0 AndAlso toks(j).Is_("FROM", "WHERE", "GROUP", "ORDER", "UNION", "HAVING", "INTO", "EXCEPT", "INTERSECT", "OPTION") Then Return j
-		Next
-		Return toks.Count
+		Return Translator.FindTop(toks, 1, toks.Count, "FROM", "WHERE", "GROUP", "ORDER", "UNION", "HAVING", "INTO", "EXCEPT", "INTERSECT", "OPTION")
 	End Function
 
 	''' <summary>Types SQLite cannot tell (SCOPE_IDENTITY, CAST, aggregates of a column) and the empty names SQL Server gives unnamed expressions.</summary>
@@ -575,14 +565,7 @@ Public Class Session
 				Select Case t0.U
 					Case "SCOPE_IDENTITY" : hints(k) = SqlType.Of_("numeric", 0, 38, 0)
 					Case "CAST"
-						Dim j As Integer
-						Dim d = 0
-						For j = s + 2 To e - 1
-							If toks(j).IsOp("(") Then d += 1
-							If toks(j).IsOp(")") Then d -= 1
-							If d = 0 AndAlso toks(j).Is_("AS") Then Exit For
-						Next
-						j += 1
+						Dim j = Translator.FindTop(toks, s + 2, e, "AS") + 1
 						hints(k) = SqlType.ParseToks(toks, j)
 					Case "CONVERT"
 						Dim j = s + 2
@@ -643,13 +626,8 @@ Public Class Session
 		' OUTPUT INSERTED.x, … → RETURNING x, …
 		Dim ret As New List(Of String), hints As New List(Of SqlType), names As New List(Of String)
 		If i < toks.Count AndAlso toks(i).Is_("OUTPUT") Then
-			i += 1
-			Dim st = i, d = 0
-			While i < toks.Count AndAlso Not (d = 0 AndAlso toks(i).Is_("VALUES", "SELECT", "DEFAULT"))
-				If toks(i).IsOp("(") Then d += 1
-				If toks(i).IsOp(")") Then d -= 1
-				i += 1
-			End While
+			Dim st = i + 1
+			i = Translator.FindTop(toks, st, toks.Count, "VALUES", "SELECT", "DEFAULT")
 			For Each r In Translator.SplitArgs(toks, st, i)
 				Dim e = r.Item2
 				Dim alias_ As String = Nothing
@@ -667,15 +645,10 @@ Public Class Session
 		End If
 		Dim tr = NewTr()
 		Dim sql = "INSERT INTO " & TableDef.Q(td.Name) & If(cols.Count > 0, " (" & String.Join(", ", cols.Select(AddressOf TableDef.Q)) & ") ", " ") & tr.Tr(toks, i, toks.Count)
-		If ret.Count > 0 Then
-			Dim r = RunTr(tr, sql & " RETURNING " & String.Join(", ", ret), True, hints.ToArray(), names.ToArray())
-			r.CurCmd = &HC3
-			Add(r)
-		Else
-			Dim r = RunTr(tr, sql, False)
-			r.CurCmd = &HC3
-			Add(r)
-		End If
+		If ret.Count > 0 Then sql &= " RETURNING " & String.Join(", ", ret)
+		Dim res = RunTr(tr, sql, ret.Count > 0, hints.ToArray(), names.ToArray())
+		res.CurCmd = &HC3
+		Add(res)
 	End Sub
 
 	Private Shared Function NoIdent(t As SqlType) As SqlType
@@ -886,7 +859,7 @@ Public Class Session
 				c.Nullable = True
 				While i < toks.Count
 					If toks(i).Is_("NOT") Then c.Nullable = False
-					If toks(i).Is_("COLLATE") Then c.CaseSensitive = toks(i + 1).Text.IndexOf("_CS_", StringComparison.OrdinalIgnoreCase) >= 0
+					If toks(i).Is_("COLLATE") Then c.CaseSensitive = Translator.CaseSensitive(toks(i + 1).Text)
 					i += 1
 				End While
 			Case "DROP"
@@ -962,12 +935,12 @@ Public Class Session
 				Case "TABLE"
 					Dim nm = Translator.ReadName(toks, j)
 					Dim master = If(nm.StartsWith("#"), "sqlite_temp_master", "sqlite_master")
-					Dim real = Scalar("SELECT name FROM " & master & " WHERE type = " & Translator.Lit(what.ToLowerInvariant()) & " AND name = " & Translator.Lit(nm) & " COLLATE NOCASE")
+					Dim real = Scalar("SELECT name FROM " & master & " WHERE type = 'table' AND name = " & Translator.Lit(nm) & " COLLATE NOCASE")
 					If real Is Nothing Then
 						If ifExists Then Continue For
-						Throw New SqlError(3701, "Cannot drop the " & what.ToLowerInvariant() & " '" & nm & "', because it does not exist or you do not have permission.")
+						Throw New SqlError(3701, "Cannot drop the table '" & nm & "', because it does not exist or you do not have permission.")
 					End If
-					Exec1("DROP " & what & " " & TableDef.Q(CStr(real)))
+					Exec1("DROP TABLE " & TableDef.Q(CStr(real)))
 					ForgetIdentity(nm)
 				Case "INDEX"
 					Dim ix = Translator.ReadName(toks, j)
@@ -1098,24 +1071,21 @@ Public Class Session
 			Exec1("DELETE FROM " & q)
 			Dim rows As New List(Of Object())
 			For Each name In tables
+				If v.ToUpperInvariant() = "INFORMATION_SCHEMA.TABLES" Then rows.Add({DbName, "dbo", name, "BASE TABLE"}) : Continue For
 				Dim td = GetTable(name)
-				If v.ToUpperInvariant() = "INFORMATION_SCHEMA.TABLES" Then rows.Add({DbName, "dbo", name, "BASE TABLE"})
 				If td Is Nothing Then Continue For
 				Dim pos = 0
 				For Each c In td.Columns
 					pos += 1
 					Dim ty = c.Type
-					Select Case v.ToUpperInvariant()
-						Case "INFORMATION_SCHEMA.COLUMNS"
-							Dim prec = Values.NumPrecision(ty)
-							rows.Add({DbName, "dbo", name, c.Name, CLng(pos), If(c.DefaultSql Is Nothing, Nothing, "(" & If(IsNumeric(c.DefaultSql), "(" & c.DefaultSql & ")", c.DefaultSql) & ")"),
-									  If(c.Nullable, "YES", "NO"), ty.Name, If(ty.IsChar OrElse ty.IsBinary, CType(CLng(ty.Length), Object), Nothing),
-									  If(ty.IsChar OrElse ty.IsBinary, CType(If(ty.Length = -1, -1L, CLng(ty.Length) * If(ty.IsUnicode, 2, 1)), Object), Nothing),
-									  If(prec > 0, CType(CLng(prec), Object), Nothing), If(prec > 0, CType(If(ty.Name = "float" OrElse ty.Name = "real", 2L, 10L), Object), Nothing),
-									  If(prec > 0 AndAlso ty.Name <> "float" AndAlso ty.Name <> "real", CType(CLng(If(ty.Name.Contains("money"), 4, ty.Scale)), Object), Nothing),
-									  If(ty.IsDate, CType(CLng(If(ty.Name = "datetime", 3, If(ty.Name = "date" OrElse ty.Name = "smalldatetime", 0, ty.Scale))), Object), Nothing),
-									  If(ty.IsChar, If(ty.IsUnicode, "UNICODE", "iso_1"), Nothing), If(ty.IsChar, If(c.CaseSensitive, "Latin1_General_CS_AS", "SQL_Latin1_General_CP1_CI_AS"), Nothing)})
-					End Select
+					Dim prec = Values.NumPrecision(ty)
+					rows.Add({DbName, "dbo", name, c.Name, CLng(pos), If(c.DefaultSql Is Nothing, Nothing, "(" & If(IsNumeric(c.DefaultSql), "(" & c.DefaultSql & ")", c.DefaultSql) & ")"),
+							  If(c.Nullable, "YES", "NO"), ty.Name, If(ty.IsChar OrElse ty.IsBinary, CType(CLng(ty.Length), Object), Nothing),
+							  If(ty.IsChar OrElse ty.IsBinary, CType(If(ty.Length = -1, -1L, CLng(ty.Length) * If(ty.IsUnicode, 2, 1)), Object), Nothing),
+							  If(prec > 0, CType(CLng(prec), Object), Nothing), If(prec > 0, CType(If(ty.Name = "float" OrElse ty.Name = "real", 2L, 10L), Object), Nothing),
+							  If(prec > 0 AndAlso ty.Name <> "float" AndAlso ty.Name <> "real", CType(CLng(If(ty.Name.Contains("money"), 4, ty.Scale)), Object), Nothing),
+							  If(ty.IsDate, CType(CLng(If(ty.Name = "datetime", 3, If(ty.Name = "date" OrElse ty.Name = "smalldatetime", 0, ty.Scale))), Object), Nothing),
+							  If(ty.IsChar, If(ty.IsUnicode, "UNICODE", "iso_1"), Nothing), If(ty.IsChar, If(c.CaseSensitive, "Latin1_General_CS_AS", "SQL_Latin1_General_CP1_CI_AS"), Nothing)})
 				Next
 			Next
 			If rows.Count > 0 Then

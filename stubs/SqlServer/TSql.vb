@@ -19,19 +19,15 @@ End Enum
 Public Class Tok
 	Public Kind As TK
 	Public Text As String
+	Public ReadOnly U As String      ' a word in upper case, "" for other tokens
 	Public Sub New(k As TK, t As String)
 		Kind = k : Text = t
+		U = If(k = TK.Word, t.ToUpperInvariant(), "")
 	End Sub
-	Public ReadOnly Property U As String
-		Get
-			Return If(Kind = TK.Word, Text.ToUpperInvariant(), "")
-		End Get
-	End Property
 	Public Function Is_(ParamArray words() As String) As Boolean
 		If Kind <> TK.Word Then Return False
-		Dim u0 = U
 		For Each w In words
-			If u0 = w Then Return True
+			If U = w Then Return True
 		Next
 		Return False
 	End Function
@@ -106,25 +102,28 @@ Public Class SqlType
 					t.Length = first : hasLen = True
 			End Select
 		End If
-		If i < toks.Count AndAlso toks(i).Is_("IDENTITY") Then
-			t.Identity = True
-			i += 1
-			If i < toks.Count AndAlso toks(i).IsOp("(") Then
-				Dim j = i + 1
-				Dim sgn = 1L
-				If toks(j).IsOp("-") Then sgn = -1 : j += 1
-				t.Seed = sgn * CLng(toks(j).Text) : j += 1
-				If toks(j).IsOp(",") Then
-					j += 1 : sgn = 1
-					If toks(j).IsOp("-") Then sgn = -1 : j += 1
-					t.Incr = sgn * CLng(toks(j).Text) : j += 1
-				End If
-				i = j + 1
-			End If
-		End If
+		If i < toks.Count AndAlso toks(i).Is_("IDENTITY") Then t.ParseIdentity(toks, i)
 		t.Normalize(hasLen, hasPrec)
 		Return t
 	End Function
+
+	''' <summary>Reads IDENTITY [(seed [, increment])], index i at the word IDENTITY.</summary>
+	Public Sub ParseIdentity(toks As List(Of Tok), ByRef i As Integer)
+		Identity = True
+		i += 1
+		If i < toks.Count AndAlso toks(i).IsOp("(") Then
+			Dim j = i + 1
+			Dim sgn = 1L
+			If toks(j).IsOp("-") Then sgn = -1 : j += 1
+			Seed = sgn * CLng(toks(j).Text) : j += 1
+			If toks(j).IsOp(",") Then
+				j += 1 : sgn = 1
+				If toks(j).IsOp("-") Then sgn = -1 : j += 1
+				Incr = sgn * CLng(toks(j).Text) : j += 1
+			End If
+			i = j + 1
+		End If
+	End Sub
 
 	Private Sub Normalize(hasLen As Boolean, hasPrec As Boolean)
 		Select Case Name
@@ -320,38 +319,15 @@ Public Module Lexer
 			ElseIf c = "'"c OrElse ((c = "N"c OrElse c = "n"c) AndAlso i + 1 < n AndAlso s(i + 1) = "'"c) Then
 				Dim kind = If(c = "'"c, TK.Str, TK.NStr)
 				i += If(c = "'"c, 1, 2)
-				Dim sb As New StringBuilder
-				While i < n
-					If s(i) = "'"c Then
-						If i + 1 < n AndAlso s(i + 1) = "'"c Then
-							sb.Append("'"c) : i += 2
-						Else
-							Exit While
-						End If
-					Else
-						sb.Append(s(i)) : i += 1
-					End If
-				End While
-				If i >= n Then Throw New SqlError(105, "Unclosed quotation mark after the character string '" & sb.ToString() & "'.")
+				Dim text = Delimited(s, i, "'"c)
+				If i >= n Then Throw New SqlError(105, "Unclosed quotation mark after the character string '" & text & "'.")
 				i += 1
-				r.Add(New Tok(kind, sb.ToString()))
+				r.Add(New Tok(kind, text))
 			ElseIf c = "["c OrElse c = """"c Then
-				Dim close = If(c = "["c, "]"c, """"c)
-				Dim sb As New StringBuilder
 				i += 1
-				While i < n
-					If s(i) = close Then
-						If i + 1 < n AndAlso s(i + 1) = close Then
-							sb.Append(close) : i += 2
-						Else
-							Exit While
-						End If
-					Else
-						sb.Append(s(i)) : i += 1
-					End If
-				End While
+				Dim text = Delimited(s, i, If(c = "["c, "]"c, """"c))
 				i += 1
-				r.Add(New Tok(TK.Quoted, sb.ToString()))
+				r.Add(New Tok(TK.Quoted, text))
 			ElseIf c = "0"c AndAlso i + 1 < n AndAlso (s(i + 1) = "x"c OrElse s(i + 1) = "X"c) Then
 				Dim j = i + 2
 				While j < n AndAlso Uri.IsHexDigit(s(j)) : j += 1 : End While
@@ -382,6 +358,23 @@ Public Module Lexer
 			End If
 		End While
 		Return r
+	End Function
+
+	''' <summary>Text from i up to the closing character, a doubled one standing for itself; i ends at the closing character (or at the end).</summary>
+	Private Function Delimited(s As String, ByRef i As Integer, close As Char) As String
+		Dim sb As New StringBuilder
+		While i < s.Length
+			If s(i) = close Then
+				If i + 1 < s.Length AndAlso s(i + 1) = close Then
+					sb.Append(close) : i += 2
+				Else
+					Exit While
+				End If
+			Else
+				sb.Append(s(i)) : i += 1
+			End If
+		End While
+		Return sb.ToString()
 	End Function
 
 	''' <summary>Splits a script on lines that hold only GO.</summary>
@@ -522,6 +515,16 @@ Public Class Translator
 		Return "'" & s.Replace("'", "''") & "'"
 	End Function
 
+	''' <summary>True for a case-sensitive collation: …_CS_…, …BIN, …BIN2, or BINARY in this stand-in's SQLite DDL.</summary>
+	Public Shared Function CaseSensitive(collation As String) As Boolean
+		Return collation.IndexOf("_CS_", StringComparison.OrdinalIgnoreCase) >= 0 OrElse collation.EndsWith("BIN", StringComparison.OrdinalIgnoreCase) OrElse collation.EndsWith("BIN2", StringComparison.OrdinalIgnoreCase) OrElse collation.Equals("BINARY", StringComparison.OrdinalIgnoreCase)
+	End Function
+
+	''' <summary>What OBJECT_ID(name) stands for: the table's rowid in SQLite's catalog (temp tables from 1000000000 on).</summary>
+	Public Shared Function ObjectIdQuery(nm As String) As String
+		Return "SELECT rowid" & If(nm.StartsWith("#"), " + 1000000000 FROM sqlite_temp_master", " FROM sqlite_master") & " WHERE type IN ('table', 'view') AND name = " & Lit(nm) & " COLLATE NOCASE"
+	End Function
+
 	''' <summary>Index past the matching close bracket of the open bracket at i.</summary>
 	Public Shared Function Match(toks As List(Of Tok), i As Integer) As Integer
 		Dim d = 0
@@ -640,13 +643,12 @@ Public Class Translator
 								End If
 								sb.Append("WITH")
 							Case "COLLATE"
-								Dim cn = If(nxt IsNot Nothing, nxt.Text, "")
-								sb.Append(If(cn.IndexOf("_CS_", StringComparison.OrdinalIgnoreCase) >= 0 OrElse cn.EndsWith("BIN", StringComparison.OrdinalIgnoreCase) OrElse cn.EndsWith("BIN2", StringComparison.OrdinalIgnoreCase), "COLLATE BINARY", "COLLATE NOCASE"))
+								sb.Append(If(CaseSensitive(If(nxt IsNot Nothing, nxt.Text, "")), "COLLATE BINARY", "COLLATE NOCASE"))
 								i += 2 : Continue While
 							Case "CURRENT_TIMESTAMP"
 								sb.Append("getdate()")
 							Case Else
-								sb.Append(If(t.Text.StartsWith("#"), Q(t.Text), t.Text))
+								sb.Append(NameOut(t))
 						End Select
 					End If
 				Case TK.Op
@@ -700,19 +702,13 @@ Public Class Translator
 			Case "OBJECT_ID"
 				Dim nameTok = toks(args(0).Item1)
 				If args(0).Item2 - args(0).Item1 = 1 AndAlso (nameTok.Kind = TK.Str OrElse nameTok.Kind = TK.NStr) Then
-					Dim nm = NameFromText(nameTok.Text)
-					sb.Append("(SELECT rowid").Append(If(nm.StartsWith("#"), " + 1000000000 FROM sqlite_temp_master", " FROM sqlite_master")).Append(" WHERE type IN ('table', 'view') AND name = ").Append(Lit(nm)).Append(" COLLATE NOCASE)")
+					sb.Append("(").Append(ObjectIdQuery(NameFromText(nameTok.Text))).Append(")")
 				Else
 					sb.Append("__object_id(").Append(A(0)).Append(")")
 				End If
 			Case "CAST"
 				' CAST(x AS type)
-				Dim asAt = -1, d = 0
-				For j = i + 2 To e - 1
-					If toks(j).IsOp("(") Then d += 1
-					If toks(j).IsOp(")") Then d -= 1
-					If d = 0 AndAlso toks(j).Is_("AS") Then asAt = j
-				Next
+				Dim asAt = FindTop(toks, i + 2, e, "AS")
 				Dim k = asAt + 1
 				Dim ty = SqlType.ParseToks(toks, k)
 				sb.Append(CastTo(Tr(toks, i + 2, asAt), ty))
@@ -739,6 +735,17 @@ Public Class Translator
 				If ty.IsChar AndAlso ty.Length > 0 Then Return "substr(CAST(" & expr & " AS TEXT), 1, " & ty.Length & ")"
 				Return "CAST(" & expr & " AS " & ty.Affinity() & ")"
 		End Select
+	End Function
+
+	''' <summary>Index of the first of the words between a and b outside brackets; b when there is none.</summary>
+	Public Shared Function FindTop(toks As List(Of Tok), a As Integer, b As Integer, ParamArray words() As String) As Integer
+		Dim d = 0
+		For j = a To b - 1
+			If toks(j).IsOp("(") Then d += 1
+			If toks(j).IsOp(")") Then d -= 1
+			If d = 0 AndAlso toks(j).Is_(words) Then Return j
+		Next
+		Return b
 	End Function
 
 	''' <summary>Top-level comma-separated ranges between a and b.</summary>
@@ -782,15 +789,7 @@ Public Class Translator
 				ElseIf t.Is_("NULL") Then
 					c.Nullable = True : j += 1
 				ElseIf t.Is_("IDENTITY") Then
-					c.Type.Identity = True
-					j += 1
-					If j < z AndAlso toks(j).IsOp("(") Then
-						Dim e3 = Match(toks, j)
-						Dim nums = Tr(toks, j + 1, e3).Replace(" ", "").Split(","c)
-						c.Type.Seed = CLng(nums(0))
-						If nums.Length > 1 Then c.Type.Incr = CLng(nums(1))
-						j = e3 + 1
-					End If
+					c.Type.ParseIdentity(toks, j)
 				ElseIf t.Is_("CONSTRAINT") Then
 					cname = toks(j + 1).Text : j += 2
 				ElseIf t.Is_("DEFAULT") Then
@@ -812,8 +811,7 @@ Public Class Translator
 					cname = Nothing
 					j = k
 				ElseIf t.Is_("COLLATE") Then
-					Dim cn = toks(j + 1).Text
-					c.CaseSensitive = cn.IndexOf("_CS_", StringComparison.OrdinalIgnoreCase) >= 0 OrElse cn.EndsWith("BIN", StringComparison.OrdinalIgnoreCase) OrElse cn.EndsWith("BIN2", StringComparison.OrdinalIgnoreCase) OrElse cn.Equals("BINARY", StringComparison.OrdinalIgnoreCase)
+					c.CaseSensitive = CaseSensitive(toks(j + 1).Text)
 					j += 2
 				ElseIf t.Is_("PRIMARY", "UNIQUE") Then
 					Dim k As New ConstraintDef With {.Kind = If(t.Is_("PRIMARY"), "PRIMARY KEY", "UNIQUE"), .Name = cname}

@@ -35,11 +35,6 @@ Public Class TdsWriter
 	Public Function ToArray() As Byte()
 		Return Ms.ToArray()
 	End Function
-	Public ReadOnly Property Length As Long
-		Get
-			Return Ms.Length
-		End Get
-	End Property
 End Class
 
 Public Class TdsReader
@@ -369,7 +364,7 @@ Public Class Tds
 			Return
 		End Try
 		Session.Log("[" & S.Id & "] login " & user & " to " & db & " (" & app & ")")
-		Env(w, 1, db, "master")
+		EnvRaw(w, Env(1, db, "master"))
 		Dim cw As New TdsWriter
 		cw.B(7) : cw.B(5) : cw.Bytes(Collation) : cw.B(0)
 		EnvRaw(w, cw.ToArray())
@@ -380,17 +375,18 @@ Public Class Tds
 		Dim lab = la.ToArray()
 		w.B(&HAD) : w.U16(lab.Length) : w.Bytes(lab)
 		Dim newSize = If(pkt >= 512 AndAlso pkt <= 32767, pkt, 4096)
-		Env(w, 4, newSize.ToString(), PacketSize.ToString())
+		EnvRaw(w, Env(4, newSize.ToString(), PacketSize.ToString()))
 		Done(w, &HFD, 0, 0, 0)
 		Send(w)
 		PacketSize = newSize
 	End Sub
 
-	Private Sub Env(w As TdsWriter, type As Integer, nv As String, ov As String)
+	''' <summary>An ENVCHANGE body with a new and an old B_VARCHAR value (database, packet size).</summary>
+	Public Shared Function Env(type As Integer, nv As String, ov As String) As Byte()
 		Dim e As New TdsWriter
 		e.B(type) : e.BVarChar(nv) : e.BVarChar(ov)
-		EnvRaw(w, e.ToArray())
-	End Sub
+		Return e.ToArray()
+	End Function
 
 	Private Shared Sub EnvRaw(w As TdsWriter, body As Byte())
 		w.B(&HE3) : w.U16(body.Length) : w.Bytes(body)
@@ -481,20 +477,13 @@ Public Class Tds
 				Dim env As Byte() = Nothing
 				Select Case req
 					Case 5 : env = S.BeginTran()
-					Case 7
-						env = S.CommitTran()
-					Case 8
-						env = S.RollbackTran()
-						' fBeginXact: a new transaction at once
-						r.BVarChar()
-						If Not r.AtEnd AndAlso (r.B() And 1) = 1 Then
-							If env IsNot Nothing Then res.Env.Add(env)
-							env = S.BeginTran()
-						End If
+					Case 7 : env = S.CommitTran()
+					Case 8 : env = S.RollbackTran()
 					Case 9 ' save point: nothing to do
 					Case Else : Throw New SqlError(40000, "Transaction manager request " & req & " is not supported by the SQL Server stand-in.")
 				End Select
-				If req = 7 Then
+				If req = 7 OrElse req = 8 Then
+					' fBeginXact: a new transaction at once
 					r.BVarChar()
 					If Not r.AtEnd AndAlso (r.B() And 1) = 1 Then
 						If env IsNot Nothing Then res.Env.Add(env)
