@@ -476,7 +476,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' <param name="strOrderBy">Column list for the ORDER BY clause.</param>
     ''' <param name="scConnection">Already open connection to database.</param>
     ''' <returns>clsIxrorioDtPRODUCT if success, otherwise nothing.</returns>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, _
        ByVal scConnection As SqlConnection) As clsIxrorioDtPRODUCT
         Dim dtTemp As clsIxrorioDtPRODUCT
 

@@ -25,7 +25,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Returns PRODUCT rows where every parameter must equal the column of the same name, sorted by
     ''' strOrderBy. With no parameters there is no WHERE clause and every row is returned.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDbPRODUCT.clsIxrorioDtPRODUCT
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDbPRODUCT.clsIxrorioDtPRODUCT
 
         Try
 
@@ -350,7 +350,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	''' Single-code lookup with an ORDER BY. This overload takes a product code instead of a
 	''' parameter array, so callers choose between the two by the third argument's type.
 	''' </summary>
-	Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDbPRODUCT.clsIxrorioDtPRODUCT
+	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDbPRODUCT.clsIxrorioDtPRODUCT
 
 		Try
 
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	''' <summary>
 	''' Every PRODUCT row, sorted by strOrderBy, returned in a typed DataSet.
 	''' </summary>
-	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsIxrorioDsPRODUCT
+	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsIxrorioDsPRODUCT
 
 		Try
 

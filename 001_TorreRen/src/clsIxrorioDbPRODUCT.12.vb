@@ -78,7 +78,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Same filtering as GetDataSet, then sorted by strOrderBy. The sort expression is required,
     ''' and Nothing or an empty string throws.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
         Try
             Dim lstrSQL As String
             Dim lasWhere As New List(Of String)
@@ -286,7 +286,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Filters by one product code and then sorts. The sort expression goes into the SQL text only
     ''' after CheckOrderBy accepts it.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDsPRODUCT
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDsPRODUCT
         Try
             Dim lstrSQL As String
 
@@ -324,7 +324,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Runs the same query as the code overload of GetDataSet. A missing code gives an empty
     ''' PRODUCT table rather than Nothing, so check the row count before reading.
     ''' </summary>
-    Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDsPRODUCT
+    Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal strfldProductCode As String) As clsIxrorioDsPRODUCT
         Try
             Dim lstrSQL As String
 

@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 		''' </summary>
 		''' <param name="scConnection">Supplies an SQL connection object.</param>
 		''' <param name="aspParams">An array of SqlParameter objects.</param>
-		Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) As clsIxrorioDsPRODUCT
+		Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, ByVal ParamArray aspParams As SqlParameter()) As clsIxrorioDsPRODUCT
 			Dim sCmd As String
 			Try
 				Dim paramSQL As SqlParameter

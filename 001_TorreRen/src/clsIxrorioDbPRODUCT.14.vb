@@ -14,7 +14,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Reads the whole table with no filter, sorted by strOrderBy. That string is placed after
     ''' ORDER BY exactly as given.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) _
         As clsIxrorioDtPRODUCT
 
         Try
@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' If no parameters are given, the result is the entire table.
     ''' If multiple parameters are given, they are combined with AND.
     ''' </param>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) _
         As clsIxrorioDtPRODUCT
 
         Try
@@ -384,7 +384,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' Works like the code lookup above, with results sorted by strOrderBy. That string is appended
     ''' to the SQL text unchanged.
     ''' </summary>
-    Friend Overloads Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String) _
+    Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal strfldProductCode As String) _
         As clsIxrorioDtPRODUCT
 
         Try

@@ -72,7 +72,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
   '          tables PRODUCT
   '
   '********************************************************************
-  Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsIxrorioDsPRODUCT
+  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction) As clsIxrorioDsPRODUCT
 
     ' Same query as the unfiltered GetDataSet, followed by an ORDER BY.
     Try
@@ -185,7 +185,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
   '          tables PRODUCT
   '
   '********************************************************************
-  Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
+  Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
 
     ' Same as the filtered GetDataSet, with strOrderBy appended after the WHERE clause.
     Try

@@ -9,7 +9,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
   ''' connection that has a pending local transaction and sees that transaction's own changes.
   ''' Every query in this class allows 15 seconds, half the SqlCommand default of 30.
   ''' </summary>
-  Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, stTransaction As SqlTransaction, strfldProductCode As String) As clsIxrorioDsPRODUCT
+  Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, stTransaction As SqlTransaction, strfldProductCode As String) As clsIxrorioDsPRODUCT
 
     ' Every failure except a thread abort is rethrown as an ApplicationException naming this
     ' method, with the original kept as InnerException.
@@ -50,7 +50,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
   ''' objects are added to this command, and a SqlParameter can sit in only one parameter
   ''' collection at a time.
   ''' </summary>
-  Friend Overloads Shared Function GetRecord(ByVal scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
+  Friend Shared Function GetRecord(ByVal scConnection As SqlConnection, stTransaction As SqlTransaction, ParamArray aspParams() As SqlParameter) As clsIxrorioDsPRODUCT
 
     Try
       Dim lstFields As New List(Of String)

@@ -6,7 +6,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	'***********************************************************************
 	' clsIxrorioDbPRODUCT.Update: Updates table "PRODUCT"
 	'************************************************************************
-	Friend Overloads Shared Sub Update( _
+	Friend Shared Sub Update( _
 	ByVal scConnection As SqlConnection, _
 	ByVal strfldProductCode As String, _
 	ByVal lngfldProductEANBarcode As Int64, _

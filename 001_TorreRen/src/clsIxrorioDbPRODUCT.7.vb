@@ -15,7 +15,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	''' <remarks>
 	''' </remarks>
 	''' -----------------------------------------------------------------------------
-	Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal drRow As clsIxrorioDbPRODUCT.clsIxrorioDrPRODUCT)
+	Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, ByVal drRow As clsIxrorioDbPRODUCT.clsIxrorioDrPRODUCT)
 		Try
 			' Every column listed here is overwritten from drRow, with NULL wherever the row holds
 			' it. fldProductCode appears only in the WHERE clause, so the key itself is never
@@ -169,7 +169,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	''' taken to prevent them.
 	''' </remarks>
 	''' -----------------------------------------------------------------------------
-	Friend Overloads Shared Sub Update( _
+	Friend Shared Sub Update( _
 			ByVal scConnection As SqlClient.SqlConnection, _
 			ByVal strfldProductCode As String, _
 			ByVal ParamArray aspParams() As SqlClient.SqlParameter)

@@ -16,7 +16,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' many neighbours share a type (the grade IDs, the ten retail prices, the nutrition decimals).
     ''' Swapping two of them compiles and stores the values in the wrong columns without any error.
     ''' </summary>
-    Friend Overloads Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
+    Friend Shared Sub Update(ByVal scConnection As SqlClient.SqlConnection, _
                                     ByVal stTransaction As SqlClient.SqlTransaction, _
                                     ByVal strfldProductCode As String, _
                                     ByVal lngfldProductEANBarcode As Long, _

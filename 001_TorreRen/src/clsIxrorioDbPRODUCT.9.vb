@@ -21,7 +21,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	''' <param name="drRow">A clsIxrorioDrPRODUCT object.</param>
 	''' <exception cref="ApplicationException">Thrown when a table update violation occurs.</exception>
 
-	Friend Overloads Shared Sub Update( _
+	Friend Shared Sub Update( _
 			ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal drRow As clsIxrorioDbPRODUCT.clsIxrorioDrPRODUCT)
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 	''' </code>
 	''' </remarks>
 
-	Friend Overloads Shared Sub Update( _
+	Friend Shared Sub Update( _
 			ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, _
 			ByVal strfldProductCode As String, _

@@ -5,7 +5,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
     ' Field name constants
 
-    Friend Overloads Shared Sub Update(
+    Friend Shared Sub Update(
         ByVal scConnection As SqlConnection,
         ByVal stTransaction As SqlTransaction,
         ByVal drRow As clsRalbetoDrSpotlessProcessedOrders
@@ -42,7 +42,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
     End Sub
 
-    Friend Overloads Shared Sub Update(
+    Friend Shared Sub Update(
         ByVal scConnection As SqlConnection,
         ByVal stTransaction As SqlTransaction,
         ByVal intSpotlessID As Int32,

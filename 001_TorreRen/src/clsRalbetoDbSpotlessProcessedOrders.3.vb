@@ -47,7 +47,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
     ''' Returns the whole table sorted by strOrderBy. Nothing or an unlisted column throws before
     ''' any query is sent.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                       ByVal scConnection As System.Data.SqlClient.SqlConnection) As clsRalbetoDsSpotlessProcessedOrders
         ' CheckOrderByColumns runs inside this Try. An invalid ORDER BY therefore reaches the caller as
         ' the inner exception of the wrapping ApplicationException, and no command is built or
@@ -139,7 +139,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
     ''' <summary>
     ''' Same filter as GetDataSet with parameters, followed by the validated ORDER BY.
     ''' </summary>
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                       ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ParamArray ByVal aspParams() As System.Data.SqlClient.SqlParameter) As clsRalbetoDsSpotlessProcessedOrders
         Try
@@ -321,7 +321,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         End Try
     End Function
 
-    Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, _
+    Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, _
                                       ByVal scConnection As System.Data.SqlClient.SqlConnection, _
                                       ByVal intSpotlessID As Integer) As clsRalbetoDsSpotlessProcessedOrders
         Try

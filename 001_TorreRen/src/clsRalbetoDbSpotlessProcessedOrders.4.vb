@@ -597,7 +597,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	'''      to be used only with trusted data such as constants. This recommendation is made to avoid possible
 	'''      SQL injections attack.
 	''' </remarks>
-	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction) As clsRalbetoDsSpotlessProcessedOrders
 		Try
 
@@ -723,7 +723,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	'''      to be used only with trusted data such as constants. This recommendation is made to avoid possible
 	'''      SQL injections attack.
 	''' </remarks>
-	Friend Overloads Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
+	Friend Shared Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection, _
 			ByVal stTransaction As SqlTransaction, ByVal ParamArray aspParams() As SqlParameter) As clsRalbetoDsSpotlessProcessedOrders
 		Try
 

@@ -562,7 +562,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
 #Region " Database Update Methods "
 
-	Friend Overloads Shared Sub Update( _
+	Friend Shared Sub Update( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal intSpotlessID As Integer, _
 	 ByVal strPayloadID As String, _
@@ -620,7 +620,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
 	End Sub
 
-	Friend Overloads Shared Sub Update( _
+	Friend Shared Sub Update( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal drRow As clsRalbetoDrSpotlessProcessedOrders)
 
@@ -669,7 +669,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' Partial update: only the columns named by the parameters change. This overload takes no
 	''' transaction.
 	''' </summary>
-	Friend Overloads Shared Sub Update( _
+	Friend Shared Sub Update( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal intSpotlessID As Integer, _
 	 ByVal ParamArray aspParams() As SqlParameter)
@@ -730,7 +730,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 	''' Full update run inside stTransaction; its effect is undone if the transaction is rolled
 	''' back.
 	''' </summary>
-	Friend Overloads Shared Sub Update( _
+	Friend Shared Sub Update( _
 	 ByVal scConnection As SqlConnection, _
 	 ByVal stTransaction As SqlTransaction, _
 	 ByVal intSpotlessID As Integer, _
