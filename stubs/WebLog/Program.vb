@@ -41,9 +41,10 @@ Module Program
                 Dim intLength = 0
                 Dim blnExpect = False
                 Dim strLine = ReadLine(nsStream)
-                If strLine.Split(" "c).Length >= 2 Then
-                    strMethod = strLine.Split(" "c)(0)
-                    strPath = strLine.Split(" "c)(1)
+                Dim astrParts = strLine.Split(" "c)
+                If astrParts.Length >= 2 Then
+                    strMethod = astrParts(0)
+                    strPath = astrParts(1)
                 End If
                 strLine = ReadLine(nsStream)
                 Do While strLine.Length > 0

@@ -54,7 +54,7 @@ Public Class AdminAccountTests
     End Sub
 
     <Fact>
-    Public Sub ForgotPassword_SaysTheSameForAnyAddress_AndTheMailedKeySetsThePassword()
+    Public Sub ForgotPassword_SaysTheSameForAnyAddress_MailsTheResetLink_AndItsKeySetsThePassword()
         Dim email = NewAccountRow(Nothing)
         Dim known As New Site()
         known.Get("/admin/ForgotPassword.aspx")
@@ -71,6 +71,12 @@ Public Class AdminAccountTests
         Dim key = CStr(Site.Scalar("SELECT [PasswordResetKey] FROM [UserAccounts] WHERE [Email] = @p0", email))
         Assert.False(String.IsNullOrEmpty(key))
         Assert.Equal(1, CInt(Site.Scalar("SELECT COUNT(*) FROM [EmailQueue] WHERE [EmailTo] LIKE @p0", "%" & email & "%")))
+        EmailShop.RunEmailAshx()
+        Dim mail = SentMail.WaitFor(email)
+        Assert.Contains("password", mail.Subject)
+        Assert.Contains(Site.BaseUrl & "/admin/ResetPassword.aspx?key=" & key, mail.Text)
+        known.Get(Site.BaseUrl & "/admin/ResetPassword.aspx?key=" & key)
+        Assert.Contains(email, known.Html)
 
         SetPassword(key, "New-pass-1")
         Dim s As New Site()
@@ -103,7 +109,7 @@ Public Class AdminAccountTests
     End Sub
 
     <Fact>
-    Public Sub Invite_CreatesTheAccountAndQueuesTheInvitation()
+    Public Sub Invite_CreatesTheAccountAndMailsTheInvitation()
         Dim s = LoggedIn()
         Dim email = UniqueName().ToLowerInvariant() & "@example.com"
 
@@ -113,8 +119,14 @@ Public Class AdminAccountTests
         s.Click("butInvite")
 
         Assert.Contains("User invitation sent.", s.Alerts())
-        Assert.False(String.IsNullOrEmpty(CStr(Site.Scalar("SELECT [PasswordResetKey] FROM [UserAccounts] WHERE [Email] = @p0 AND [DisplayName] = 'Invited Person'", email))))
+        Dim key = CStr(Site.Scalar("SELECT [PasswordResetKey] FROM [UserAccounts] WHERE [Email] = @p0 AND [DisplayName] = 'Invited Person'", email))
+        Assert.False(String.IsNullOrEmpty(key))
         Assert.Equal(1, CInt(Site.Scalar("SELECT COUNT(*) FROM [EmailQueue] WHERE [EmailTo] LIKE @p0", "%" & email & "%")))
+        EmailShop.RunEmailAshx()
+        Dim mail = SentMail.WaitFor(email)
+        Assert.Contains("invited", mail.Subject)
+        Assert.Contains("Invited Person", mail.Text)
+        Assert.Contains(Site.BaseUrl & "/admin/ResetPassword.aspx?key=" & key, mail.Text)
 
         s.Click("butInvite")
         Assert.Contains("E-mail address already exists as a user.", s.Alerts())

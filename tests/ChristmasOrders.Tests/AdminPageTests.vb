@@ -36,10 +36,10 @@ Public Class AdminPageTests
     Public Sub Settings_AreShownAndSaved_AndBlankSecretBoxesKeepTheirValues()
         Dim s = LoggedIn()
         s.Get("/admin/Settings.aspx")
-        Assert.Equal(CStr(Site.Scalar("SELECT [Value] FROM [Config] WHERE [Key] = 'CompanyName'")), s.InputValue("txtCompanyName"))
+        Assert.Equal(ConfigValue("CompanyName"), s.InputValue("txtCompanyName"))
         Dim oldPrefix = s.InputValue("txtRALBETOOrderNoPrefix")
         Dim oldLevel = s.Fields(s.FieldNames("cmbLogLocalLevel")(0))
-        Dim oldKey = CStr(Site.Scalar("SELECT [Value] FROM [Config] WHERE [Key] = 'StripeClientApiKey'"))
+        Dim oldKey = ConfigValue("StripeClientApiKey")
         Dim prefix = UniqueName()
         Dim key = "pk_test_" & UniqueName()
 
@@ -57,8 +57,8 @@ Public Class AdminPageTests
         s.SetField("cmbLogLocalLevel", oldLevel)
         s.Click("butSave")
 
-        Assert.Equal(oldPrefix, CStr(Site.Scalar("SELECT [Value] FROM [Config] WHERE [Key] = 'RALBETOOrderNoPrefix'")))
-        Assert.Equal(key, CStr(Site.Scalar("SELECT [Value] FROM [Config] WHERE [Key] = 'StripeClientApiKey'")))
+        Assert.Equal(oldPrefix, ConfigValue("RALBETOOrderNoPrefix"))
+        Assert.Equal(key, ConfigValue("StripeClientApiKey"))
         s.Get("/admin/Settings.aspx")
         s.SetField("txtStripeClientApiKey", oldKey)
         s.Click("butSave")
@@ -68,8 +68,8 @@ Public Class AdminPageTests
     Public Sub PendingOrders_ListsOrdersNotUploaded_AndUploadNowRunsACycle()
         Dim pending = UniqueName().ToUpperInvariant()
         Dim uploaded = UniqueName().ToUpperInvariant()
-        NewOrder(pending, False, 0)
-        NewOrder(uploaded, True, 2, 4242)
+        NewOrder(pending, False, 0, 0D, Nothing)
+        NewOrder(uploaded, True, 2, 0D, 4242)
         Dim s = LoggedIn()
 
         s.Get("/admin/PendingOrders.aspx")
@@ -87,8 +87,8 @@ Public Class AdminPageTests
     Public Sub UnpaidOrders_PayNowTakesTheOrderToDeposit()
         Dim name = UniqueName().ToUpperInvariant()
         Dim processing = UniqueName().ToUpperInvariant()
-        Dim id = NewOrder(name, True, 0)
-        NewOrder(processing, True, 1)
+        Dim id = NewOrder(name, True, 0, 0D, Nothing)
+        NewOrder(processing, True, 1, 0D, Nothing)
         Dim s = LoggedIn()
 
         s.Get("/admin/UnpaidOrders.aspx")
@@ -102,7 +102,7 @@ Public Class AdminPageTests
     <Fact>
     Public Sub IncompleteOrders_LoadOrderResumesTheOrder()
         Dim name = UniqueName().ToUpperInvariant()
-        Dim id = NewOrder(name, False, 0)
+        Dim id = NewOrder(name, False, 0, 0D, Nothing)
         Dim s = LoggedIn()
 
         s.Get("/admin/IncompleteOrders.aspx")

@@ -52,13 +52,17 @@ Friend Module AdminSupport
         Return s
     End Function
 
-    ''' <summary>Inserts an order (no lines) under a unique first name; returns its ID.</summary>
-    Public Function NewOrder(firstName As String, complete As Boolean, status As Integer, Optional ralbetoOrderID As Integer? = Nothing) As Guid
+    ''' <summary>An order as the customer pages leave it: header and lines (priced at 10.00 in the shop).</summary>
+    Public Function NewOrder(firstName As String, complete As Boolean, status As Integer, deposit As Decimal, ralbetoOrderID As Integer?, ParamArray lines()() As Object) As Guid
         Dim id = Guid.NewGuid()
         Site.Scalar("INSERT INTO [OrderHeader] ([ID], [FirstName], [LastName], [CompanyName], [Email], [Address1], [Address2], [City], [State], [Postcode], [Phone], [Deposit], [Entered], [DeliveryDate], [Notes], [Complete], [PaymentStatus], [PaymentReference], [RALBETOOrderID]) " &
-                    "VALUES (@p0, @p1, 'Tester', '', @p2, '', '', 'Hobart', 'TAS', '7000', '0400000000', 0, @p3, @p4, '', @p5, @p6, NULL, @p7)",
-                    id, firstName, firstName.ToLowerInvariant() & "@example.com", Date.Now, Date.Today.AddDays(10), complete, status,
+                    "VALUES (@p0, @p1, 'Tester', '', @p2, '1 Main St', '', 'Hobart', 'TAS', '7000', '0400000000', @p3, @p4, @p5, 'Leave at the door', @p6, @p7, NULL, @p8)",
+                    id, firstName, firstName.ToLowerInvariant() & "@example.com", deposit, Date.Now, Date.Today.AddDays(10), complete, status,
                     If(ralbetoOrderID.HasValue, CObj(ralbetoOrderID.Value), DBNull.Value))
+        For Each l In lines
+            Site.Scalar("INSERT INTO [OrderLine] ([ID], [HeaderID], [ProductID], [Quantity], [Unit], [Notes], [Taxable], [UnitPriceIncTax], [LineTotalIncTax]) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, 0, 10, @p6)",
+                        Guid.NewGuid(), id, l(0), l(1), l(2), l(3), CDec(l(1)) * 10D)
+        Next
         Return id
     End Function
 

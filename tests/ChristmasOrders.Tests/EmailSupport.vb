@@ -4,25 +4,17 @@ Imports System.Text.RegularExpressions
 Imports System.Threading
 
 ''' <summary>
-''' A mail the SMTP stand-in (stubs/Smtp) kept as a .eml file in .state/mail (or MAIL_DIR): the
+''' A mail the SMTP stand-in (stubs/Smtp) kept as a .eml file in .state/mail: the
 ''' stand-in's own header lines (X-Stub-Auth, X-Stub-Rcpt-To), the message headers and the decoded
 ''' text of every part (base64 and quoted-printable undone).
 ''' </summary>
 Public Class SentMail
-    Public ReadOnly File As String
     Public ReadOnly Headers As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
     Public ReadOnly Text As String
 
     Public Shared ReadOnly Property Folder As String
         Get
-            Dim dir = Environment.GetEnvironmentVariable("MAIL_DIR")
-            If Not String.IsNullOrEmpty(dir) Then Return dir
-            Dim d = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-            Do Until d Is Nothing OrElse IO.File.Exists(Path.Combine(d.FullName, "Backend.slnx"))
-                d = d.Parent
-            Loop
-            If d Is Nothing Then Throw New Xunit.Sdk.XunitException("repository root not found above " & AppDomain.CurrentDomain.BaseDirectory)
-            Return Path.Combine(d.FullName, ".state", "mail")
+            Return Path.Combine(Site.RepositoryRoot(), ".state", "mail")
         End Get
     End Property
 
@@ -52,7 +44,6 @@ Public Class SentMail
     End Function
 
     Private Sub New(file As String)
-        Me.File = file
         Dim raw = IO.File.ReadAllText(file, Encoding.UTF8).Replace(vbCrLf, vbLf)
         Dim sb As New StringBuilder
         Dim body = ReadHeaders(raw, Headers)
@@ -156,10 +147,6 @@ Public Class EmailShop
                     "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, NULL, @p6, NULL)",
                     id, "orders@example.com", emailTo, "Queued test mail", "<html><body><p>Queued test mail</p></body></html>", Date.UtcNow, tries)
         Return id
-    End Function
-
-    Public Shared Function ConfigValue(key As String) As String
-        Return CStr(Site.Scalar("SELECT [Value] FROM [Config] WHERE [Key] = @p0", key))
     End Function
 
     ''' <summary>GET /Email.ashx: sends every queued mail.</summary>

@@ -3,8 +3,9 @@ Imports System.Text.RegularExpressions
 Imports Xunit
 
 ''' <summary>
-''' W15 (and the mails of W5, W9, W10): queued e-mail is sent by /Email.ashx, GET /api/sync/sendEmails
-''' and PendingEmails' "Send now", through the SMTP stand-in, whose saved .eml files are checked.
+''' W15 (and the order mail of W5): queued e-mail is sent by /Email.ashx, GET /api/sync/sendEmails and
+''' PendingEmails' "Send now" and "Send all now", through the SMTP stand-in, whose saved .eml files are
+''' checked. The mails of W9 and W10 are checked with the admin account tests.
 ''' </summary>
 Public Class EmailTests
 
@@ -22,7 +23,7 @@ Public Class EmailTests
         Dim mail = SentMail.WaitFor(address)
         Assert.Equal("Queued test mail", mail.Subject)
         Assert.Contains("Queued test mail", mail.Text)
-        Assert.Matches("^(PLAIN|LOGIN) " & Regex.Escape(EmailShop.ConfigValue("SmtpUser")) & "$", mail.Auth)
+        Assert.Matches("^(PLAIN|LOGIN) " & Regex.Escape(ConfigValue("SmtpUser")) & "$", mail.Auth)
         Assert.IsType(Of Date)(SentTime(id))
     End Sub
 
@@ -74,7 +75,7 @@ Public Class EmailTests
 
     <Fact>
     Public Sub FailedSend_CountsTry_KeepsError_AndTryLimitStopsRetries()
-        Dim limit = CInt(EmailShop.ConfigValue("EmailSendTryLimit"))
+        Dim limit = CInt(ConfigValue("EmailSendTryLimit"))
         ' The SMTP stand-in refuses recipients in reject.invalid, so this send fails.
         Dim failing = EmailShop.Queue(EmailShop.NewAddress("reject.invalid"), tries:=limit - 1)
         Dim spent = EmailShop.NewAddress()
@@ -161,8 +162,8 @@ Public Class EmailTests
     <Fact>
     Public Sub OrderMail_TemplateFollowsShowPrices()
         Dim admin = AdminSupport.LoggedIn()
-        Dim occasion = EmailShop.ConfigValue("OrderEmailOccasion")
-        Dim stripe = If(CBool(EmailShop.ConfigValue("EnableStripePayments")), "on", Nothing)
+        Dim occasion = ConfigValue("OrderEmailOccasion")
+        Dim stripe = If(CBool(ConfigValue("EnableStripePayments")), "on", Nothing)
 
         ' With Stripe payments off, Deposit's Finish marks the order Paid and queues its mail.
         EmailShop.ChangeSettings(admin, New Dictionary(Of String, String) From {{"chkShowPrices", Nothing}, {"chkEnableStripePayments", Nothing}})
@@ -182,41 +183,5 @@ Public Class EmailTests
         Assert.DoesNotContain("$10.50", plain.Text)
         Assert.Contains("$10.50", priced.Text)
         Assert.Contains("$21.00", priced.Text)
-    End Sub
-
-    <Fact>
-    Public Sub ForgotPassword_MailCarriesTheResetLink()
-        Dim address = EmailShop.NewAddress()
-        Site.Scalar("INSERT INTO [UserAccounts] ([ID], [DisplayName], [Email], [PasswordSalt], [PasswordHash], [Enabled], [LockedOut], [LoginAttempts], [PasswordResetKey], [IsAdmin]) " &
-                    "VALUES (@p0, 'Reset Mailtest', @p1, NULL, NULL, 1, 0, 0, NULL, 1)", Guid.NewGuid(), address)
-        Dim s As New Site()
-        s.Get("/admin/ForgotPassword.aspx")
-        s.SetField("txtEmail", address)
-        s.Click("butSendResetLink")
-        EmailShop.RunEmailAshx()
-
-        Dim key = CStr(Site.Scalar("SELECT [PasswordResetKey] FROM [UserAccounts] WHERE [Email] = @p0", address))
-        Dim mail = SentMail.WaitFor(address)
-        Assert.Contains("password", mail.Subject)
-        Assert.Contains(Site.BaseUrl & "/admin/ResetPassword.aspx?key=" & key, mail.Text)
-        s.Get(Site.BaseUrl & "/admin/ResetPassword.aspx?key=" & key)
-        Assert.Contains(address, s.Html)
-    End Sub
-
-    <Fact>
-    Public Sub Invite_MailCarriesTheRegisterLink()
-        Dim admin = AdminSupport.LoggedIn()
-        Dim address = EmailShop.NewAddress()
-        admin.Get("/admin/Invite.aspx")
-        admin.SetField("txtDisplayName", "Invited Mailtest")
-        admin.SetField("txtEmail", address)
-        admin.Click("butInvite")
-        EmailShop.RunEmailAshx()
-
-        Dim key = CStr(Site.Scalar("SELECT [PasswordResetKey] FROM [UserAccounts] WHERE [Email] = @p0", address))
-        Dim mail = SentMail.WaitFor(address)
-        Assert.Contains("invited", mail.Subject)
-        Assert.Contains("Invited Mailtest", mail.Text)
-        Assert.Contains(Site.BaseUrl & "/admin/ResetPassword.aspx?key=" & key, mail.Text)
     End Sub
 End Class

@@ -15,13 +15,10 @@ Public Class OrderFlowTests
         Assert.NotNull(ConfigValue("MainScreenTagline1"))
         Assert.NotNull(ConfigValue("DepositMinAmount"))
         ' Web.config sets LogLocalPath to .state/logs (relative to the repository root).
-        Dim root = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        While Not File.Exists(Path.Combine(root.FullName, "Backend.slnx"))
-            root = root.Parent
-        End While
+        Dim root = Site.RepositoryRoot()
         ' Start-up logs "Server online" after scripts/web.sh has started the web server and written its pid file.
-        Dim started = File.GetLastWriteTime(Path.Combine(root.FullName, ".state", "web", "fastcgi.pid")).AddSeconds(-1)
-        Assert.Contains(Directory.GetFiles(Path.Combine(root.FullName, ".state", "logs"), "website-*.log").SelectMany(AddressOf File.ReadAllLines),
+        Dim started = File.GetLastWriteTime(Path.Combine(root, ".state", "web", "fastcgi.pid")).AddSeconds(-1)
+        Assert.Contains(Directory.GetFiles(Path.Combine(root, ".state", "logs"), "website-*.log").SelectMany(AddressOf File.ReadAllLines),
                         Function(l) l.EndsWith(" Server online") AndAlso Date.ParseExact(l.Substring(0, 23), "yyyy-MM-dd HH:mm:ss.fff", Globalization.CultureInfo.InvariantCulture) >= started)
     End Sub
 

@@ -26,6 +26,16 @@ Public Class Site
     ''' <summary>The fields the next PostBack sends; filled from each page, change them with SetField.</summary>
     Public ReadOnly Property Fields As New Dictionary(Of String, String)
 
+    ''' <summary>The folder that holds Backend.slnx, above the test's own folder.</summary>
+    Public Shared Function RepositoryRoot() As String
+        Dim d = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
+        Do Until d Is Nothing OrElse File.Exists(IO.Path.Combine(d.FullName, "Backend.slnx"))
+            d = d.Parent
+        Loop
+        If d Is Nothing Then Throw New Xunit.Sdk.XunitException("repository root not found above " & AppDomain.CurrentDomain.BaseDirectory)
+        Return d.FullName
+    End Function
+
     Public Function [Get](path As String) As String
         Return Send("GET", New Uri(Url, path), Nothing)
     End Function
@@ -33,16 +43,17 @@ Public Class Site
     ''' <summary>Clicks a submit button (by the end of its name) with the current form fields.</summary>
     Public Function Click(button As String) As String
         Dim values As New Dictionary(Of String, String)(Fields)
-        Dim name = FieldName(button, Buttons())
-        values(name) = Buttons()(name)
+        Dim found = Buttons()
+        Dim name = FieldName(button, found)
+        values(name) = found(name)
         Return Post(values)
     End Function
 
-    ''' <summary>What __doPostBack(target, argument) does in a browser (AutoPostBack lists, script callbacks).</summary>
-    Public Function DoPostBack(target As String, Optional argument As String = "") As String
+    ''' <summary>What __doPostBack(target, '') does in a browser (AutoPostBack lists, script callbacks).</summary>
+    Public Function DoPostBack(target As String) As String
         Dim values As New Dictionary(Of String, String)(Fields)
         values("__EVENTTARGET") = If(Fields.ContainsKey(target), target, FieldName(target, Fields, target))
-        values("__EVENTARGUMENT") = argument
+        values("__EVENTARGUMENT") = ""
         Return Post(values)
     End Function
 

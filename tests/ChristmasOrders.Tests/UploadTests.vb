@@ -113,7 +113,7 @@ Public Class UploadTests
 
         Assert.IsType(Of DBNull)(Site.Scalar("SELECT [RALBETOOrderID] FROM [OrderHeader] WHERE [ID] = @p0", failing))
         Assert.Equal(1, RalbetoCount("SELECT COUNT(*) FROM [Orders] WHERE [OrderID] = @p0", UploadedID(fine)))
-        Dim logs = Directory.GetFiles(Path.Combine(RepositoryRoot(), ".state", "logs"), "website-*.log")
+        Dim logs = Directory.GetFiles(Path.Combine(Site.RepositoryRoot(), ".state", "logs"), "website-*.log")
         Assert.Contains(logs, Function(f) ReadShared(f).Contains("Error uploading order to RALBETO. ID=" & failing.ToString()))
     End Sub
 
@@ -151,20 +151,6 @@ Public Class UploadTests
 
     Private Shared Function NewPaidOrder(firstName As String, deposit As Decimal, ParamArray lines()() As Object) As Guid
         Return NewOrder(firstName, True, 2, deposit, Nothing, lines)
-    End Function
-
-    ''' <summary>An order as the customer pages leave it: header and lines (priced at 10.00 in the shop).</summary>
-    Private Shared Function NewOrder(firstName As String, complete As Boolean, status As Integer, deposit As Decimal, ralbetoOrderID As Integer?, ParamArray lines()() As Object) As Guid
-        Dim id = Guid.NewGuid()
-        Site.Scalar("INSERT INTO [OrderHeader] ([ID], [FirstName], [LastName], [CompanyName], [Email], [Address1], [Address2], [City], [State], [Postcode], [Phone], [Deposit], [Entered], [DeliveryDate], [Notes], [Complete], [PaymentStatus], [PaymentReference], [RALBETOOrderID]) " &
-                    "VALUES (@p0, @p1, 'Tester', '', @p2, '1 Main St', '', 'Hobart', 'TAS', '7000', '0400000000', @p3, @p4, @p5, 'Leave at the door', @p6, @p7, NULL, @p8)",
-                    id, firstName, firstName.ToLowerInvariant() & "@example.com", deposit, Date.Now, Date.Today.AddDays(10), complete, status,
-                    If(ralbetoOrderID.HasValue, CObj(ralbetoOrderID.Value), DBNull.Value))
-        For Each l In lines
-            Site.Scalar("INSERT INTO [OrderLine] ([ID], [HeaderID], [ProductID], [Quantity], [Unit], [Notes], [Taxable], [UnitPriceIncTax], [LineTotalIncTax]) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, 0, 10, @p6)",
-                        Guid.NewGuid(), id, l(0), l(1), l(2), l(3), CDec(l(1)) * 10D)
-        Next
-        Return id
     End Function
 
     Private Shared Sub RunUpload()
@@ -207,14 +193,6 @@ Public Class UploadTests
             End Using
         End Using
         Return result
-    End Function
-
-    Private Shared Function RepositoryRoot() As String
-        Dim root = New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        While Not File.Exists(Path.Combine(root.FullName, "Backend.slnx"))
-            root = root.Parent
-        End While
-        Return root.FullName
     End Function
 
     Private Shared Function ReadShared(file As String) As String
