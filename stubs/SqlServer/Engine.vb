@@ -97,10 +97,6 @@ Public Class Session
 		Conn.CreateFunction("sysutcdatetime", Function() Fmt(DateTime.UtcNow), False)
 		Conn.CreateFunction("sysdatetimeoffset", Function() DateTimeOffset.Now.ToString("yyyy-MM-dd HH:mm:ss.fffffff zzz", CultureInfo.InvariantCulture), False)
 		Conn.CreateFunction("__ident", Function(t As String) NextIdentity(t), False)
-		Conn.CreateFunction("__datetime", Function(v As Object) As Object
-											  If v Is Nothing OrElse v Is DBNull.Value Then Return DBNull.Value
-											  Return Fmt(Values.ToDate(v))
-										  End Function, True)
 		Conn.CreateFunction("__object_id", Function(n As String) ObjectId(n), False)
 	End Sub
 
@@ -448,12 +444,6 @@ Public Class Session
 			Case "CREATE" : RunCreate(s.Toks)
 			Case "ALTER" : RunAlter(s.Toks)
 			Case "DROP" : RunDrop(s.Toks)
-			Case "TRUNCATE"
-				Dim i = 2
-				Dim nm = Translator.ReadName(s.Toks, i)
-				Exec1("DELETE FROM " & TableDef.Q(nm))
-				ForgetIdentity(nm)
-				AddEnv(Nothing)
 			Case "BEGIN"
 				If s.Toks.Count > 1 AndAlso s.Toks(1).Is_("TRY", "CATCH") Then Throw New SqlError(40000, "BEGIN TRY/CATCH is not supported by the SQL Server stand-in.")
 				AddEnv(BeginTran())
@@ -461,23 +451,11 @@ Public Class Session
 			Case "ROLLBACK" : AddEnv(RollbackTran())
 			Case "SAVE", "PRINT", "GO", "RETURN" : AddEnv(Nothing)
 			Case "SET" : RunSet(s.Toks)
-			Case "DECLARE" : RunDeclare(s.Toks)
 			Case "EXEC", "EXECUTE" : RunExec(s.Toks)
-			Case "USE"
-				Dim i = 1
-				Dim nm = Translator.ReadName(s.Toks, i)
-				AddEnv(ChangeDb(nm))
 			Case Else
 				Throw New SqlError(102, "Incorrect syntax near '" & If(s.Toks.Count > 0, s.Toks(0).ToString(), "") & "' (not supported by the SQL Server stand-in).")
 		End Select
 	End Sub
-
-	Public Function ChangeDb(nm As String) As Byte()
-		Dim old = DbName
-		If TranCount > 0 Then Throw New SqlError(226, "USE statement not allowed within a transaction by the SQL Server stand-in.")
-		Open(nm)
-		Return Tds.Env(1, nm, old)
-	End Function
 
 	Private Function NewTr() As Translator
 		Return New Translator(Me)
@@ -526,14 +504,10 @@ Public Class Session
 		Return Translator.FindTop(toks, 1, toks.Count, "FROM", "WHERE", "GROUP", "ORDER", "UNION", "HAVING", "INTO", "EXCEPT", "INTERSECT", "OPTION")
 	End Function
 
-	''' <summary>Types SQLite cannot tell (SCOPE_IDENTITY, CAST, aggregates of a column) and the empty names SQL Server gives unnamed expressions.</summary>
+	''' <summary>Types SQLite cannot tell (SCOPE_IDENTITY, aggregates of a column) and the empty names SQL Server gives unnamed expressions.</summary>
 	Private Sub AnalyzeSelectList(toks As List(Of Tok), tr As Translator, ByRef hints As SqlType(), ByRef names As String())
 		Dim a = 1
 		If a < toks.Count AndAlso toks(a).Is_("DISTINCT", "ALL") Then a += 1
-		If a < toks.Count AndAlso toks(a).Is_("TOP") Then
-			a += If(toks(a + 1).IsOp("("), Translator.Match(toks, a + 1) - a + 1, 2)
-			If a < toks.Count AndAlso toks(a).Is_("PERCENT") Then a += 1
-		End If
 		Dim f = FindFrom(toks)
 		If f <= a Then Return
 		Dim items = Translator.SplitArgs(toks, a, f)
@@ -564,12 +538,6 @@ Public Class Session
 			ElseIf e - s >= 3 AndAlso toks(s + 1).IsOp("(") AndAlso Translator.Match(toks, s + 1) = e - 1 Then
 				Select Case t0.U
 					Case "SCOPE_IDENTITY" : hints(k) = SqlType.Of_("numeric", 0, 38, 0)
-					Case "CAST"
-						Dim j = Translator.FindTop(toks, s + 2, e, "AS") + 1
-						hints(k) = SqlType.ParseToks(toks, j)
-					Case "CONVERT"
-						Dim j = s + 2
-						hints(k) = SqlType.ParseToks(toks, j)
 					Case "COUNT" : hints(k) = SqlType.Of_("int")
 					Case "COUNT_BIG" : hints(k) = SqlType.Of_("bigint")
 					Case "MIN", "MAX", "SUM", "AVG"
@@ -663,7 +631,6 @@ Public Class Session
 		Dim sql As String
 		If toks(0).Is_("DELETE") Then
 			Dim i = 1
-			If toks(i).Is_("TOP") Then Throw New SqlError(40000, "DELETE TOP is not supported by the SQL Server stand-in.")
 			If toks(i).Is_("FROM") Then i += 1
 			Dim nm = Translator.ReadName(toks, i)
 			If i < toks.Count AndAlso toks(i).Is_("FROM") Then Throw New SqlError(40000, "DELETE … FROM … JOIN is not supported by the SQL Server stand-in.")
@@ -696,7 +663,6 @@ Public Class Session
 	Private Sub RunMerge(toks As List(Of Tok))
 		Dim i = 1
 		If toks(i).Is_("INTO") Then i += 1
-		If toks(i).Is_("TOP") Then Throw New SqlError(40000, "MERGE TOP is not supported by the SQL Server stand-in.")
 		Dim target = Translator.ReadName(toks, i)
 		Dim ta = ReadAlias(toks, i, target)
 		If Not toks(i).Is_("USING") Then Throw New SqlError(102, "Incorrect syntax near MERGE.")
@@ -782,11 +748,6 @@ Public Class Session
 
 	Private Sub RunCreate(toks As List(Of Tok))
 		Dim i = 1
-		Dim unique = False
-		While toks(i).Is_("UNIQUE", "CLUSTERED", "NONCLUSTERED")
-			If toks(i).Is_("UNIQUE") Then unique = True
-			i += 1
-		End While
 		Dim what = toks(i).U
 		i += 1
 		Select Case what
@@ -795,13 +756,6 @@ Public Class Session
 				If GetTable(td.Name) IsNot Nothing Then Throw New SqlError(2714, "There is already an object named '" & td.Name & "' in the database.")
 				ForgetIdentity(td.Name)
 				Exec1(td.ToSqlite())
-			Case "INDEX"
-				Dim ix = toks(i).Text
-				i += 2 ' name ON
-				Dim tbl = Translator.ReadName(toks, i)
-				Dim e = Translator.Match(toks, i)
-				Dim cols = Translator.SplitArgs(toks, i + 1, e).Select(Function(r) TableDef.Q(toks(r.Item1).Text) & If(toks(r.Item2 - 1).Is_("DESC"), " DESC", ""))
-				Exec1("CREATE " & If(unique, "UNIQUE ", "") & "INDEX " & TableDef.Q(tbl & "." & ix) & " ON " & TableDef.Q(tbl) & " (" & String.Join(", ", cols) & ")")
 			Case "DATABASE", "SCHEMA", "LOGIN", "USER"
 			Case Else
 				Throw New SqlError(40000, "CREATE " & what & " is not supported by the SQL Server stand-in.")
@@ -848,45 +802,6 @@ Public Class Session
 						td.Constraints.AddRange(part.Constraints)
 					End If
 				Next
-			Case "ALTER"
-				If toks(i).Is_("COLUMN") Then i += 1
-				Dim c = td.Col(toks(i).Text)
-				If c Is Nothing Then Throw New SqlError(4924, "ALTER TABLE ALTER COLUMN failed because column '" & toks(i).Text & "' does not exist in table '" & nm & "'.")
-				i += 1
-				Dim wasIdent = c.Type.Identity
-				c.Type = SqlType.ParseToks(toks, i)
-				c.Type.Identity = wasIdent
-				c.Nullable = True
-				While i < toks.Count
-					If toks(i).Is_("NOT") Then c.Nullable = False
-					If toks(i).Is_("COLLATE") Then c.CaseSensitive = Translator.CaseSensitive(toks(i + 1).Text)
-					i += 1
-				End While
-			Case "DROP"
-				For Each r In Translator.SplitArgs(toks, i, toks.Count)
-					Dim s = r.Item1
-					Dim isCol = True
-					If toks(s).Is_("CONSTRAINT") Then isCol = False : s += 1
-					If toks(s).Is_("COLUMN") Then s += 1
-					If s < r.Item2 AndAlso toks(s).Is_("IF") Then s += 2
-					Dim n = toks(s).Text
-					If isCol AndAlso td.Col(n) IsNot Nothing Then
-						td.Columns.Remove(td.Col(n))
-						For Each k In td.Constraints.ToList()
-							If k.Columns.Any(Function(x) x.Equals(n, StringComparison.OrdinalIgnoreCase)) Then td.Constraints.Remove(k)
-						Next
-					Else
-						Dim k = td.Constraints.Find(Function(x) String.Equals(x.Name, n, StringComparison.OrdinalIgnoreCase))
-						Dim dc = td.Columns.Find(Function(x) String.Equals(x.DefaultName, n, StringComparison.OrdinalIgnoreCase))
-						If k IsNot Nothing Then
-							td.Constraints.Remove(k)
-						ElseIf dc IsNot Nothing Then
-							dc.DefaultSql = Nothing : dc.DefaultName = Nothing
-						Else
-							Throw New SqlError(3728, "'" & n & "' is not a constraint.")
-						End If
-					End If
-				Next
 			Case "CHECK", "NOCHECK", "ENABLE", "DISABLE", "SET"
 				AddEnv(Nothing)
 				Return
@@ -899,8 +814,6 @@ Public Class Session
 
 	''' <summary>SQLite cannot alter most of a table, so the table is made anew and its rows copied (SQLite's documented way).</summary>
 	Private Sub Rebuild(old As TableDef, td As TableDef)
-		Dim master = If(td.Temp, "sqlite_temp_master", "sqlite_master")
-		Dim idx = Run("SELECT sql FROM " & master & " WHERE type = 'index' AND sql IS NOT NULL AND tbl_name = " & Translator.Lit(old.Name) & " COLLATE NOCASE", True).Rows.Select(Function(x) CStr(x(0))).ToList()
 		Dim tmp = "__new_" & td.Name
 		Exec1("SAVEPOINT rebuild")
 		Try
@@ -910,12 +823,6 @@ Public Class Session
 			Exec1("INSERT INTO " & TableDef.Q(tmp) & " (" & colList & ") SELECT " & colList & " FROM " & TableDef.Q(old.Name))
 			Exec1("DROP TABLE " & TableDef.Q(old.Name))
 			Exec1("ALTER TABLE " & TableDef.Q(tmp) & " RENAME TO " & TableDef.Q(td.Name))
-			For Each s In idx
-				Try
-					Exec1(s)
-				Catch ex As SqlError
-				End Try
-			Next
 			Exec1("RELEASE rebuild")
 		Catch
 			Exec1("ROLLBACK TO rebuild")
@@ -942,18 +849,6 @@ Public Class Session
 					End If
 					Exec1("DROP TABLE " & TableDef.Q(CStr(real)))
 					ForgetIdentity(nm)
-				Case "INDEX"
-					Dim ix = Translator.ReadName(toks, j)
-					Dim full = ix
-					If j < r.Item2 AndAlso toks(j).Is_("ON") Then
-						j += 1
-						full = Translator.ReadName(toks, j) & "." & ix
-					Else
-						' DROP INDEX table.index
-						Dim parts = r.Item2 - r.Item1
-						If parts >= 3 Then full = toks(r.Item2 - 3).Text & "." & ix
-					End If
-					Exec1("DROP INDEX " & If(ifExists, "IF EXISTS ", "") & TableDef.Q(full))
 				Case "PROCEDURE", "PROC", "FUNCTION", "TRIGGER", "DATABASE", "SCHEMA"
 				Case Else
 					Throw New SqlError(40000, "DROP " & what & " is not supported by the SQL Server stand-in.")
@@ -962,46 +857,19 @@ Public Class Session
 		AddEnv(Nothing)
 	End Sub
 
-	' SET / DECLARE / EXEC -----------------------------------------------------------
+	' SET / EXEC -----------------------------------------------------------
 
 	Private Sub RunSet(toks As List(Of Tok))
-		If toks.Count >= 3 AndAlso toks(1).Kind = TK.Var Then
-			Dim tr = NewTr()
-			Dim expr = tr.Tr(toks, 3, toks.Count)
-			Dim nm = toks(1).Text.ToLowerInvariant()
-			If Not Vars.ContainsKey(nm) Then Throw New SqlError(137, "Must declare the scalar variable """ & toks(1).Text & """.")
-			If toks(2).Text <> "=" Then expr = nm & " " & toks(2).Text & " " & expr ' += etc. written as @x + = …
-			Vars(nm) = RunTr(tr, "SELECT " & expr, True).Rows(0)(0)
-		Else
-			Dim opt = toks(1).U
-			Dim onOff = toks(toks.Count - 1).U
-			Select Case opt
-				Case "FMTONLY" : FmtOnly = onOff = "ON"
-				Case "NOCOUNT" : NoCount = onOff = "ON"
-				Case "IDENTITY_INSERT"
-					Dim j = 2
-					Dim nm = Translator.ReadName(toks, j)
-					If onOff = "ON" Then IdentityInsert.Add(nm) Else IdentityInsert.Remove(nm)
-			End Select
-		End If
-		AddEnv(Nothing)
-	End Sub
-
-	Private Sub RunDeclare(toks As List(Of Tok))
-		For Each r In Translator.SplitArgs(toks, 1, toks.Count)
-			Dim j = r.Item1
-			Dim nm = toks(j).Text.ToLowerInvariant()
-			j += 1
-			If toks(j).Is_("AS") Then j += 1
-			If toks(j).Is_("TABLE") Then Throw New SqlError(40000, "Table variables are not supported by the SQL Server stand-in.")
-			Dim ty = SqlType.ParseToks(toks, j)
-			VarTypes(nm) = ty
-			Vars(nm) = Nothing
-			If j < r.Item2 AndAlso toks(j).IsOp("=") Then
-				Dim tr = NewTr()
-				Vars(nm) = RunTr(tr, "SELECT " & tr.Tr(toks, j + 1, r.Item2), True).Rows(0)(0)
-			End If
-		Next
+		Dim opt = toks(1).U
+		Dim onOff = toks(toks.Count - 1).U
+		Select Case opt
+			Case "FMTONLY" : FmtOnly = onOff = "ON"
+			Case "NOCOUNT" : NoCount = onOff = "ON"
+			Case "IDENTITY_INSERT"
+				Dim j = 2
+				Dim nm = Translator.ReadName(toks, j)
+				If onOff = "ON" Then IdentityInsert.Add(nm) Else IdentityInsert.Remove(nm)
+		End Select
 		AddEnv(Nothing)
 	End Sub
 

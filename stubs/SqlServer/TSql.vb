@@ -185,16 +185,6 @@ Public Class SqlType
 			Case Else : Return Name
 		End Select
 	End Function
-
-	''' <summary>SQLite affinity name for CAST.</summary>
-	Public Function Affinity() As String
-		Select Case Name
-			Case "int", "bigint", "smallint", "tinyint", "bit" : Return "INTEGER"
-			Case "decimal", "numeric", "money", "smallmoney", "float", "real" : Return "REAL"
-			Case "binary", "varbinary", "image", "timestamp" : Return "BLOB"
-			Case Else : Return "TEXT"
-		End Select
-	End Function
 End Class
 
 Public Class ColumnDef
@@ -398,7 +388,7 @@ Public Class Parser
 	Private ReadOnly Ts As List(Of Tok)
 	Private Pos As Integer
 
-	Private Shared ReadOnly Starts As New HashSet(Of String)({"SELECT", "INSERT", "UPDATE", "DELETE", "MERGE", "CREATE", "ALTER", "DROP", "IF", "BEGIN", "COMMIT", "ROLLBACK", "SAVE", "SET", "EXEC", "EXECUTE", "PRINT", "DECLARE", "USE", "TRUNCATE", "RETURN", "WHILE", "GO", "WITH"})
+	Private Shared ReadOnly Starts As New HashSet(Of String)({"SELECT", "INSERT", "UPDATE", "DELETE", "MERGE", "CREATE", "ALTER", "DROP", "IF", "BEGIN", "COMMIT", "ROLLBACK", "SAVE", "SET", "EXEC", "EXECUTE", "PRINT", "RETURN", "WHILE", "GO", "WITH"})
 
 	Public Sub New(toks As List(Of Tok))
 		Ts = toks
@@ -478,10 +468,6 @@ Public Class Parser
 							cont = prev.Is_("THEN", "ON", "FOR", "INSTEAD", "AFTER") OrElse prev.IsOp(",") OrElse st.Kind = "WITH"
 						Case "SET"
 							cont = st.Kind = "UPDATE" OrElse st.Kind = "MERGE" OrElse prev.Is_("DELETE", "UPDATE")
-						Case "ALTER"
-							cont = st.Kind = "ALTER" AndAlso Pos + 1 < Ts.Count AndAlso Ts(Pos + 1).Is_("COLUMN")
-						Case "DROP"
-							cont = st.Kind = "ALTER" AndAlso Pos + 1 < Ts.Count AndAlso Not Ts(Pos + 1).Is_("TABLE", "INDEX", "VIEW", "PROCEDURE", "PROC", "FUNCTION", "TRIGGER", "DATABASE", "SCHEMA")
 						Case "WITH"
 							cont = True
 						Case Else
@@ -568,8 +554,6 @@ Public Class Translator
 
 	Public Function Tr(toks As List(Of Tok), a As Integer, b As Integer) As String
 		Dim sb As New StringBuilder
-		Dim limits As New Dictionary(Of Integer, String)  ' depth → pending LIMIT from TOP
-		Dim depth = 0
 		Dim i = a
 		While i < b
 			Dim t = toks(i)
@@ -624,27 +608,6 @@ Public Class Translator
 							If handled >= 0 Then i = handled : Continue While
 						End If
 						Select Case u
-							Case "TOP"
-								' TOP n / TOP (n) → LIMIT at the end of this SELECT
-								Dim n As String
-								If nxt.IsOp("(") Then
-									Dim e = Match(toks, i + 1)
-									n = Tr(toks, i + 2, e) : i = e + 1
-								Else
-									n = Tr(toks, i + 1, i + 2) : i += 2
-								End If
-								If i < b AndAlso toks(i).Is_("PERCENT") Then i += 1
-								limits(depth) = n
-								Continue While
-							Case "WITH"
-								' table hints WITH (NOLOCK) …
-								If nxt IsNot Nothing AndAlso nxt.IsOp("(") AndAlso i + 2 < b AndAlso toks(i + 2).Is_("NOLOCK", "ROWLOCK", "UPDLOCK", "HOLDLOCK", "READPAST", "TABLOCK", "TABLOCKX", "XLOCK", "PAGLOCK", "READUNCOMMITTED", "READCOMMITTED", "SERIALIZABLE", "REPEATABLEREAD", "NOWAIT", "INDEX") Then
-									i = Match(toks, i + 1) + 1 : Continue While
-								End If
-								sb.Append("WITH")
-							Case "COLLATE"
-								sb.Append(If(CaseSensitive(If(nxt IsNot Nothing, nxt.Text, "")), "COLLATE BINARY", "COLLATE NOCASE"))
-								i += 2 : Continue While
 							Case "CURRENT_TIMESTAMP"
 								sb.Append("getdate()")
 							Case Else
@@ -652,12 +615,6 @@ Public Class Translator
 						End Select
 					End If
 				Case TK.Op
-					If t.Text = "(" Then
-						depth += 1
-					ElseIf t.Text = ")" Then
-						If limits.ContainsKey(depth) Then sb.Append(" LIMIT ").Append(limits(depth)) : limits.Remove(depth)
-						depth -= 1
-					End If
 					If t.Text = "+" AndAlso ((i > a AndAlso (toks(i - 1).Kind = TK.Str OrElse toks(i - 1).Kind = TK.NStr)) OrElse (nxt IsNot Nothing AndAlso (nxt.Kind = TK.Str OrElse nxt.Kind = TK.NStr))) Then
 						sb.Append("||") ' string concatenation next to a string literal
 					ElseIf t.Text = "!<" Then
@@ -671,7 +628,6 @@ Public Class Translator
 			sb.Append(" ")
 			i += 1
 		End While
-		If limits.ContainsKey(depth) Then sb.Append(" LIMIT ").Append(limits(depth))
 		Return sb.ToString().TrimEnd()
 	End Function
 
@@ -687,16 +643,7 @@ Public Class Translator
 		Dim args = SplitArgs(toks, i + 2, e)
 		Dim A = Function(k As Integer) Tr(toks, args(k).Item1, args(k).Item2)
 		Select Case u
-			Case "ISNULL" : sb.Append("ifnull(").Append(A(0)).Append(", ").Append(A(1)).Append(")")
-			Case "LEN" : sb.Append("length(rtrim(").Append(A(0)).Append("))")
 			Case "DATALENGTH" : sb.Append("length(").Append(A(0)).Append(")")
-			Case "SUBSTRING" : sb.Append("substr(").Append(A(0)).Append(", ").Append(A(1)).Append(", ").Append(A(2)).Append(")")
-			Case "CHARINDEX"
-				If args.Count = 3 Then
-					sb.Append("(CASE WHEN instr(substr(").Append(A(1)).Append(", ").Append(A(2)).Append("), ").Append(A(0)).Append(") = 0 THEN 0 ELSE instr(substr(").Append(A(1)).Append(", ").Append(A(2)).Append("), ").Append(A(0)).Append(") + ").Append(A(2)).Append(" - 1 END)")
-				Else
-					sb.Append("instr(").Append(A(1)).Append(", ").Append(A(0)).Append(")")
-				End If
 			Case "SCOPE_IDENTITY" : sb.Append(Ctx.GlobalVar("IDENTITY"))
 			Case "NEWID", "GETDATE", "GETUTCDATE", "SYSDATETIME", "SYSUTCDATETIME", "SYSDATETIMEOFFSET" : sb.Append(u.ToLowerInvariant()).Append("()")
 			Case "OBJECT_ID"
@@ -706,35 +653,11 @@ Public Class Translator
 				Else
 					sb.Append("__object_id(").Append(A(0)).Append(")")
 				End If
-			Case "CAST"
-				' CAST(x AS type)
-				Dim asAt = FindTop(toks, i + 2, e, "AS")
-				Dim k = asAt + 1
-				Dim ty = SqlType.ParseToks(toks, k)
-				sb.Append(CastTo(Tr(toks, i + 2, asAt), ty))
-			Case "CONVERT", "TRY_CONVERT"
-				Dim k = args(0).Item1
-				Dim ty = SqlType.ParseToks(toks, k)
-				sb.Append(CastTo(A(1), ty))
-			Case "YEAR", "MONTH", "DAY"
-				sb.Append("CAST(strftime('").Append(If(u = "YEAR", "%Y", If(u = "MONTH", "%m", "%d"))).Append("', ").Append(A(0)).Append(") AS INTEGER)")
 			Case Else
 				Return -1
 		End Select
 		sb.Append(" ")
 		Return e + 1
-	End Function
-
-	Private Shared Function CastTo(expr As String, ty As SqlType) As String
-		Select Case ty.Name
-			Case "uniqueidentifier" : Return "upper(CAST(" & expr & " AS TEXT))"
-			Case "date" : Return "substr(" & expr & ", 1, 10)"
-			Case "datetime", "datetime2", "smalldatetime" : Return "__datetime(" & expr & ")"
-			Case "decimal", "numeric", "money", "smallmoney" : Return "round(CAST(" & expr & " AS REAL), " & If(ty.Name.Contains("money"), 4, ty.Scale) & ")"
-			Case Else
-				If ty.IsChar AndAlso ty.Length > 0 Then Return "substr(CAST(" & expr & " AS TEXT), 1, " & ty.Length & ")"
-				Return "CAST(" & expr & " AS " & ty.Affinity() & ")"
-		End Select
 	End Function
 
 	''' <summary>Index of the first of the words between a and b outside brackets; b when there is none.</summary>
