@@ -91,11 +91,6 @@ Public Class Session
 		Exec1("PRAGMA synchronous = NORMAL")
 		Exec1("PRAGMA legacy_alter_table = ON")
 		Conn.CreateFunction("newid", Function() Guid.NewGuid().ToString("D").ToUpperInvariant(), False)
-		Conn.CreateFunction("getdate", Function() Fmt(Values.ToDatetimePrecision(DateTime.Now)), False)
-		Conn.CreateFunction("sysdatetime", Function() Fmt(DateTime.Now), False)
-		Conn.CreateFunction("getutcdate", Function() Fmt(Values.ToDatetimePrecision(DateTime.UtcNow)), False)
-		Conn.CreateFunction("sysutcdatetime", Function() Fmt(DateTime.UtcNow), False)
-		Conn.CreateFunction("sysdatetimeoffset", Function() DateTimeOffset.Now.ToString("yyyy-MM-dd HH:mm:ss.fffffff zzz", CultureInfo.InvariantCulture), False)
 		Conn.CreateFunction("__ident", Function(t As String) NextIdentity(t), False)
 		Conn.CreateFunction("__object_id", Function(n As String) ObjectId(n), False)
 	End Sub
@@ -756,7 +751,6 @@ Public Class Session
 				If GetTable(td.Name) IsNot Nothing Then Throw New SqlError(2714, "There is already an object named '" & td.Name & "' in the database.")
 				ForgetIdentity(td.Name)
 				Exec1(td.ToSqlite())
-			Case "DATABASE", "SCHEMA", "LOGIN", "USER"
 			Case Else
 				Throw New SqlError(40000, "CREATE " & what & " is not supported by the SQL Server stand-in.")
 		End Select
@@ -849,7 +843,6 @@ Public Class Session
 					End If
 					Exec1("DROP TABLE " & TableDef.Q(CStr(real)))
 					ForgetIdentity(nm)
-				Case "PROCEDURE", "PROC", "FUNCTION", "TRIGGER", "DATABASE", "SCHEMA"
 				Case Else
 					Throw New SqlError(40000, "DROP " & what & " is not supported by the SQL Server stand-in.")
 			End Select

@@ -601,18 +601,12 @@ Public Class Translator
 					If t.Kind = TK.Quoted Then
 						sb.Append(Q(t.Text))
 					Else
-						Dim u = t.U
 						Dim isCall = nxt IsNot Nothing AndAlso nxt.IsOp("(")
 						If isCall Then
 							Dim handled = TrFunction(toks, i, b, sb)
 							If handled >= 0 Then i = handled : Continue While
 						End If
-						Select Case u
-							Case "CURRENT_TIMESTAMP"
-								sb.Append("getdate()")
-							Case Else
-								sb.Append(NameOut(t))
-						End Select
+						sb.Append(NameOut(t))
 					End If
 				Case TK.Op
 					If t.Text = "+" AndAlso ((i > a AndAlso (toks(i - 1).Kind = TK.Str OrElse toks(i - 1).Kind = TK.NStr)) OrElse (nxt IsNot Nothing AndAlso (nxt.Kind = TK.Str OrElse nxt.Kind = TK.NStr))) Then
@@ -643,9 +637,8 @@ Public Class Translator
 		Dim args = SplitArgs(toks, i + 2, e)
 		Dim A = Function(k As Integer) Tr(toks, args(k).Item1, args(k).Item2)
 		Select Case u
-			Case "DATALENGTH" : sb.Append("length(").Append(A(0)).Append(")")
 			Case "SCOPE_IDENTITY" : sb.Append(Ctx.GlobalVar("IDENTITY"))
-			Case "NEWID", "GETDATE", "GETUTCDATE", "SYSDATETIME", "SYSUTCDATETIME", "SYSDATETIMEOFFSET" : sb.Append(u.ToLowerInvariant()).Append("()")
+			Case "NEWID" : sb.Append("newid()")
 			Case "OBJECT_ID"
 				Dim nameTok = toks(args(0).Item1)
 				If args(0).Item2 - args(0).Item1 = 1 AndAlso (nameTok.Kind = TK.Str OrElse nameTok.Kind = TK.NStr) Then

@@ -148,12 +148,6 @@ Public Module Values
 		Throw New SqlError(241, "Conversion failed when converting date and/or time from character string.")
 	End Function
 
-	''' <summary>SQL Server's datetime keeps 1/300 s.</summary>
-	Public Function ToDatetimePrecision(d As DateTime) As DateTime
-		Dim n = Math.Round(d.TimeOfDay.Ticks * 300.0 / TimeSpan.TicksPerSecond)
-		Return d.Date.AddTicks(CLng(Math.Round(n * TimeSpan.TicksPerSecond / 300.0)))
-	End Function
-
 	Public Function NumPrecision(t As SqlType) As Integer
 		Select Case t.Name
 			Case "tinyint" : Return 3
