@@ -4363,16 +4363,16 @@ Friend NotInheritable Class clsIxrorioDbACCESS
 	End Function
 
 	''' <summary>
-	''' Wraps the text in "%" for a contains-match and turns every "%" inside it into "[%]", which
-	''' LIKE reads as a literal percent sign. For example, 50% becomes %50[%]%. The argument must
-	''' not be Nothing, because Replace is called on it.
+	''' Wraps the text in "%" for a contains-match and turns every "[", "%" and "_" inside it into
+	''' "[[]", "[%]" and "[_]", which LIKE reads as literal characters. For example, 50% becomes
+	''' %50[%]%. The argument must not be Nothing, because Replace is called on it.
 	''' </summary>
 	Friend Shared Function LikeParamfldAccessDescription(ByVal strfldAccessDescription As String) As SqlParameter
 
 		Return New SqlParameter() With { _
 				.ParameterName = "@fldAccessDescription", _
 				.SqlDbType = SqlDbType.VarChar, _
-				.Value = "%" + strfldAccessDescription.Replace("%", "[%]") + "%"}
+				.Value = "%" + strfldAccessDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") + "%"}
 
 	End Function
 
