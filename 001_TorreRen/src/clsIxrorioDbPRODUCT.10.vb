@@ -527,7 +527,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
                   "[fldProductHideReplenishment], [fldProductWarningDays], " & _
                   "[fldProductFrozen], [fldProductExport], " & _
                   "[fldMSAYakinikuGradeID], [fldMSAShabuShabuGradeID], [ProductIsSynch], [ProductLabel] " & _
-               "FROM [PRODUCT] ORDER BY " & strOrderBy
+               "FROM [PRODUCT]" & If(String.IsNullOrEmpty(strOrderBy) OrElse strOrderBy.Trim().Length = 0, "", " ORDER BY " & strOrderBy)
 
             ' Pass in the paramters
             Using cmdTemp As New SqlCommand(strSQL, scConnection)
