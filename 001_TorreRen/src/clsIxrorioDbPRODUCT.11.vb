@@ -1,12 +1,13 @@
 Imports System.Data.SqlClient
+Imports System.Text.RegularExpressions
 
 Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 
     ''' <summary>
     ''' Screens a caller-supplied sort expression before it is appended as raw SQL text after ORDER
     ''' BY. It returns False when the text contains a statement separator, a line-comment marker, a
-    ''' single quote, or a block-comment opener or closer. Anything else passes, including bracketed
-    ''' column names, commas, ASC and DESC.
+    ''' single quote, or a block-comment opener or closer. Only a comma-separated list of plain or
+    ''' bracketed column names, each optionally followed by ASC or DESC, passes.
     ''' </summary>
     Private Shared Function IsSafeOrderByClause(ByVal strOrderBy As String) As Boolean
 
@@ -14,6 +15,10 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
         ' rejected here.
         If String.IsNullOrEmpty(strOrderBy) Then
             Return True
+        End If
+
+        If Not Regex.IsMatch(strOrderBy, "^\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*\z", RegexOptions.IgnoreCase) Then
+            Return False
         End If
 
         Return Not (strOrderBy.Contains(";") OrElse strOrderBy.Contains("--") OrElse strOrderBy.Contains("'") _
