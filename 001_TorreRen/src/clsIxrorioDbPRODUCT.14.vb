@@ -174,7 +174,9 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
             ' ORDER BY must follow WHERE in T-SQL, so it is appended last. strOrderBy goes into
             ' the SQL text unchanged and must be a valid ORDER BY list such as
             ' "[fldProductDescription] ASC".
-            strSQL &= " ORDER BY " & strOrderBy
+            If strOrderBy <> String.Empty Then
+                strSQL &= " ORDER BY " & strOrderBy
+            End If
 
             ' Create Instance of DataAdapter
             Using cmdSELECT As New SqlCommand(strSQL, scConnection, stTransaction)
@@ -316,7 +318,9 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
             End If
             ' Appended after the WHERE clause for the same reason as in GetDataTableSort.
             ' strOrderBy is inserted as is.
-            strSQL &= " ORDER BY " & strOrderBy
+            If strOrderBy <> String.Empty Then
+                strSQL &= " ORDER BY " & strOrderBy
+            End If
 
             ' Create Instance of DataAdapter
             Using cmdSELECT As New SqlCommand(strSQL, scConnection, stTransaction)
