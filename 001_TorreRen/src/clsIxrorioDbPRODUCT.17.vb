@@ -300,7 +300,9 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 
 			' ORDER BY must follow the WHERE clause. strOrderBy is inserted as written, so it must
 			' be a valid ORDER BY list such as "[fldProductDescription] DESC".
-			strSql &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then
+				strSql &= " ORDER BY " & strOrderBy
+			End If
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
 				cmdToExecute.CommandTimeout = 15
