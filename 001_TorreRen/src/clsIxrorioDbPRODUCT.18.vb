@@ -310,7 +310,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
                     ' accepts unquoted.
                     strFilters.Add(nmrParam.ParameterName.Substring(1) & " = " & CStr(CBool(nmrParam.Value)))
                 ElseIf TypeOf nmrParam.Value Is Date Then
-                    strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, nmrParam.ParameterName.Substring(1) & " = {0}", nmrParam.Value))
+                    strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, nmrParam.ParameterName.Substring(1) & " = #{0}#", nmrParam.Value))
                 ElseIf IsNumeric(nmrParam.Value) Then
                     ' The invariant culture keeps a decimal point in the expression. For
                     ' example, 2.5 stays "2.5" under a culture that writes "2,5".
@@ -360,7 +360,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
                 ElseIf TypeOf nmrParam.Value Is Boolean Then    ' Handle boolean true/false.
                     strFilters.Add(nmrParam.ParameterName.Substring(1) & " = " & CStr(CBool(nmrParam.Value)))
                 ElseIf TypeOf nmrParam.Value Is Date Then
-                    strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, nmrParam.ParameterName.Substring(1) & " = {0}", nmrParam.Value))
+                    strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, nmrParam.ParameterName.Substring(1) & " = #{0}#", nmrParam.Value))
                 ElseIf IsNumeric(nmrParam.Value) Then
                     strFilters.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, nmrParam.ParameterName.Substring(1) & " = {0}", nmrParam.Value))
                 Else    ' Condition not handled, throw exception.
@@ -403,10 +403,10 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     ''' be compared as literal text with =.
     ''' </summary>
     Friend Shared Function LikeParamfldProductCode(ByVal strfldProductCode As String) As SqlParameter
-        ' A literal % is bracketed so it is not a wildcard, then the value is wrapped for a
+        ' A literal [, % or _ is bracketed so it is not a wildcard, then the value is wrapped for a
         ' contains match. For example, "10%" becomes "%10[%]%". A Nothing argument throws at
         ' Replace, so callers must pass a string.
-        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProductCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     Friend Shared Function ParamfldProductEANBarcode(ByVal lngfldProductEANBarcode As Long) As SqlParameter
@@ -418,7 +418,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     End Function
 
     ''' <summary>
-    ''' Same wrapping and escaping as LikeParamfldProductCode. A Nothing argument throws at
+    ''' Same wrapping as LikeParamfldProductCode, but only % is escaped. A Nothing argument throws at
     ''' Replace.
     ''' </summary>
     Friend Shared Function LikeParamfldProductGeneralStatement(ByVal strfldProductGeneralStatement As String) As SqlParameter
