@@ -4415,7 +4415,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 ElseIf TypeOf spParam.Value Is Date Then
                     ' The invariant culture formats the date, so the filter text does not change
                     ' with the current thread's culture.
-                    lstFilterParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    lstFilterParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then 'If the param is of any numeric type just add it as is
                     ' The number is written with the invariant culture so that 2.5 stays "2.5" and
                     ' does not become "2,5" under a comma-decimal culture. String values never
@@ -4485,7 +4485,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 ElseIf TypeOf spParam.Value Is Boolean Then
                     lstFilterParams.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
                 ElseIf TypeOf spParam.Value Is Date Then
-                    lstFilterParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+                    lstFilterParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
                 ElseIf IsNumeric(spParam.Value) Then 'If the param is of any numeric type just add it as is
                     lstFilterParams.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
                 Else
