@@ -481,7 +481,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 					' as Boolean literals.
 					astrFilter.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
-					astrFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					astrFilter.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					' The invariant number format keeps "." as the decimal point whatever the
 					' thread culture, so 12.5 is written "12.5", not "12,5". A DBNull value is not
@@ -532,7 +532,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 				ElseIf TypeOf spParam.Value Is Boolean Then
 					aFilterConditions.Add(spParam.ParameterName.Substring(1) & " = " & CStr(CBool(spParam.Value)))
 				ElseIf TypeOf spParam.Value Is Date Then
-					aFilterConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
+					aFilterConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.DateTimeFormat, spParam.ParameterName.Substring(1) & " = #{0}#", spParam.Value))
 				ElseIf IsNumeric(spParam.Value) Then
 					aFilterConditions.Add(String.Format(System.Globalization.CultureInfo.InvariantCulture.NumberFormat, spParam.ParameterName.Substring(1) & " = {0}", spParam.Value))
 				Else
