@@ -38,7 +38,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 			' ApplicationException is raised inside the Try, so the caller receives it wrapped
 			' with the retrieval error prefix.
 			CheckOrderByClause(strOrderBy)
-			strSQL &= " ORDER BY " & strOrderBy
+			If (Not String.IsNullOrEmpty(strOrderBy)) Then strSQL &= " ORDER BY " & strOrderBy
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				' CommandTimeout is in seconds, and 15000 \ 1000 uses integer division to give 15.
@@ -135,7 +135,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 			End If
 
 			CheckOrderByClause(strOrderBy)
-			strSQL &= " ORDER BY " & strOrderBy
+			If (Not String.IsNullOrEmpty(strOrderBy)) Then strSQL &= " ORDER BY " & strOrderBy
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 15000 \ 1000
@@ -194,7 +194,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 		Try
 			' The sort expression is checked before it is concatenated into the SQL string.
 			CheckOrderByClause(strOrderBy)
-			Dim strSQL As String = "SELECT [OrderID], [ProductID], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemWeight], [OrderItemQuantity], [ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderDetailsID], [OrderItemPickInfo], [OrderItemCost], [OrderItemStatusCode], [OrderItemReady], [OrderItemIsProduced], [OrdersDetailMinBBD], [OrdersDetailMaxBBD], [OrdersDetailBatchNo], [OrdersDetailLock], [OrdersDetailLockDate], [OrdersDetailLockMachine], [OrdersDetailLevelUpdated], [OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] FROM [OrdersDetails] WHERE [OrderID] = @OrderID AND [ProductID] = @ProductID ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [OrderID], [ProductID], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemWeight], [OrderItemQuantity], [ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderDetailsID], [OrderItemPickInfo], [OrderItemCost], [OrderItemStatusCode], [OrderItemReady], [OrderItemIsProduced], [OrdersDetailMinBBD], [OrdersDetailMaxBBD], [OrdersDetailBatchNo], [OrdersDetailLock], [OrdersDetailLockDate], [OrdersDetailLockMachine], [OrdersDetailLevelUpdated], [OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] FROM [OrdersDetails] WHERE [OrderID] = @OrderID AND [ProductID] = @ProductID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 				scCommand.CommandTimeout = 15000 \ 1000
