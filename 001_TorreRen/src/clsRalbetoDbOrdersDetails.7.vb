@@ -475,9 +475,9 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
             ' Make sure the sort clause holds nothing but column names and sort keywords
             CheckOrderBy(strOrderBy)
-            ' CheckOrderBy limits only the characters in the clause. Names in it are not compared
-            ' with the table's columns, so an unknown column still reaches SQL Server, fails
-            ' there, and is wrapped below.
+            ' CheckOrderBy limits the characters in the clause and compares its words with the
+            ' table's columns and sort keywords. A clause that is still malformed reaches SQL
+            ' Server, fails there, and is wrapped below.
             strSql &= " ORDER BY " & strOrderBy
 
             ' Create a new SQL-Command cmCommand with text strSql and connection scConnection
@@ -800,7 +800,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
         ' Nothing is let through without error, because the loop below cannot enumerate it.
         If strOrderBy Is Nothing Then Return
 
-        ' Characters are checked one at a time. Word order and keywords are not checked.
+        ' Characters are checked one at a time. Word order is not checked.
         For Each chrChar As Char In strOrderBy
             ' Allowed characters are letters, digits, whitespace, and the marks _ [ ] , . so
             ' "[OrderID] DESC, [ProductID]" and "[OrdersDetails].[OrderID]" pass. Quotes,
@@ -811,6 +811,24 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 ' The whole clause is quoted in the message. Callers see it inside the
                 ' ApplicationException raised by the calling method's handler.
                 Throw New ApplicationException("Invalid character in ORDER BY clause: " & strOrderBy)
+            End If
+        Next
+
+        ' Every word must be a column of this table, the table name, ASC, DESC or a column number.
+        Dim hsAllowed As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+            "OrderID", "ProductID", "OrderItemType", "ItemUnitPrice", "ItemQuantity",
+            "OrderItemWeight", "OrderItemQuantity", "ProductPick", "PriceChangeReason",
+            "OrderItemWeightBased", "InPickingList", "OrderItemNote", "OrderDetailsID",
+            "OrderItemPickInfo", "OrderItemCost", "OrderItemStatusCode", "OrderItemReady",
+            "OrderItemIsProduced", "OrdersDetailMinBBD", "OrdersDetailMaxBBD",
+            "OrdersDetailBatchNo", "OrdersDetailLock", "OrdersDetailLockDate",
+            "OrdersDetailLockMachine", "OrdersDetailLevelUpdated",
+            "OrdersDetailCartonCount", "OrdersDetailCartonPicked", "OrdersDetailOnlineLineID",
+            "OrdersDetails", "ASC", "DESC"}
+        For Each strWord As String In System.Text.RegularExpressions.Regex.Split(strOrderBy, "[\s\[\],.]+")
+            If strWord.Length > 0 AndAlso Not hsAllowed.Contains(strWord) AndAlso
+             Not System.Text.RegularExpressions.Regex.IsMatch(strWord, "^[0-9]+$") Then
+                Throw New ApplicationException("Invalid word in ORDER BY clause: " & strOrderBy)
             End If
         Next
     End Sub
