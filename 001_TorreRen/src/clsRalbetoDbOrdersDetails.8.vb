@@ -60,7 +60,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' This is appended after the WHERE clause because SQL Server requires ORDER BY to
             ' follow WHERE.
-            strCommandText &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strCommandText &= " ORDER BY " & strOrderBy
 
             Using scmCmd As New SqlClient.SqlCommand(strCommandText, scConnection, stTransaction)
                 ' Fifteen seconds, half the ADO.NET default of 30. A slower query fails with a
@@ -197,7 +197,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strCommandText &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strCommandText &= " ORDER BY " & strOrderBy
 
             Using scmCmd As New SqlClient.SqlCommand(strCommandText, scConnection, stTransaction)
                 scmCmd.CommandTimeout = 15
@@ -472,7 +472,8 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 "[ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderDetailsID], " &
                 "[OrderItemPickInfo], [OrderItemCost], [OrderItemStatusCode], [OrderItemReady], [OrderItemIsProduced], [OrdersDetailMinBBD], " &
                 "[OrdersDetailMaxBBD], [OrdersDetailBatchNo], [OrdersDetailLock], [OrdersDetailLockDate], [OrdersDetailLockMachine], [OrdersDetailLevelUpdated], " &
-                "[OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] FROM [OrdersDetails] ORDER BY " & strOrderBy
+                "[OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] FROM [OrdersDetails]"
+            If Not String.IsNullOrEmpty(strOrderBy) Then strCommandText &= " ORDER BY " & strOrderBy
             Using scmCmd As New SqlClient.SqlCommand(strCommandText, scConnection)
                 scmCmd.CommandTimeout = 15
                 Using sdaAdapter As New SqlClient.SqlDataAdapter(scmCmd)
@@ -576,7 +577,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             ' refused text never reaches the command.
             If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            strCommandText &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strCommandText &= " ORDER BY " & strOrderBy
             Using scmCmd As New SqlClient.SqlCommand(strCommandText, scConnection)
                 scmCmd.CommandTimeout = 15
                 scmCmd.Parameters.AddRange(aspParams)
