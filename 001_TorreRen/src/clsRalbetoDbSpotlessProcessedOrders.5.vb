@@ -15,8 +15,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 		Dim astrWords() As String
 		Dim strColumn As String
 
-		' A null or empty sort string is returned without any check.
-		If String.IsNullOrEmpty(strOrderBy) Then Return strOrderBy
+		' A null or empty sort string gives an ORDER BY term that leaves the rows unsorted.
+		If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
 
 		For Each strPart As String In strOrderBy.Split(","c)
 			astrWords = strPart.Trim().Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
