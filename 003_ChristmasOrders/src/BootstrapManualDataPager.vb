@@ -198,8 +198,8 @@ Public Class BootstrapManualDataPager
     ' With 3 either side, 21 pages and current page 10, the segments are 0-2, 7-13 and 18-20. A
     ' middle segment that runs below 0 or past the last page always overlaps an end segment and
     ' gets merged.
-    Dim intLowerBound As Integer = CurrentPageIndex - NumPageButtonsEitherSide
-    Dim intUpperBound As Integer = CurrentPageIndex + NumPageButtonsEitherSide
+    Dim intLowerBound As Integer = Math.Min(CurrentPageIndex, intLastPageIndex) - NumPageButtonsEitherSide
+    Dim intUpperBound As Integer = Math.Min(CurrentPageIndex, intLastPageIndex) + NumPageButtonsEitherSide
     Dim intOtherUpperBound As Integer = intLastPageIndex - NumPageButtonsEitherSide + 1
     ' The merges below index three segments, so NumPageButtonsEitherSide must be at least 1; with
     ' 0 the upper segment is never added.
