@@ -50,6 +50,9 @@ Public Class BootstrapNavbar
     ''' emitted. All output is written here.
     ''' </summary>
     Public Overrides Sub RenderControl(writer As HtmlTextWriter)
+        If Not Visible Then
+            Return
+        End If
         writer.Write("<nav class=""navbar navbar-expand-lg navbar-light bg-light"">")
         writer.Write("<a class=""navbar-brand"" href=""" & ResolveClientUrl(BrandUrl) & """>")
         writer.WriteEncodedText(Brand)
