@@ -152,6 +152,7 @@ Public NotInheritable Class Config
         Dim dicProperties As New Dictionary(Of String, System.Reflection.PropertyInfo)
         Dim attConfigEntry As ConfigEntryAttribute
         Dim lstLoadedConfig As New List(Of String)
+        Dim lstDatabaseConfig As New List(Of String)
         Dim dicSaveValues As New Dictionary(Of String, String)
 
         ' When two properties resolve to the same lower-cased key, the first one found keeps
@@ -177,7 +178,7 @@ Public NotInheritable Class Config
                     dicProperties(kvpConfig.Key).SetValue(Nothing, ValueSerialization.ParseValue(dicProperties(kvpConfig.Key).PropertyType, kvpConfig.Value))
                     lstLoadedConfig.Add(kvpConfig.Key)
                 Catch
-
+                    lstDatabaseConfig.Add(kvpConfig.Key)
                 End Try
             End If
         Next
@@ -195,10 +196,10 @@ Public NotInheritable Class Config
             End If
         Next
 
-        ' Properties set from neither source are saved with their default value under the
-        ' property's own name. The next load then finds them in the table.
+        ' Properties set from neither source and with no row in the table are saved with their
+        ' default value under the property's own name. The next load then finds them in the table.
         For Each kvpProperty In dicProperties
-            If Not lstLoadedConfig.Contains(kvpProperty.Key) AndAlso Not dicSaveValues.ContainsKey(kvpProperty.Key) Then dicSaveValues.Add(kvpProperty.Value.Name, ValueSerialization.SerializeValue(kvpProperty.Value.PropertyType, kvpProperty.Value.GetValue(Nothing)))
+            If Not lstLoadedConfig.Contains(kvpProperty.Key) AndAlso Not lstDatabaseConfig.Contains(kvpProperty.Key) AndAlso Not dicSaveValues.ContainsKey(kvpProperty.Key) Then dicSaveValues.Add(kvpProperty.Value.Name, ValueSerialization.SerializeValue(kvpProperty.Value.PropertyType, kvpProperty.Value.GetValue(Nothing)))
         Next
 
         ' When everything was loaded, no save runs and no temporary table is created.
