@@ -68,7 +68,7 @@ Public Class Customer
             bPassedTests = False
         Else
             ' validate email is in valid format
-            Dim validate As Regex = New Regex("^([\w-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([\w-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})(\]?)$")
+            Dim validate As Regex = New Regex("^([\w-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([\w-]+\.)+))([a-zA-Z]{2,}|[0-9]{1,3})(\]?)$")
 
             If validate.IsMatch(txtEmail.Text.Trim) = False Then
                 BannerAlertRenderer.Alerts.Add(New BannerAlertRenderer.Alert("Email input is invalid. Please provide a valid email.", BannerAlertRenderer.AlertSeverityEnum.SeverityWarning))
