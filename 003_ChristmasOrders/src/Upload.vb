@@ -54,6 +54,7 @@ Public Class Upload
 
         Catch ex As Exception
             Log.LogFatal("Fatal error uploading orders to RALBETO", ex)
+            Throw
         End Try
     End Sub
 
