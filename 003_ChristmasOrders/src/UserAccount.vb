@@ -327,7 +327,7 @@ Public Class UserAccount
         Dim strSQL As String = "SELECT [ID], [DisplayName], [Email], [PasswordSalt], [PasswordHash], [Enabled], [LockedOut], [LoginAttempts], [PasswordResetKey], [IsAdmin] FROM [UserAccounts] WHERE [PasswordResetKey] = @PasswordResetKey"
 
         Using scCommand As New SqlCommand(strSQL, Database.Connection)
-            scCommand.Parameters.Add("@PasswordResetKey", SqlDbType.VarChar).Value = strPasswordResetKey
+            scCommand.Parameters.Add("@PasswordResetKey", SqlDbType.VarChar).Value = If(strPasswordResetKey, CObj(DBNull.Value))
 
             Using drReader As SqlDataReader = scCommand.ExecuteReader()
                 Try
