@@ -67,14 +67,25 @@ Friend Class ValueSerialization
   Private Shared Function ParseTimeSpanNullable(strValue As String) As TimeSpan?
     Dim tsValue As TimeSpan
     ' "0" counts as no value, just like an empty string. The formats accept "7:30", "07:30" and
-    ' "07:30:15", and the hour part must be in 0-23.
-    If Not String.IsNullOrEmpty(strValue) AndAlso strValue <> "0" AndAlso TimeSpan.TryParseExact(strValue, {"h\:mm", "hh\:mm", "hh\:mm\:ss"}, Globalization.CultureInfo.InvariantCulture, tsValue) Then Return tsValue Else Return Nothing
+    ' "07:30:15", and hours of 24 or more are read back as total hours, such as "26:05".
+    If Not String.IsNullOrEmpty(strValue) AndAlso strValue <> "0" AndAlso (TimeSpan.TryParseExact(strValue, {"h\:mm", "hh\:mm", "hh\:mm\:ss"}, Globalization.CultureInfo.InvariantCulture, tsValue) OrElse TryParseTotalHours(strValue, tsValue)) Then Return tsValue Else Return Nothing
   End Function
   Private Shared Function ParseTimeSpan(strValue As String) As TimeSpan
     Dim tsValue As TimeSpan
     ' Empty or unparseable text returns Nothing, which a TimeSpan-typed function turns into
     ' TimeSpan.Zero.
-    If Not String.IsNullOrEmpty(strValue) AndAlso TimeSpan.TryParseExact(strValue, {"h\:mm", "hh\:mm", "hh\:mm\:ss"}, Globalization.CultureInfo.InvariantCulture, tsValue) Then Return tsValue Else Return Nothing
+    If Not String.IsNullOrEmpty(strValue) AndAlso (TimeSpan.TryParseExact(strValue, {"h\:mm", "hh\:mm", "hh\:mm\:ss"}, Globalization.CultureInfo.InvariantCulture, tsValue) OrElse TryParseTotalHours(strValue, tsValue)) Then Return tsValue Else Return Nothing
+  End Function
+  Private Shared Function TryParseTotalHours(strValue As String, ByRef tsValue As TimeSpan) As Boolean
+    'reads "hours:mm" text where the hours may be 24 or more, as SerializeTimeSpan writes it
+    Dim strParts As String() = strValue.Split(":"c)
+    Dim intHours As Integer
+    Dim intMinutes As Integer
+    If strParts.Length = 2 AndAlso Integer.TryParse(strParts(0), Globalization.NumberStyles.None, Globalization.CultureInfo.InvariantCulture, intHours) AndAlso Integer.TryParse(strParts(1), Globalization.NumberStyles.None, Globalization.CultureInfo.InvariantCulture, intMinutes) AndAlso intMinutes < 60 Then
+      tsValue = New TimeSpan(intHours, intMinutes, 0)
+      Return True
+    End If
+    Return False
   End Function
   Private Shared Function ParseDate(strValue As String) As Date
     Dim dValue As Date
