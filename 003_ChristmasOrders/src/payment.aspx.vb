@@ -75,9 +75,11 @@ Partial Public Class Payment
             EmailProcessor.SendOrderEmail(State.CurrentOrder)
         Catch ex As Exception
             Log.LogError($"An error occured while completing the order: {ex.Message}")
-        Finally
-            Response.Redirect("~\Complete.aspx")
+            lblResult.Text = "We're sorry, there was an error completing your order. Please contact us before trying again."
+            lblResult.CssClass = "text-danger"
+            Return
         End Try
+        Response.Redirect("~\Complete.aspx")
     End Sub
 
     Private Sub spStripe_PaymentProcessing(sender As Object, e As PaymentEventArgs) Handles spStripe.PaymentProcessing
@@ -139,9 +141,11 @@ Partial Public Class Payment
             End If
         Catch ex As Exception
             Log.LogError($"An error occured while completing the order: {ex.Message}")
-        Finally
-            Response.Redirect("~\Complete.aspx")
+            lblResult.Text = "We're sorry, there was an error completing your order. Please try again."
+            lblResult.CssClass = "text-danger"
+            Return
         End Try
+        Response.Redirect("~\Complete.aspx")
     End Sub
 
     Private Sub drpdwnPayments_SelectionChanged(sender As Object, e As EventArgs) Handles drpdwnPayments.SelectedIndexChanged
@@ -184,9 +188,11 @@ Partial Public Class Payment
             EmailProcessor.SendOrderEmail(State.CurrentOrder)
         Catch ex As Exception
             Log.LogError($"An error occured while completing the order: {ex.Message}")
-        Finally
-            Response.Redirect("~\Complete.aspx")
+            lblResult.Text = "We're sorry, there was an error completing your order. Please try again."
+            lblResult.CssClass = "text-danger"
+            Return
         End Try
+        Response.Redirect("~\Complete.aspx")
     End Sub
 
 #Region " OrderLineDetails "
