@@ -33,15 +33,15 @@ Friend NotInheritable Class clsIxrorioDbACCESS
 
 #Region "Order By"
 
-	' Only column names, brackets, dots, commas and spaces (e.g. "[fldAccessID] DESC") are accepted
+	' Only column names, each optionally followed by ASC or DESC (e.g. "[fldAccessID] DESC"), are accepted
 	Private Shared Function ValidateOrderBy(ByVal strOrderBy As String) As String
 
 		' \w covers letters, digits and underscore, so "fldAccessDescription DESC, [fldAccessID]"
-		' passes. Text containing quotes, semicolons, dashes or parentheses is rejected before it
-		' reaches the SQL. Column names are not checked against ACCESS, so an unknown name fails
-		' only on the server. Null or empty skips the check and comes back unchanged, so the Sort
-		' methods need a real clause from their callers.
-		If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.\s,]+$") Then
+		' passes. Further words, quotes, semicolons, dashes or parentheses are rejected before they
+		' reach the SQL. Column names are not checked against ACCESS, so an unknown name fails
+		' only on the server. Null or empty gives an ORDER BY term that leaves the rows unsorted.
+		If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
+		If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*$") Then
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
 
@@ -4249,7 +4249,7 @@ Friend NotInheritable Class clsIxrorioDbACCESS
 				ElseIf TypeOf param.Value Is DateTime
 					' Invariant formatting keeps the filter text the same under every thread
 					' culture.
-					listFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = {0}", param.Value))
+					listFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0}#", param.Value))
 				ElseIf IsNumeric(param.Value) Then
 					' The invariant number format writes 2.5 as "2.5" even where the culture uses
 					' a decimal comma.
@@ -4301,7 +4301,7 @@ Friend NotInheritable Class clsIxrorioDbACCESS
 				ElseIf TypeOf param.Value Is Boolean
 					listFilter.Add(param.ParameterName.Substring(1) & " = " & CType(param.Value, Boolean).ToString())
 				ElseIf TypeOf param.Value Is DateTime
-					listFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = {0}", param.Value))
+					listFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.DateTimeFormat, param.ParameterName.Substring(1) & " = #{0}#", param.Value))
 				ElseIf IsNumeric(param.Value) Then
 					listFilter.Add(String.Format(Globalization.CultureInfo.InvariantCulture.NumberFormat, param.ParameterName.Substring(1) & " = {0}", param.Value))
 				Else

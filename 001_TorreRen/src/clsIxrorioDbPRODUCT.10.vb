@@ -482,7 +482,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 
         Try
             ' Only column names, brackets, commas and sort keywords are allowed.
-            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "^[\w\[\]\.,\s]*$") Then
+            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^(?:\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*|\s*)$") Then
                 ' This is thrown inside the Try, so the caller receives it wrapped by the catch
                 ' below, as the InnerException.
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)

@@ -86,7 +86,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
             End If
 
             'Modify Select base on sort requirement
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             ' The parameter objects are not copied. Each one is added to this command's collection
             ' through AddRange, and a SqlParameter can belong to only one command's collection at
@@ -262,7 +262,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 			End If
 
 			'Modify Select base on sort requirement
-			strSQL &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -388,7 +388,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 				  & ", [fldProductPickedTarget], [fldProductPickedTargetWeight], [fldProductRetailReadyFixWeight], [fldProductPiecesDependent]" _
 				  & ", [fldPriceRetailPrice7], [fldPriceRetailPrice8], [fldPriceRetailPrice9], [fldPriceRetailPrice10]" _
 				  & ", [fldProductHideReplenishment], [fldProductWarningDays], [fldProductFrozen], [fldProductExport]" _
-				  & ", [fldMSAYakinikuGradeID], [fldMSAShabuShabuGradeID], [ProductIsSynch], [ProductLabel] FROM [PRODUCT] WHERE [fldProductCode] = @fldProductCode ORDER BY " & strOrderBy
+				  & ", [fldMSAYakinikuGradeID], [fldMSAShabuShabuGradeID], [ProductIsSynch], [ProductLabel] FROM [PRODUCT] WHERE [fldProductCode] = @fldProductCode" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 
@@ -514,7 +514,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 					  & ", [fldProductPickedTarget], [fldProductPickedTargetWeight], [fldProductRetailReadyFixWeight], [fldProductPiecesDependent]" _
 					  & ", [fldPriceRetailPrice7], [fldPriceRetailPrice8], [fldPriceRetailPrice9], [fldPriceRetailPrice10]" _
 					  & ", [fldProductHideReplenishment], [fldProductWarningDays], [fldProductFrozen], [fldProductExport]" _
-					  & ", [fldMSAYakinikuGradeID], [fldMSAShabuShabuGradeID], [ProductIsSynch], [ProductLabel] FROM [PRODUCT] ORDER BY " & strOrderBy
+					  & ", [fldMSAYakinikuGradeID], [fldMSAShabuShabuGradeID], [ProductIsSynch], [ProductLabel] FROM [PRODUCT]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using scCommand As New SqlCommand(strSQL, scConnection)
 

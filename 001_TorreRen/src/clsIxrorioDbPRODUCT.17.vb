@@ -301,7 +301,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 			' ORDER BY must follow the WHERE clause. strOrderBy is inserted as written, so it must
 			' be a valid ORDER BY list such as "[fldProductDescription] DESC".
 			If Not String.IsNullOrEmpty(strOrderBy) Then
-				strSql &= " ORDER BY " & strOrderBy
+				If Not String.IsNullOrEmpty(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 			End If
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection)
@@ -549,7 +549,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 							"[ProductLabel] " & _
 							"FROM [PRODUCT] " & _
 							"WHERE [fldProductCode] = @fldProductCode" & _
-							" ORDER BY " & strOrderBy
+							If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmd As SqlCommand = New SqlCommand(strSql, scConnection)
 				cmd.CommandTimeout = 15
@@ -795,7 +795,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 							"[ProductIsSynch], " & _
 							"[ProductLabel] " & _
 							"FROM [PRODUCT]" & _
-							" ORDER BY " & strOrderBy
+							If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			' The command must carry the transaction. SqlClient refuses to run a command on a
 			' connection with a pending local transaction unless the command is enlisted in it, so

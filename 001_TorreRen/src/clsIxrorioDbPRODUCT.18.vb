@@ -32,9 +32,8 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
             End If
 
             ' The sort text is appended as given, so it must already be a valid ORDER BY list,
-            ' such as "[fldProductDescription] DESC". An empty value leaves a bare ORDER BY
-            ' and the query fails.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' such as "[fldProductDescription] DESC". An empty value leaves the rows unsorted.
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             Using cmdToExecute As New SqlCommand(strSQL, scConnection, stTransaction)
                 ' Fifteen seconds, half the SqlCommand default of 30. A longer query surfaces
@@ -129,8 +128,8 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
             End If
 
             ' The sort text is appended as given, so it must be a valid ORDER BY list. An
-            ' empty value makes the query fail.
-            strSQL &= " ORDER BY " & strOrderBy
+            ' empty value leaves the rows unsorted.
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
             Using cmdToExecute As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmdToExecute.CommandTimeout = 15
@@ -418,11 +417,11 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
     End Function
 
     ''' <summary>
-    ''' Same wrapping as LikeParamfldProductCode, but only % is escaped. A Nothing argument throws at
+    ''' Same wrapping and escaping as LikeParamfldProductCode. A Nothing argument throws at
     ''' Replace.
     ''' </summary>
     Friend Shared Function LikeParamfldProductGeneralStatement(ByVal strfldProductGeneralStatement As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@fldProductGeneralStatement", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductGeneralStatement.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@fldProductGeneralStatement", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strfldProductGeneralStatement.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 #End Region

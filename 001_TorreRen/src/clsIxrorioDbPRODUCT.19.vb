@@ -28,7 +28,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 		' An empty string becomes "%%" and matches every non-null description. A Nothing argument
 		' throws at Replace, so callers must pass a string.
 		Return New SqlParameter("@fldProductDescription", SqlDbType.VarChar) With _
-			{.Value = "%" & strfldProductDescription.Replace("%", "[%]") & "%"}
+			{.Value = "%" & strfldProductDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
 	End Function
 
@@ -126,7 +126,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 		' Same escaping as LikeParamfldProductDescription: % becomes [%] and the value is wrapped
 		' in wildcards. A Nothing argument throws at Replace.
 		Return New SqlParameter("@fldProductHungStyle", SqlDbType.VarChar) With _
-			{.Value = "%" & strfldProductHungStyle.Replace("%", "[%]") & "%"}
+			{.Value = "%" & strfldProductHungStyle.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
 	End Function
 
@@ -348,7 +348,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 
 		' Same wildcard wrapping and % escaping; Nothing throws.
 		Return New SqlParameter("@fldProductPackage", SqlDbType.VarChar) With _
-			{.Value = "%" & strfldProductPackage.Replace("%", "[%]") & "%"}
+			{.Value = "%" & strfldProductPackage.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
 	End Function
 
@@ -373,7 +373,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 
 		' Same wildcard wrapping and % escaping; Nothing throws.
 		Return New SqlParameter("@fldProductGrade", SqlDbType.VarChar) With _
-			{.Value = "%" & strfldProductGrade.Replace("%", "[%]") & "%"}
+			{.Value = "%" & strfldProductGrade.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
 	End Function
 
@@ -398,7 +398,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 
 		' Same wildcard wrapping and % escaping; Nothing throws.
 		Return New SqlParameter("@fldProductAccountingCode", SqlDbType.VarChar) With _
-			{.Value = "%" & strfldProductAccountingCode.Replace("%", "[%]") & "%"}
+			{.Value = "%" & strfldProductAccountingCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
 	End Function
 
@@ -567,7 +567,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 
 		' Same wildcard wrapping and % escaping; Nothing throws.
 		Return New SqlParameter("@fldProductLevelDays2", SqlDbType.VarChar) With _
-			{.Value = "%" & strfldProductLevelDays2.Replace("%", "[%]") & "%"}
+			{.Value = "%" & strfldProductLevelDays2.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
 	End Function
 
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 
 		' Same wildcard wrapping and % escaping; Nothing throws.
 		Return New SqlParameter("@fldProductLevelDays", SqlDbType.VarChar) With _
-			{.Value = "%" & strfldProductLevelDays.Replace("%", "[%]") & "%"}
+			{.Value = "%" & strfldProductLevelDays.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
 	End Function
 
@@ -711,7 +711,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 
 		' Same wildcard wrapping and % escaping; Nothing throws.
 		Return New SqlParameter("@fldProductCustCode", SqlDbType.VarChar) With _
-			{.Value = "%" & strfldProductCustCode.Replace("%", "[%]") & "%"}
+			{.Value = "%" & strfldProductCustCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
 	End Function
 
@@ -786,7 +786,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 		' Same wildcard wrapping and % escaping. An empty search string matches every row whose
 		' allergen text is not NULL.
 		Return New SqlParameter("@fldProductNutritionAllergens", SqlDbType.VarChar) With _
-			{.Value = "%" & strfldProductNutritionAllergens.Replace("%", "[%]") & "%"}
+			{.Value = "%" & strfldProductNutritionAllergens.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
 	End Function
 
@@ -812,7 +812,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 		' Same wildcard wrapping and % escaping. An empty search string matches every row whose
 		' ingredient text is not NULL.
 		Return New SqlParameter("@fldProductNutritionIngredients", SqlDbType.VarChar) With _
-			{.Value = "%" & strfldProductNutritionIngredients.Replace("%", "[%]") & "%"}
+			{.Value = "%" & strfldProductNutritionIngredients.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
 
 	End Function
 

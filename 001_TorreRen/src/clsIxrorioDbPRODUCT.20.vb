@@ -642,7 +642,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
         ' a wildcard. For example, "50% lean" becomes "%50[%] lean%". The argument must not be
         ' Nothing, because calling Replace on Nothing throws before any parameter is built. An
         ' empty string gives "%%", which matches every non-null value.
-        paramSQL.Value = "%" & strfldProductRetailReadyDescription.Replace("%", "[%]") & "%"
+        paramSQL.Value = "%" & strfldProductRetailReadyDescription.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return paramSQL
     End Function
@@ -671,7 +671,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
         ' The same wrapping applies here: a literal % becomes [%] and the text is enclosed in
         ' %...%. A Nothing argument throws at Replace, and an empty string matches every non-null
         ' package.
-        paramSQL.Value = "%" & strfldProductRetailReadyPackage.Replace("%", "[%]") & "%"
+        paramSQL.Value = "%" & strfldProductRetailReadyPackage.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return paramSQL
     End Function
@@ -937,7 +937,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
         ' The same contains-pattern rule applies here: % is escaped as [%] and the text is wrapped
         ' in %...%. The argument must not be Nothing. The parameter name is shared with
         ' ParamProductLabel, so a command uses one form or the other.
-        paramSQL.Value = "%" & strProductLabel.Replace("%", "[%]") & "%"
+        paramSQL.Value = "%" & strProductLabel.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
         Return paramSQL
     End Function

@@ -883,12 +883,12 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
         GetDataTableSort = Nothing
 
         ' strOrderBy is placed into the SQL text as written and must be a valid ORDER BY list. An
-        ' empty string fails at the server.
+        ' empty string leaves the rows unsorted.
         Try
 
             ' Create SQL statement that will return only the record to fill the data table.
             Dim strSQLGetDataTable As String _
-            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] ORDER BY " & strOrderBy
+            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataTable, scConnection)
@@ -1026,8 +1026,8 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
 
             ' strOrderBy goes into the SQL text exactly as given, after the WHERE clause. It must
             ' be a valid ORDER BY list such as "[fldProductRetailLevel] DESC". An empty string
-            ' leaves a bare ORDER BY, which the server rejects.
-            strSQLGetDataTable += " ORDER BY " & strOrderBy
+            ' leaves the rows unsorted.
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLGetDataTable += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataTable, scConnection)
@@ -1172,7 +1172,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLGetDataTable += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLGetDataTable += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLGetDataTable += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataTable, scConnection)
@@ -1272,7 +1272,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
 
             ' Create SQL statement that will return only the record to fill the data table.
             Dim strSQLGetDataTable As String _
-            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID" & " ORDER BY " & strOrderBy
+            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataTable, scConnection)
@@ -1367,7 +1367,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
 
             ' Create SQL statement that will return only the record to fill the data table.
             Dim strSQLGetDataSet As String _
-            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] ORDER BY " & strOrderBy
+            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataSet, scConnection)
@@ -1501,7 +1501,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLGetDataSet += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLGetDataSet += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLGetDataSet += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataSet, scConnection)
@@ -1646,7 +1646,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLGetDataSet += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLGetDataSet += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLGetDataSet += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataSet, scConnection)
@@ -1746,7 +1746,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
 
             ' Create SQL statement that will return only the record to fill the data table.
             Dim strSQLGetDataSet As String _
-            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID" & " ORDER BY " & strOrderBy
+            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataSet, scConnection)
@@ -2302,7 +2302,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
 
             ' Create SQL statement that will return only the record to fill the data table.
             Dim strSQLGetDataTable As String _
-            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] ORDER BY " & strOrderBy
+            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataTable, scConnection, stTransaction)
@@ -2436,7 +2436,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLGetDataTable += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLGetDataTable += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLGetDataTable += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataTable, scConnection, stTransaction)
@@ -2581,7 +2581,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLGetDataTable += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLGetDataTable += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLGetDataTable += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataTable, scConnection, stTransaction)
@@ -2682,7 +2682,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
 
             ' Create SQL statement that will return only the record to fill the data table.
             Dim strSQLGetDataTable As String _
-            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID" & " ORDER BY " & strOrderBy
+            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataTable, scConnection, stTransaction)
@@ -2778,7 +2778,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
 
             ' Create SQL statement that will return only the record to fill the data table.
             Dim strSQLGetDataSet As String _
-            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] ORDER BY " & strOrderBy
+            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataSet, scConnection, stTransaction)
@@ -2914,7 +2914,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLGetDataSet += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLGetDataSet += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLGetDataSet += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataSet, scConnection, stTransaction)
@@ -3061,7 +3061,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLGetDataSet += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLGetDataSet += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLGetDataSet += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLGetDataSet, scConnection, stTransaction)
@@ -3392,7 +3392,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
 
             ' Create SQL statement that will return only the record to fill the data table.
             Dim strSQLFill As String _
-            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] ORDER BY " & strOrderBy
+            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLFill, scConnection)
@@ -3519,7 +3519,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLFill += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLFill += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLFill += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLFill, scConnection)
@@ -3656,7 +3656,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLFill += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLFill += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLFill += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLFill, scConnection)
@@ -3747,7 +3747,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
 
             ' Create SQL statement that will return only the record to fill the data table.
             Dim strSQLFill As String _
-            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID" & " ORDER BY " & strOrderBy
+            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] WHERE [fldProductRetailCompanyID] = @fldProductRetailCompanyID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLFill, scConnection)
@@ -3835,7 +3835,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
 
             ' Create SQL statement that will return only the record to fill the data table.
             Dim strSQLFill As String _
-            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail] ORDER BY " & strOrderBy
+            = "SELECT [fldProductRetailCompanyID], [fldProductRetailLevel] FROM [ProductRetail]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLFill, scConnection, stTransaction)
@@ -3963,7 +3963,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLFill += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLFill += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLFill += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLFill, scConnection, stTransaction)
@@ -4102,7 +4102,7 @@ Friend NotInheritable Class clsIxrorioDbProductRetail
                 strSQLFill += " WHERE " & Join(lstFilterParams.ToArray, " AND ")
             End If
 
-            strSQLFill += " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQLFill += " ORDER BY " & strOrderBy
 
             ' Create the command to get the record.
             Using cmdToExecute As SqlCommand = New SqlCommand(strSQLFill, scConnection, stTransaction)

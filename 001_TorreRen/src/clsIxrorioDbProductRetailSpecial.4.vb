@@ -35,9 +35,8 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 			End If
 			' strOrderBy goes into the SQL text as written, so it must be a valid ORDER BY list
 			' over this table's columns, e.g. "[fldProductRetailSpecialStartDate] DESC". An empty
-			' string leaves a bare ORDER BY, which SQL Server rejects; that error reaches the
-			' caller as the wrapped exception below.
-			sSQL &= " ORDER BY " & strOrderBy
+			' string leaves the rows unsorted.
+			If Not String.IsNullOrEmpty(strOrderBy) Then sSQL &= " ORDER BY " & strOrderBy
 
 			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection)
 				' A query running longer than 15 seconds is cancelled and raises a timeout, which
@@ -109,7 +108,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' </summary>
 	Friend Shared Overloads Function GetDataSetSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal strfldProductCode As String, ByVal lngfldProductRetailSpecialCompanyID As Int64) As clsIxrorioDsProductRetailSpecial
 		Try
-			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID ORDER BY " & strOrderBy
+			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] WHERE [fldProductCode] = @fldProductCode AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection)
 				cmdToExecute.CommandTimeout = 15
@@ -427,7 +426,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 	''' </summary>
 	Friend Shared Overloads Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlClient.SqlConnection, ByVal stTransaction As SqlClient.SqlTransaction) As clsIxrorioDtProductRetailSpecial
 		Try
-			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial] ORDER BY " & strOrderBy
+			Dim sSQL As String = "SELECT [fldProductCode], [fldProductRetailSpecialCompanyID], [fldProductRetailSpecialStartDate], [fldProductRetailSpecialEndDate], [fldProductRetailSpecialPrice], [fldProductRetailSpecialDateDependent], [fldProductRetailSpecialActive], [fldProductRetailSpecialCost], [ProductRetailNormalPrice], [ProductRetailNormalCost], [ProductRetailSpecialPrice], [ProductRetailSpecialCost], [ProductRetailSpecialModified] FROM [ProductRetailSpecial]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmdToExecute As SqlClient.SqlCommand = New SqlClient.SqlCommand(sSQL, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15

@@ -426,7 +426,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 			 "[ProductRetailSpecialPrice], " & _
 			 "[ProductRetailSpecialCost], " & _
 			 "[ProductRetailSpecialModified] " & _
-			 "FROM [ProductRetailSpecial] ORDER BY " & strOrderBy
+			 "FROM [ProductRetailSpecial]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 
 			Using cmdSelect As New SqlClient.SqlCommand(sSQL, scConnection)
@@ -589,7 +589,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 
 			' The sort text was checked just above. This append must stay after the check and
 			' after the WHERE clause.
-			sSQL &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then sSQL &= " ORDER BY " & strOrderBy
 
 			Using cmdSelect As New SqlClient.SqlCommand(sSQL, scConnection)
 
@@ -761,7 +761,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 			 System.Text.RegularExpressions.RegexOptions.IgnoreCase) Then _
 			 Throw New System.ApplicationException("Invalid sort order: " & strOrderBy)
 
-			sSQL &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then sSQL &= " ORDER BY " & strOrderBy
 
 			Using cmdSelect As New SqlClient.SqlCommand(sSQL, scConnection)
 
@@ -884,7 +884,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 			"FROM [ProductRetailSpecial] " & _
 			 "WHERE [fldProductCode] = @fldProductCode " & _
 			 "AND [fldProductRetailSpecialCompanyID] = @fldProductRetailSpecialCompanyID " & _
-			 "ORDER BY " & strOrderBy
+			 If(String.IsNullOrEmpty(strOrderBy), "", "ORDER BY " & strOrderBy)
 
 			Using cmdSelect As New SqlClient.SqlCommand( _
 			 sSQL, scConnection)
@@ -998,7 +998,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 			 "[ProductRetailSpecialPrice], " & _
 			 "[ProductRetailSpecialCost], " & _
 			 "[ProductRetailSpecialModified] " & _
-			 "FROM [ProductRetailSpecial] ORDER BY " & strOrderBy
+			 "FROM [ProductRetailSpecial]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmdSelect As New SqlClient.SqlCommand( _
 			 sSQL, scConnection, stTransaction)

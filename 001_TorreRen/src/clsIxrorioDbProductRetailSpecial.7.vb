@@ -113,8 +113,8 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 			End If
 
 			' strOrderBy is appended verbatim as SQL text, after any WHERE clause. An empty value
-			' leaves a bare ORDER BY, and the query fails with a syntax error.
-			strSql &= " ORDER BY " & strOrderBy
+			' leaves the rows unsorted.
+			If Not String.IsNullOrEmpty(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
@@ -231,7 +231,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 				strSql &= " WHERE " & Join(astrWhere.ToArray, " AND ")
 			End If
 
-			strSql &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
 			Using cmdToExecute As SqlCommand = New SqlCommand(strSql, scConnection, stTransaction)
 				cmdToExecute.CommandTimeout = 15
@@ -583,7 +583,7 @@ Partial Friend NotInheritable Class clsIxrorioDbProductRetailSpecial
 
 		spParam.ParameterName = "@fldProductCode"
 		spParam.SqlDbType = SqlDbType.VarChar
-		spParam.Value = "%" & strfldProductCode.Replace("%", "[%]") & "%"
+		spParam.Value = "%" & strfldProductCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 
 		Return spParam
 	End Function

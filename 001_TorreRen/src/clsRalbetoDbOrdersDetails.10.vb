@@ -166,7 +166,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' Nothing, since Replace is called on it.
     ''' </summary>
     Friend Shared Function LikeParamOrderItemType(strOrderItemType As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@OrderItemType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strOrderItemType.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@OrderItemType", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strOrderItemType.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
@@ -250,7 +250,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' Nothing.
     ''' </summary>
     Friend Shared Function LikeParamPriceChangeReason(strPriceChangeReason As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@PriceChangeReason", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strPriceChangeReason.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@PriceChangeReason", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strPriceChangeReason.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
@@ -282,7 +282,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' Nothing.
     ''' </summary>
     Friend Shared Function LikeParamOrderItemNote(strOrderItemNote As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@OrderItemNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strOrderItemNote.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@OrderItemNote", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strOrderItemNote.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
@@ -323,7 +323,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' Nothing, even though ParamOrderItemPickInfo accepts Nothing.
     ''' </summary>
     Friend Shared Function LikeParamOrderItemPickInfo(strOrderItemPickInfo As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@OrderItemPickInfo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strOrderItemPickInfo.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@OrderItemPickInfo", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strOrderItemPickInfo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
@@ -363,7 +363,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' Nothing.
     ''' </summary>
     Friend Shared Function LikeParamOrderItemStatusCode(strOrderItemStatusCode As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@OrderItemStatusCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strOrderItemStatusCode.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@OrderItemStatusCode", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strOrderItemStatusCode.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' ParamOrdersDetailBatchNo. The input must not be Nothing.
     ''' </summary>
     Friend Shared Function LikeParamOrdersDetailBatchNo(strOrdersDetailBatchNo As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@OrdersDetailBatchNo", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strOrdersDetailBatchNo.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@OrdersDetailBatchNo", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strOrdersDetailBatchNo.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>
@@ -512,7 +512,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
     ''' ParamOrdersDetailLockMachine. The input must not be Nothing.
     ''' </summary>
     Friend Shared Function LikeParamOrdersDetailLockMachine(strOrdersDetailLockMachine As String) As SqlParameter
-        Return New SqlParameter With {.ParameterName = "@OrdersDetailLockMachine", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strOrdersDetailLockMachine.Replace("%", "[%]") & "%"}
+        Return New SqlParameter With {.ParameterName = "@OrdersDetailLockMachine", .SqlDbType = SqlDbType.NVarChar, .Value = "%" & strOrdersDetailLockMachine.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     ''' <summary>

@@ -5,14 +5,14 @@ Imports TorreRen.Data
 Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
 	''' <summary>
-	''' Accepts only letters, digits, underscores, whitespace, square brackets, commas and periods.
-	''' For example "[OrderID] DESC, ProductID" passes and "OrderID - 1" fails because of '-'. A
-	''' null or empty expression skips the check and does not throw.
+	''' Accepts only a comma-separated list of column names, each optionally followed by ASC or DESC.
+	''' For example "[OrderID] DESC, ProductID" passes and "OrderID - 1" fails. A null or empty
+	''' expression skips the check and does not throw.
 	''' </summary>
 	Private Shared Sub CheckOrderByClause(strOrderBy As String)
-		' The pattern is anchored with ^ and $, so every character of the expression must be in
-		' the allowed set, not just a prefix of it.
-		If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "^[\w\s\[\],\.]+$")) Then Throw (New ApplicationException("Invalid sort expression: " & strOrderBy))
+		' The pattern is anchored with ^ and $, so the whole expression must be such a list, not
+		' just a prefix of it.
+		If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*$")) Then Throw (New ApplicationException("Invalid sort expression: " & strOrderBy))
 	End Sub
 
 	Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrdersDetails

@@ -162,7 +162,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 "[OrdersDetailLockMachine], [OrdersDetailLevelUpdated], " &
                 "[OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] " &
              "FROM [OrdersDetails] " &
-             "ORDER BY " & strOrderBy
+             If(String.IsNullOrEmpty(strOrderBy), "", "ORDER BY " & strOrderBy)
 
             ' Create a new SQL-Command cmCommand with text strSql and connection scConnection
             Using cmCommand As New SqlClient.SqlCommand(cstrSql, scConnection, stTransaction)
@@ -320,7 +320,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             ' This is appended after the WHERE clause, since ORDER BY must follow it in SQL, and
             ' CheckOrderBy must stay ahead of the concatenation. For example, "[ProductID] DESC"
             ' gives "... WHERE [OrderID] = @OrderID ORDER BY [ProductID] DESC".
-            strSql &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
             ' Create a new SQL-Command cmCommand with text strSql and connection scConnection
             Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -478,7 +478,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             ' CheckOrderBy limits the characters in the clause and compares its words with the
             ' table's columns and sort keywords. A clause that is still malformed reaches SQL
             ' Server, fails there, and is wrapped below.
-            strSql &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
 
             ' Create a new SQL-Command cmCommand with text strSql and connection scConnection
             Using cmCommand As New SqlClient.SqlCommand(strSql, scConnection, stTransaction)
@@ -592,7 +592,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 "[OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] " &
              "FROM [OrdersDetails] " &
              "WHERE [OrderID] = @OrderID AND [ProductID] = @ProductID " &
-             "ORDER BY " & strOrderBy
+             If(String.IsNullOrEmpty(strOrderBy), "", "ORDER BY " & strOrderBy)
 
             ' Create a new SQL-Command cmCommand with text strSql and connection scConnection
             Using cmCommand As New SqlClient.SqlCommand(cstrSql, scConnection, stTransaction)
@@ -699,7 +699,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
                 "[OrdersDetailLockMachine], [OrdersDetailLevelUpdated], " &
                 "[OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] " &
              "FROM [OrdersDetails] " &
-             "ORDER BY " & strOrderBy
+             If(String.IsNullOrEmpty(strOrderBy), "", "ORDER BY " & strOrderBy)
 
             ' Create a new SQL-Command cmCommand with text strSql and connection scConnection
             Using cmCommand As New SqlClient.SqlCommand(cstrSql, scConnection, stTransaction)

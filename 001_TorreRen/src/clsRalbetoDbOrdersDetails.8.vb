@@ -53,10 +53,10 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             ' = @ProductID"; conditions are always joined with AND, never OR.
             If asParamText.Count > 0 Then strCommandText &= " WHERE " & Join(asParamText.ToArray, " AND ")
 
-            ' Only letters, digits, underscore, whitespace, square brackets, commas and dots pass.
-            ' So "[OrderID] DESC, [ProductID]" is accepted, while text with a semicolon, quote,
-            ' hyphen or parenthesis is refused before it reaches the command text.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
+            ' Only a comma-separated list of column names, each optionally followed by ASC or DESC,
+            ' passes. So "[OrderID] DESC, [ProductID]" is accepted, while further words or text with
+            ' a semicolon, quote, hyphen or parenthesis is refused before it reaches the command text.
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^(?:\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*|\s*)$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             ' This is appended after the WHERE clause because SQL Server requires ORDER BY to
             ' follow WHERE.
@@ -195,7 +195,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             ' requires.
             If asParamText.Count > 0 Then strCommandText &= " WHERE " & Join(asParamText.ToArray, " AND ")
 
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^(?:\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*|\s*)$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             If Not String.IsNullOrEmpty(strOrderBy) Then strCommandText &= " ORDER BY " & strOrderBy
 
@@ -462,7 +462,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
         Try
             ' The sort text is checked before the command text is built, since it is concatenated
             ' straight into the SQL.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^(?:\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*|\s*)$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 
             '------------------------------------------------------------------
@@ -575,7 +575,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             If asParamText.Count > 0 Then strCommandText &= " WHERE " & Join(asParamText.ToArray, " AND ")
             ' The check runs after the WHERE clause is built but before ORDER BY is appended, so
             ' refused text never reaches the command.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "^[\w\s\[\],.]*$") Then _
+            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^(?:\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*|\s*)$") Then _
                 Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
             If Not String.IsNullOrEmpty(strOrderBy) Then strCommandText &= " ORDER BY " & strOrderBy
             Using scmCmd As New SqlClient.SqlCommand(strCommandText, scConnection)

@@ -42,7 +42,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
 			If lsCriterias.Count > 0 Then strSQL &= " WHERE " & Join(lsCriterias.ToArray(), " AND ")
 
-			strSQL &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlCommand(strSQL, scConnection)
 				cmCommand.CommandTimeout = 15
@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [OrderID], [ProductID], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemWeight], [OrderItemQuantity], [ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderDetailsID], [OrderItemPickInfo], [OrderItemCost], [OrderItemStatusCode], [OrderItemReady], [OrderItemIsProduced], [OrdersDetailMinBBD], [OrdersDetailMaxBBD], [OrdersDetailBatchNo], [OrdersDetailLock], [OrdersDetailLockDate], [OrdersDetailLockMachine], [OrdersDetailLevelUpdated], [OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] FROM [OrdersDetails] WHERE [OrderID] = @OrderID AND [ProductID] = @ProductID ORDER BY " & strOrderBy
+			strSQL = "SELECT [OrderID], [ProductID], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemWeight], [OrderItemQuantity], [ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderDetailsID], [OrderItemPickInfo], [OrderItemCost], [OrderItemStatusCode], [OrderItemReady], [OrderItemIsProduced], [OrdersDetailMinBBD], [OrdersDetailMaxBBD], [OrdersDetailBatchNo], [OrdersDetailLock], [OrdersDetailLockDate], [OrdersDetailLockMachine], [OrdersDetailLevelUpdated], [OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] FROM [OrdersDetails] WHERE [OrderID] = @OrderID AND [ProductID] = @ProductID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmCommand As New SqlCommand(strSQL, scConnection)
 				cmCommand.CommandTimeout = 15
@@ -186,7 +186,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 		Try
 			Dim strSQL As String
 
-			strSQL = "SELECT [OrderID], [ProductID], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemWeight], [OrderItemQuantity], [ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderDetailsID], [OrderItemPickInfo], [OrderItemCost], [OrderItemStatusCode], [OrderItemReady], [OrderItemIsProduced], [OrdersDetailMinBBD], [OrdersDetailMaxBBD], [OrdersDetailBatchNo], [OrdersDetailLock], [OrdersDetailLockDate], [OrdersDetailLockMachine], [OrdersDetailLevelUpdated], [OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] FROM [OrdersDetails] ORDER BY " & strOrderBy
+			strSQL = "SELECT [OrderID], [ProductID], [OrderItemType], [ItemUnitPrice], [ItemQuantity], [OrderItemWeight], [OrderItemQuantity], [ProductPick], [PriceChangeReason], [OrderItemWeightBased], [InPickingList], [OrderItemNote], [OrderDetailsID], [OrderItemPickInfo], [OrderItemCost], [OrderItemStatusCode], [OrderItemReady], [OrderItemIsProduced], [OrdersDetailMinBBD], [OrdersDetailMaxBBD], [OrdersDetailBatchNo], [OrdersDetailLock], [OrdersDetailLockDate], [OrdersDetailLockMachine], [OrdersDetailLevelUpdated], [OrdersDetailCartonCount], [OrdersDetailCartonPicked], [OrdersDetailOnlineLineID] FROM [OrdersDetails]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 15
@@ -287,7 +287,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
 			If lsCriterias.Count > 0 Then strSQL &= " WHERE " & Join(lsCriterias.ToArray(), " AND ")
 
-			strSQL &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 15
@@ -435,7 +435,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 
 			If lsCriterias.Count > 0 Then strSQL &= " WHERE " & Join(lsCriterias.ToArray(), " AND ")
 
-			strSQL &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
 
 			Using cmCommand As New SqlCommand(strSQL, scConnection, stTransaction)
 				cmCommand.CommandTimeout = 15

@@ -296,7 +296,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         Try
             ' strOrderBy is inserted verbatim as SQL text, not as a parameter. It must be a valid
             ' ORDER BY list, for example "[OrderID] DESC".
-            strSql = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessBranchID], [MincomAxis] FROM [SpotlessProcessedOrders] ORDER BY " & strOrderBy
+            strSql = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessBranchID], [MincomAxis] FROM [SpotlessProcessedOrders]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
             Using cmdCommand As New SqlCommand(strSql, scConnection)
                 cmdCommand.CommandTimeout = 15
                 Using m_daAdapter As New SqlDataAdapter(cmdCommand)
@@ -378,7 +378,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
             End If
             ' ORDER BY has to come after the WHERE clause, so it is appended only once the filter
             ' is built.
-            strSql &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
             Using cmdCommand As New SqlCommand(strSql, scConnection)
                 cmdCommand.CommandTimeout = 15
                 cmdCommand.Parameters.AddRange(aspParams)
@@ -469,7 +469,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
                 strSql &= " WHERE " & Join(alstWhere.ToArray(), " AND ")
             End If
             ' ORDER BY has to follow the WHERE clause, so it is appended last.
-            strSql &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSql &= " ORDER BY " & strOrderBy
             Using cmdCommand As New SqlCommand(strSql, scConnection)
                 cmdCommand.CommandTimeout = 15
                 cmdCommand.Parameters.AddRange(aspParams)
@@ -521,7 +521,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         Dim strSql As String
 
         Try
-            strSql = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessBranchID], [MincomAxis] FROM [SpotlessProcessedOrders] WHERE [SpotlessID] = @SpotlessID ORDER BY " & strOrderBy
+            strSql = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessBranchID], [MincomAxis] FROM [SpotlessProcessedOrders] WHERE [SpotlessID] = @SpotlessID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
             Using cmdCommand As New SqlCommand(strSql, scConnection)
                 cmdCommand.CommandTimeout = 15
                 cmdCommand.Parameters.AddWithValue("@SpotlessID", intSpotlessID)

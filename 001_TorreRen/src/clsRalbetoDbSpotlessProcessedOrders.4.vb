@@ -274,9 +274,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 		Try
 
 			' The sort expression is placed into the statement text as given, not passed as a
-			' parameter. An empty or Nothing value leaves a trailing "ORDER BY" and the query
-			' fails with a syntax error.
-			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessBranchID], [MincomAxis] FROM [SpotlessProcessedOrders] ORDER BY " & strOrderBy
+			' parameter. An empty or Nothing value leaves the rows unsorted.
+			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessBranchID], [MincomAxis] FROM [SpotlessProcessedOrders]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmdTemp As New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -352,9 +351,8 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 				strFullSQL &= " WHERE " & Join(listParamClauses.ToArray(), " AND ")
 
 			' ORDER BY is appended after the WHERE clause because SQL requires it to follow WHERE.
-			' An empty or Nothing sort expression leaves a bare "ORDER BY", which fails as a
-			' syntax error and is reported through the wrapper below.
-			strFullSQL &= " ORDER BY " & strOrderBy
+			' An empty or Nothing sort expression leaves the rows unsorted.
+			If Not String.IsNullOrEmpty(strOrderBy) Then strFullSQL &= " ORDER BY " & strOrderBy
 
 			Using cmdTemp As New SqlCommand(strFullSQL, scConnection, stTransaction)
 
@@ -409,7 +407,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 			ByVal stTransaction As SqlTransaction, ByVal intSpotlessID As Integer) As clsRalbetoDtSpotlessProcessedOrders
 		Try
 
-			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessBranchID], [MincomAxis] FROM [SpotlessProcessedOrders] WHERE [SpotlessID] = @SpotlessID ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessBranchID], [MincomAxis] FROM [SpotlessProcessedOrders] WHERE [SpotlessID] = @SpotlessID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmdTemp As New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -493,7 +491,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
 			' The sort is appended after the mixed LIKE and equality filters, as WHERE must come
 			' before ORDER BY.
-			strFullSQL &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then strFullSQL &= " ORDER BY " & strOrderBy
 
 			Using cmdTemp As New SqlCommand(strFullSQL, scConnection, stTransaction)
 
@@ -603,7 +601,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
 			' The sort expression is joined directly after ORDER BY with no WHERE clause, so all
 			' rows are returned in the requested order.
-			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessBranchID], [MincomAxis] FROM [SpotlessProcessedOrders] ORDER BY " & strOrderBy
+			Dim strSQL As String = "SELECT [SpotlessID], [PayloadID], [OrderID], [BuyerOrderID], [SpotlessBranchID], [MincomAxis] FROM [SpotlessProcessedOrders]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 
 			Using cmdTemp As New SqlCommand(strSQL, scConnection, stTransaction)
 
@@ -742,7 +740,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 				strFullSQL &= " WHERE " & Join(listParamClauses.ToArray(), " AND ")
 
 			' The sort must be appended last, after any WHERE clause that was built above.
-			strFullSQL &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then strFullSQL &= " ORDER BY " & strOrderBy
 
 			Using cmdTemp As New SqlCommand(strFullSQL, scConnection, stTransaction)
 
@@ -893,7 +891,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
 
 			' The sort expression follows the combined filters; an empty value breaks the
 			' statement.
-			strFullSQL &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then strFullSQL &= " ORDER BY " & strOrderBy
 
 			Using cmdTemp As New SqlCommand(strFullSQL, scConnection, stTransaction)
 

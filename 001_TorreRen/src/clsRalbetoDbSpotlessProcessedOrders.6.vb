@@ -239,7 +239,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         ' The value is wrapped in wildcards for a LIKE pattern, and only '%' is escaped, so
         ' "5%" becomes "%5[%]%". '_' and '[' keep their LIKE meaning. A Nothing argument
         ' throws NullReferenceException.
-        Return New SqlParameter() With {.ParameterName = "@PayloadID", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strPayloadID.Replace("%", "[%]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@PayloadID", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strPayloadID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     Friend Shared Function ParamOrderID(intOrderID As Int32) As SqlParameter
         Return New SqlParameter() With {.ParameterName = "@OrderID", .SqlDbType = SqlDbType.Int, .Value = intOrderID}
@@ -248,7 +248,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         Return New SqlParameter() With {.ParameterName = "@BuyerOrderID", .SqlDbType = SqlDbType.VarChar, .Value = strBuyerOrderID}
     End Function
     Friend Shared Function LikeParamBuyerOrderID(strBuyerOrderID As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@BuyerOrderID", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strBuyerOrderID.Replace("%", "[%]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@BuyerOrderID", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strBuyerOrderID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     Friend Shared Function ParamSpotlessBranchID(strSpotlessBranchID As String) As SqlParameter
         Dim spReturn As New SqlParameter()
@@ -264,7 +264,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         Return spReturn
     End Function
     Friend Shared Function LikeParamSpotlessBranchID(strSpotlessBranchID As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@SpotlessBranchID", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSpotlessBranchID.Replace("%", "[%]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@SpotlessBranchID", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strSpotlessBranchID.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
     Friend Shared Function ParamMincomAxis(strMincomAxis As String) As SqlParameter
         Dim spReturn As New SqlParameter()
@@ -280,7 +280,7 @@ Partial Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrders
         Return spReturn
     End Function
     Friend Shared Function LikeParamMincomAxis(strMincomAxis As String) As SqlParameter
-        Return New SqlParameter() With {.ParameterName = "@MincomAxis", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strMincomAxis.Replace("%", "[%]") & "%"}
+        Return New SqlParameter() With {.ParameterName = "@MincomAxis", .SqlDbType = SqlDbType.VarChar, .Value = "%" & strMincomAxis.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 #End Region

@@ -603,14 +603,13 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 
 	''' <summary>
 	''' strOrderBy is appended after ORDER BY unchanged, so it must be a valid SQL order list
-	''' such as "[LineNumber] DESC". An empty string leaves a bare ORDER BY, which SQL Server
-	''' rejects.
+	''' such as "[LineNumber] DESC". An empty string leaves the rows unsorted.
 	''' </summary>
 	Friend Shared Function GetDataTableSort(ByVal strOrderBy As String, ByVal scConnection As SqlConnection) As clsRalbetoDtSpotlessProcessedOrdersItems
 
 		Try
 			'Return values to a data table
-			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] ORDER BY " & strOrderBy
+			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
 
@@ -691,7 +690,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
 			' This must stay after the WHERE text; appending it earlier would place the
 			' conditions after ORDER BY.
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
@@ -779,7 +778,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				End If
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
@@ -840,7 +839,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 
 		Try
 			'Return values to a data table
-			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & strOrderBy
+			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] WHERE [SpotlessItemID] = @SpotlessItemID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
 				cmdSql.Parameters.AddWithValue("@SpotlessItemID", intSpotlessItemID)
@@ -894,7 +893,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 
 		Try
 			'Return values to a data set
-			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] ORDER BY " & strOrderBy
+			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
 
@@ -968,7 +967,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				_lstCols.Add("[" & prm.ParameterName.Trim(CChar("@"c)) & "] = " & prm.ParameterName)
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
@@ -1052,7 +1051,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				End If
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
@@ -1106,7 +1105,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 
 		Try
 			'Return values to a data set
-			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & strOrderBy
+			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] WHERE [SpotlessItemID] = @SpotlessItemID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
 				cmdSql.Parameters.AddWithValue("@SpotlessItemID", intSpotlessItemID)
@@ -1438,7 +1437,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 
 		Try
 			'Return values to a data table
-			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] ORDER BY " & strOrderBy
+			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection, stTransaction)
 				cmdSql.CommandTimeout = 15
 
@@ -1512,7 +1511,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				_lstCols.Add("[" & prm.ParameterName.Trim(CChar("@"c)) & "] = " & prm.ParameterName)
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection, stTransaction)
 				cmdSql.CommandTimeout = 15
@@ -1596,7 +1595,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				End If
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection, stTransaction)
 				cmdSql.CommandTimeout = 15
@@ -1650,7 +1649,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 
 		Try
 			'Return values to a data table
-			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & strOrderBy
+			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] WHERE [SpotlessItemID] = @SpotlessItemID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection, stTransaction)
 				cmdSql.CommandTimeout = 15
 				cmdSql.Parameters.AddWithValue("@SpotlessItemID", intSpotlessItemID)
@@ -1705,7 +1704,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 
 		Try
 			'Return values to a data set
-			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] ORDER BY " & strOrderBy
+			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection, stTransaction)
 				cmdSql.CommandTimeout = 15
 
@@ -1776,7 +1775,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				_lstCols.Add("[" & prm.ParameterName.Trim(CChar("@"c)) & "] = " & prm.ParameterName)
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection, stTransaction)
 				cmdSql.CommandTimeout = 15
@@ -1857,7 +1856,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				End If
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection, stTransaction)
 				cmdSql.CommandTimeout = 15
@@ -2042,7 +2041,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 
 		Try
 			'Return values to a data set
-			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] ORDER BY " & strOrderBy
+			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
 
@@ -2109,7 +2108,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				_lstCols.Add("[" & prm.ParameterName.Trim(CChar("@"c)) & "] = " & prm.ParameterName)
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
@@ -2185,7 +2184,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				End If
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
@@ -2235,7 +2234,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 
 		Try
 			'Return values to a data set
-			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] WHERE [SpotlessItemID] = @SpotlessItemID ORDER BY " & strOrderBy
+			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] WHERE [SpotlessItemID] = @SpotlessItemID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection)
 				cmdSql.CommandTimeout = 15
 				cmdSql.Parameters.AddWithValue("@SpotlessItemID", intSpotlessItemID)
@@ -2282,7 +2281,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 
 		Try
 			'Return values to a data set
-			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems] ORDER BY " & strOrderBy
+			Dim _strSqlSelect As String = "SELECT [SpotlessItemID], [OrderID], [ProductID], [LineNumber] FROM [SpotlessProcessedOrdersItems]" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection, stTransaction)
 				cmdSql.CommandTimeout = 15
 
@@ -2345,7 +2344,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				_lstCols.Add("[" & prm.ParameterName.Trim(CChar("@"c)) & "] = " & prm.ParameterName)
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection, stTransaction)
 				cmdSql.CommandTimeout = 15
@@ -2418,7 +2417,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 				End If
 			Next
 			If _lstCols.Count > 0 Then _strSqlSelect &= " WHERE " & Join(_lstCols.ToArray, " AND ")
-			_strSqlSelect &= " ORDER BY " & strOrderBy
+			If Not String.IsNullOrEmpty(strOrderBy) Then _strSqlSelect &= " ORDER BY " & strOrderBy
 
 			Using cmdSql As SqlCommand = New SqlCommand(_strSqlSelect, scConnection, stTransaction)
 				cmdSql.CommandTimeout = 15
@@ -2737,7 +2736,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessProcessedOrdersItems
 		Return New SqlParameter With {
 			.ParameterName = "@LineNumber",
 			.SqlDbType = SqlDbType.VarChar,
-			.Value = "%" & strLineNumber.Replace("%", "[%]") & "%"
+			.Value = "%" & strLineNumber.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"
 		}
 	End Function
 

@@ -769,7 +769,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             Dim strSQL As String = _
               "SELECT [SpotlessUnitOfMeasureID], [RalbetoUom], [SpotlessUom] " & _
               "FROM [SpotlessUnitOfMeasure] " & _
-              "ORDER BY " & strOrderBy
+              If(String.IsNullOrEmpty(strOrderBy), "", "ORDER BY " & strOrderBy)
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
                 Using da As New SqlDataAdapter(cmd)
@@ -855,7 +855,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             End If
             ' ORDER BY must be appended after the optional WHERE. Reversing these two steps
             ' produces SQL the server rejects.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
@@ -949,7 +949,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             End If
             ' The order list is appended after the LIKE conditions and is used exactly as
             ' given.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
@@ -1014,7 +1014,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             Dim strSQL As String = _
               "SELECT [SpotlessUnitOfMeasureID], [RalbetoUom], [SpotlessUom] " & _
               "FROM [SpotlessUnitOfMeasure] " & _
-              "WHERE [SpotlessUnitOfMeasureID] = @SpotlessUnitOfMeasureID ORDER BY " & strOrderBy
+              "WHERE [SpotlessUnitOfMeasureID] = @SpotlessUnitOfMeasureID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
             ' strOrderBy follows the key condition in the SQL text. It decides the order only
             ' among rows that share this key.
             Using cmd As New SqlCommand(strSQL, scConnection)
@@ -1076,7 +1076,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             Dim strSQL As String = _
               "SELECT [SpotlessUnitOfMeasureID], [RalbetoUom], [SpotlessUom] " & _
               "FROM [SpotlessUnitOfMeasure] " & _
-              "ORDER BY " & strOrderBy
+              If(String.IsNullOrEmpty(strOrderBy), "", "ORDER BY " & strOrderBy)
             ' strOrderBy is inserted as given, after "ORDER BY".
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
@@ -1158,7 +1158,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
                 strSQL &= " WHERE " & Join(alstrFields.ToArray, " AND ")
             End If
             ' The ORDER BY goes after the optional WHERE, and strOrderBy is used as given.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
@@ -1248,7 +1248,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
                 strSQL &= " WHERE " & Join(alstrFields.ToArray, " AND ")
             End If
             ' The sort list is appended last and used exactly as given.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
@@ -1312,7 +1312,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             Dim strSQL As String = _
               "SELECT [SpotlessUnitOfMeasureID], [RalbetoUom], [SpotlessUom] " & _
               "FROM [SpotlessUnitOfMeasure] " & _
-              "WHERE [SpotlessUnitOfMeasureID] = @SpotlessUnitOfMeasureID ORDER BY " & strOrderBy
+              "WHERE [SpotlessUnitOfMeasureID] = @SpotlessUnitOfMeasureID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
             ' strOrderBy follows the key condition directly in the SQL text.
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
@@ -1668,7 +1668,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             Dim strSQL As String = _
               "SELECT [SpotlessUnitOfMeasureID], [RalbetoUom], [SpotlessUom] " & _
               "FROM [SpotlessUnitOfMeasure] " & _
-              "ORDER BY " & strOrderBy
+              If(String.IsNullOrEmpty(strOrderBy), "", "ORDER BY " & strOrderBy)
             ' The sorted read runs in stTransaction, like every other transactional overload.
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -1753,7 +1753,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
                 strSQL &= " WHERE " & Join(alstrFields.ToArray, " AND ")
             End If
             ' strOrderBy is appended as given, after the WHERE.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -1847,7 +1847,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
                 strSQL &= " WHERE " & Join(alstrFields.ToArray, " AND ")
             End If
             ' The order list must come after the WHERE.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -1914,7 +1914,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             Dim strSQL As String = _
               "SELECT [SpotlessUnitOfMeasureID], [RalbetoUom], [SpotlessUom] " & _
               "FROM [SpotlessUnitOfMeasure] " & _
-              "WHERE [SpotlessUnitOfMeasureID] = @SpotlessUnitOfMeasureID ORDER BY " & strOrderBy
+              "WHERE [SpotlessUnitOfMeasureID] = @SpotlessUnitOfMeasureID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
             ' The sorted read by key runs inside stTransaction.
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -1976,7 +1976,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             Dim strSQL As String = _
               "SELECT [SpotlessUnitOfMeasureID], [RalbetoUom], [SpotlessUom] " & _
               "FROM [SpotlessUnitOfMeasure] " & _
-              "ORDER BY " & strOrderBy
+              If(String.IsNullOrEmpty(strOrderBy), "", "ORDER BY " & strOrderBy)
             ' The sorted data-set read runs inside stTransaction.
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -2060,7 +2060,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
                 strSQL &= " WHERE " & Join(alstrFields.ToArray, " AND ")
             End If
             ' The order list is appended as given.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -2155,7 +2155,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
                 strSQL &= " WHERE " & Join(alstrFields.ToArray, " AND ")
             End If
             ' strOrderBy goes into the SQL text as given.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -2365,7 +2365,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             Dim strSQL As String = _
               "SELECT [SpotlessUnitOfMeasureID], [RalbetoUom], [SpotlessUom] " & _
               "FROM [SpotlessUnitOfMeasure] " & _
-              "ORDER BY " & strOrderBy
+              If(String.IsNullOrEmpty(strOrderBy), "", "ORDER BY " & strOrderBy)
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
                 Using da As New SqlDataAdapter(cmd)
@@ -2442,7 +2442,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
                 strSQL &= " WHERE " & Join(alstrFields.ToArray, " AND ")
             End If
             ' strOrderBy is appended as given.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
@@ -2528,7 +2528,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
                 strSQL &= " WHERE " & Join(alstrFields.ToArray, " AND ")
             End If
             ' The order list is appended after the WHERE.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
@@ -2588,7 +2588,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             Dim strSQL As String = _
               "SELECT [SpotlessUnitOfMeasureID], [RalbetoUom], [SpotlessUom] " & _
               "FROM [SpotlessUnitOfMeasure] " & _
-              "WHERE [SpotlessUnitOfMeasureID] = @SpotlessUnitOfMeasureID ORDER BY " & strOrderBy
+              "WHERE [SpotlessUnitOfMeasureID] = @SpotlessUnitOfMeasureID" & If(String.IsNullOrEmpty(strOrderBy), "", " ORDER BY " & strOrderBy)
             ' The key is bound as an Int parameter inferred from the Integer argument.
             Using cmd As New SqlCommand(strSQL, scConnection)
                 cmd.CommandTimeout = 15
@@ -2643,7 +2643,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
             Dim strSQL As String = _
               "SELECT [SpotlessUnitOfMeasureID], [RalbetoUom], [SpotlessUom] " & _
               "FROM [SpotlessUnitOfMeasure] " & _
-              "ORDER BY " & strOrderBy
+              If(String.IsNullOrEmpty(strOrderBy), "", "ORDER BY " & strOrderBy)
             ' The sorted read runs inside stTransaction.
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -2721,7 +2721,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
                 strSQL &= " WHERE " & Join(alstrFields.ToArray, " AND ")
             End If
             ' The order list must follow the WHERE.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -2807,7 +2807,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
                 strSQL &= " WHERE " & Join(alstrFields.ToArray, " AND ")
             End If
             ' strOrderBy is appended as given.
-            strSQL &= " ORDER BY " & strOrderBy
+            If Not String.IsNullOrEmpty(strOrderBy) Then strSQL &= " ORDER BY " & strOrderBy
             ' Create and execute SQL command.
             Using cmd As New SqlCommand(strSQL, scConnection, stTransaction)
                 cmd.CommandTimeout = 15
@@ -3152,7 +3152,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
         Return New SqlParameter With _
                {.ParameterName = "@RalbetoUom", _
                 .SqlDbType = SqlDbType.VarChar, _
-                .Value = "%" & strRalbetoUom.Replace("%", "[%]") & "%"}
+                .Value = "%" & strRalbetoUom.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
     Friend Shared Function ParamSpotlessUom( _
@@ -3174,7 +3174,7 @@ Friend NotInheritable Class clsRalbetoDbSpotlessUnitOfMeasure
         Return New SqlParameter With _
                {.ParameterName = "@SpotlessUom", _
                 .SqlDbType = SqlDbType.VarChar, _
-                .Value = "%" & strSpotlessUom.Replace("%", "[%]") & "%"}
+                .Value = "%" & strSpotlessUom.Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]") & "%"}
     End Function
 
 
