@@ -817,22 +817,21 @@ Public Class RALBETOImport
         End If
 
         ' The text filters are substring matches. A backslash is escaped first, so the escapes
-        ' added for %, [ and ] are not doubled. For example, "50%" becomes "%50\%%".
-        ' Underscore is not escaped and still matches any single character. An empty string
-        ' matches every non-NULL value, while Nothing adds no filter.
+        ' added for %, [, ] and _ are not doubled. For example, "50%" becomes "%50\%%".
+        ' An empty string matches every non-NULL value, while Nothing adds no filter.
         If strOrderNotes IsNot Nothing Then
             lstCriteria.Add("[OrderNote] LIKE @OrderNotes ESCAPE '\'")
-            lstParameters.Add(New SqlClient.SqlParameter("@OrderNotes", SqlDbType.NVarChar) With {.Value = "%" & strOrderNotes.Replace("\", "\\").Replace("%", "\%").Replace("[", "\[").Replace("]", "\]") & "%"})
+            lstParameters.Add(New SqlClient.SqlParameter("@OrderNotes", SqlDbType.NVarChar) With {.Value = "%" & strOrderNotes.Replace("\", "\\").Replace("%", "\%").Replace("[", "\[").Replace("]", "\]").Replace("_", "\_") & "%"})
         End If
 
         If strOrderSource IsNot Nothing Then
             lstCriteria.Add("[OrderSource] LIKE @OrderSource ESCAPE '\'")
-            lstParameters.Add(New SqlClient.SqlParameter("@OrderSource", SqlDbType.NVarChar) With {.Value = "%" & strOrderSource.Replace("\", "\\").Replace("%", "\%").Replace("[", "\[").Replace("]", "\]") & "%"})
+            lstParameters.Add(New SqlClient.SqlParameter("@OrderSource", SqlDbType.NVarChar) With {.Value = "%" & strOrderSource.Replace("\", "\\").Replace("%", "\%").Replace("[", "\[").Replace("]", "\]").Replace("_", "\_") & "%"})
         End If
 
         If strOrderCreationSource IsNot Nothing Then
             lstCriteria.Add("[OrderCreatedSource] LIKE @OrderCreatedSource ESCAPE '\'")
-            lstParameters.Add(New SqlClient.SqlParameter("@OrderCreatedSource", SqlDbType.NVarChar) With {.Value = "%" & strOrderCreationSource.Replace("\", "\\").Replace("%", "\%").Replace("[", "\[").Replace("]", "\]") & "%"})
+            lstParameters.Add(New SqlClient.SqlParameter("@OrderCreatedSource", SqlDbType.NVarChar) With {.Value = "%" & strOrderCreationSource.Replace("\", "\\").Replace("%", "\%").Replace("[", "\[").Replace("]", "\]").Replace("_", "\_") & "%"})
         End If
 
         ' Only fixed criteria text is concatenated; every user value goes in as a parameter.

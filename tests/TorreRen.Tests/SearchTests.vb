@@ -16,6 +16,7 @@ Public Class SearchTests
         Using scR As SqlConnection = Open(RalbetoConnectionString), scX As SqlConnection = Open(IxrorioConnectionString)
             RALBETOImport.Import(scR, scX, soOrder)
             lstFound = RALBETOImport.SearchOrders(scR, Nothing, dtOrderedDate:=soOrder.OrderDate, intCustomerID:=2, strOrderNotes:="100% " & strNote.Substring(10))
+            Assert.Empty(RALBETOImport.SearchOrders(scR, Nothing, strOrderNotes:="100_ " & strNote.Substring(10)))
         End Using
 
         Dim soFound As RALBETOOrder = Assert.Single(lstFound)
