@@ -36,6 +36,7 @@ Public Class BannerAlertRenderer
   ''' Alerts are cleared afterwards, so only the first instance rendered in a request shows them.
   ''' </summary>
   Public Overrides Sub RenderControl(writer As HtmlTextWriter)
+    If Not Visible Then Return
     'generate the alerts
     Dim sb As New StringBuilder
     For Each objAlert In Alerts
