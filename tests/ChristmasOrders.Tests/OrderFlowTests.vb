@@ -37,7 +37,7 @@ Public Class OrderFlowTests
     <Fact>
     Public Sub W3_Customer_SavesTheOrderUnderTheHeaderIDCookie()
         Dim s As New Site()
-        Dim email = UniqueEmail()
+        Dim email = UniqueEmail().Replace(".com", ".online")
         EnterCustomer(s, email)
         Assert.Equal("/EnterOrder.aspx", s.Path)
         Assert.Equal(email, OrderValue(OrderID(s), "Email"))
