@@ -1,4 +1,4 @@
-<%@ Page Title="" Language="VB" MasterPageFile="~/Layout.Master" AutoEventWireup="false" CodeBehind="Default.2.aspx.vb" Inherits="ChristmasOrders._Default" %>
+<%@ Page Title="" Language="VB" MasterPageFile="~/Layout.Master" AutoEventWireup="false" CodeBehind="Default.aspx.vb" Inherits="ChristmasOrders._Default" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="head" runat="server">
 </asp:Content>
 <asp:Content ID="Content2" ContentPlaceHolderID="body" runat="server">

@@ -1,1 +1,1 @@
-<%@ Application Codebehind="Default.3.aspx.vb" Inherits="ChristmasOrders.Global_asax" Language="VB" %>
+<%@ Application Codebehind="Global.asax.vb" Inherits="ChristmasOrders.Global_asax" Language="VB" %>

@@ -1,4 +1,4 @@
-<%@ Page Title="Admin" Language="VB" MasterPageFile="~/Admin.Master" AutoEventWireup="false" CodeBehind="../Default.aspx.vb" Inherits="ChristmasOrders.AdminDefault" %>
+<%@ Page Title="Admin" Language="VB" MasterPageFile="~/Admin.Master" AutoEventWireup="false" CodeBehind="../AdminDefault.aspx.vb" Inherits="ChristmasOrders.AdminDefault" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="head" runat="server">
 </asp:Content>
 <asp:Content ID="Content2" ContentPlaceHolderID="body" runat="server">
