@@ -1,6 +1,6 @@
 Imports Xunit
 
-''' <summary>W8 log in and out, W9 forgot and reset password, W10 invite, and the rules they rest on.</summary>
+''' <summary>Log in and out, forgot and reset password, invite, and the rules they rest on.</summary>
 Public Class AdminAccountTests
 
     <Fact>

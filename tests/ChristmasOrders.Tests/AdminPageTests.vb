@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-''' <summary>W11 products, W12 settings, W13 order lists and W14 pending e-mails (Send now is in EmailTests).</summary>
+''' <summary>Products, settings, order lists and pending e-mails (Send now is in EmailTests).</summary>
 Public Class AdminPageTests
 
     <Fact>

@@ -4,7 +4,7 @@ Imports System.Text
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-''' <summary>W17: the product API, behind the admin login.</summary>
+''' <summary>The product API, behind the admin login.</summary>
 Public Class AdminProductApiTests
 
     Private Shared Function Send(s As Site, method As HttpMethod, path As String, Optional json As String = Nothing) As HttpResponseMessage

@@ -3,9 +3,9 @@ Imports System.Text.RegularExpressions
 Imports Xunit
 
 ''' <summary>
-''' W15 (and the order mail of W5): queued e-mail is sent by /Email.ashx, GET /api/sync/sendEmails and
+''' Queued e-mail, the order mail among it, is sent by /Email.ashx, GET /api/sync/sendEmails and
 ''' PendingEmails' "Send now" and "Send all now", through the SMTP stand-in, whose saved .eml files are
-''' checked. The mails of W9 and W10 are checked with the admin account tests.
+''' checked. The reset and invitation mails are checked with the admin account tests.
 ''' </summary>
 Public Class EmailTests
 

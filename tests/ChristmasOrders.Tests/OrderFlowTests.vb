@@ -2,11 +2,11 @@ Imports System.IO
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-''' <summary>W1–W7: the customer's way through the running web shop, and the rules those steps rest on.</summary>
+''' <summary>The customer's way through the running web shop, and the rules those steps rest on.</summary>
 Public Class OrderFlowTests
 
     <Fact>
-    Public Sub W1_StartUp_CreatesSchemaWritesConfigBackAndLogsToFile()
+    Public Sub StartUp_CreatesSchemaWritesConfigBackAndLogsToFile()
         For Each table In {"Config", "UserSessions", "UserAccounts", "OrderHeader", "OrderLine", "Product", "EmailQueue", "EmailQueueImage", "PaymentsLog", "PaymentType"}
             Assert.NotNull(Site.Scalar("SELECT [TABLE_NAME] FROM [INFORMATION_SCHEMA].[TABLES] WHERE [TABLE_NAME] = @p0", table))
         Next
@@ -23,7 +23,7 @@ Public Class OrderFlowTests
     End Sub
 
     <Fact>
-    Public Sub W2_Landing_ShowsTaglinesAndBeginsAnOrder()
+    Public Sub Landing_ShowsTaglinesAndBeginsAnOrder()
         Dim s As New Site()
         s.Get("/")
         Dim company = ConfigValue("CompanyName")
@@ -35,7 +35,7 @@ Public Class OrderFlowTests
     End Sub
 
     <Fact>
-    Public Sub W3_Customer_SavesTheOrderUnderTheHeaderIDCookie()
+    Public Sub Customer_SavesTheOrderUnderTheHeaderIDCookie()
         Dim s As New Site()
         Dim email = UniqueEmail().Replace(".com", ".online")
         EnterCustomer(s, email)
@@ -68,7 +68,7 @@ Public Class OrderFlowTests
     End Sub
 
     <Fact>
-    Public Sub W4_EnterOrder_SavesLinesAndCompletesTheOrder()
+    Public Sub EnterOrder_SavesLinesAndCompletesTheOrder()
         Dim s = OrderAtDeposit("1.5", "2")
         Dim id = OrderID(s)
         Assert.True(CBool(OrderValue(id, "Complete")))
@@ -105,7 +105,7 @@ Public Class OrderFlowTests
     End Sub
 
     <Fact>
-    Public Sub W5_DepositFinish_MarksPaidAndQueuesTheOrderEmail()
+    Public Sub DepositFinish_MarksPaidAndQueuesTheOrderEmail()
         Dim email = UniqueEmail()
         Dim s = OrderAtDeposit("1", "1", email)
         s.Click("butNext")
@@ -143,7 +143,7 @@ Public Class OrderFlowTests
     End Sub
 
     <Fact>
-    Public Sub W6_Payment_RewardleAndSkipMarkTheOrderPaid()
+    Public Sub Payment_RewardleAndSkipMarkTheOrderPaid()
         ' Payment.aspx takes any complete, unpaid order, so it is opened directly (Stripe stays off).
         Dim s = OrderAtDeposit("1", "0")
         Dim id = OrderID(s)
@@ -166,7 +166,7 @@ Public Class OrderFlowTests
     End Sub
 
     <Fact>
-    Public Sub W7_Complete_ForgetsTheOrder()
+    Public Sub Complete_ForgetsTheOrder()
         Dim s = OrderAtDeposit("1", "1")
         s.Click("butNext")
         Assert.Equal("/Complete.aspx", s.Path)

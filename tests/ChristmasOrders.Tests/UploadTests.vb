@@ -3,7 +3,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' W16: paid orders go into RALBETO (the SQL stand-in's RALBETO database, with its sample data) through
+''' Paid orders go into RALBETO (the SQL stand-in's RALBETO database, with its sample data) through
 ''' TorreRen.RALBETOImport, started by /Sync.ashx, api/sync/uploadOrders and PendingOrders "Upload now" (tested with the admin pages).
 ''' Each test makes its own orders (rows in the shop's tables, under a unique first name) and looks only
 ''' at those, since every batch uploads every paid order in the database.

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Imports TorreRen.Data
 Imports Xunit
 
-' T5 ImportRemote and T6 ImportSpotlessRemote through the receiving-service stand-in, which
+' ImportRemote and ImportSpotlessRemote through the receiving-service stand-in, which
 ' imports into RALBETO on the SQL Server stand-in (both running, sample data loaded).
 Public Class RemoteImportTests
 
