@@ -41,7 +41,7 @@ Friend NotInheritable Class clsIxrorioDbACCESS
 		' reach the SQL. Column names are not checked against ACCESS, so an unknown name fails
 		' only on the server. Null or empty gives an ORDER BY term that leaves the rows unsorted.
 		If String.IsNullOrEmpty(strOrderBy) Then Return "(SELECT NULL)"
-		If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*$") Then
+		If Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*$") Then
 			Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
 		End If
 

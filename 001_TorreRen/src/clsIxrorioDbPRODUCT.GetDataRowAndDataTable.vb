@@ -482,11 +482,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
 
         Try
             ' Only column names, brackets, commas and sort keywords are allowed.
-            If Not String.IsNullOrEmpty(strOrderBy) AndAlso Not Regex.IsMatch(strOrderBy, "(?i)^(?:\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*|\s*)$") Then
-                ' This is thrown inside the Try, so the caller receives it wrapped by the catch
-                ' below, as the InnerException.
-                Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
-            End If
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then CheckOrderBy(strOrderBy)
 
             ' strOrderBy is appended as text after the check above. It cannot go in as a
             ' SqlParameter, because ORDER BY takes column names, not values.
@@ -527,7 +523,7 @@ Partial Friend NotInheritable Class clsIxrorioDbPRODUCT
                   "[fldProductHideReplenishment], [fldProductWarningDays], " & _
                   "[fldProductFrozen], [fldProductExport], " & _
                   "[fldMSAYakinikuGradeID], [fldMSAShabuShabuGradeID], [ProductIsSynch], [ProductLabel] " & _
-               "FROM [PRODUCT]" & If(String.IsNullOrEmpty(strOrderBy) OrElse strOrderBy.Trim().Length = 0, "", " ORDER BY " & strOrderBy)
+               "FROM [PRODUCT]" & If(String.IsNullOrWhiteSpace(strOrderBy), "", " ORDER BY " & strOrderBy)
 
             ' Pass in the paramters
             Using cmdTemp As New SqlCommand(strSQL, scConnection)

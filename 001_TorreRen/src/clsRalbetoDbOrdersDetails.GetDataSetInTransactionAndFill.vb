@@ -53,11 +53,11 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             ' = @ProductID"; conditions are always joined with AND, never OR.
             If asParamText.Count > 0 Then strCommandText &= " WHERE " & Join(asParamText.ToArray, " AND ")
 
-            ' Only a comma-separated list of column names, each optionally followed by ASC or DESC,
-            ' passes. So "[OrderID] DESC, [ProductID]" is accepted, while further words or text with
-            ' a semicolon, quote, hyphen or parenthesis is refused before it reaches the command text.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^(?:\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*|\s*)$") Then _
-                Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            ' CheckOrderByTerms lets only a comma-separated list of column names, each optionally
+            ' followed by ASC or DESC, pass. So "[OrderID] DESC, [ProductID]" is accepted, while further
+            ' words or text with a semicolon, quote, hyphen or parenthesis is refused before it reaches
+            ' the command text. An empty or blank sort is not checked.
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then CheckOrderByTerms(strOrderBy)
             ' This is appended after the WHERE clause because SQL Server requires ORDER BY to
             ' follow WHERE.
             If Not String.IsNullOrEmpty(strOrderBy) Then strCommandText &= " ORDER BY " & strOrderBy
@@ -195,8 +195,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             ' requires.
             If asParamText.Count > 0 Then strCommandText &= " WHERE " & Join(asParamText.ToArray, " AND ")
 
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^(?:\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*|\s*)$") Then _
-                Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then CheckOrderByTerms(strOrderBy)
             If Not String.IsNullOrEmpty(strOrderBy) Then strCommandText &= " ORDER BY " & strOrderBy
 
             Using scmCmd As New SqlClient.SqlCommand(strCommandText, scConnection, stTransaction)
@@ -462,8 +461,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
         Try
             ' The sort text is checked before the command text is built, since it is concatenated
             ' straight into the SQL.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^(?:\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*|\s*)$") Then _
-                Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then CheckOrderByTerms(strOrderBy)
 
             '------------------------------------------------------------------
             ' Initialise CommandText.
@@ -575,8 +573,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
             If asParamText.Count > 0 Then strCommandText &= " WHERE " & Join(asParamText.ToArray, " AND ")
             ' The check runs after the WHERE clause is built but before ORDER BY is appended, so
             ' refused text never reaches the command.
-            If strOrderBy IsNot Nothing AndAlso Not System.Text.RegularExpressions.Regex.IsMatch(strOrderBy, "(?i)^(?:\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*|\s*)$") Then _
-                Throw New ApplicationException("Invalid ORDER BY clause: " & strOrderBy)
+            If Not String.IsNullOrWhiteSpace(strOrderBy) Then CheckOrderByTerms(strOrderBy)
             If Not String.IsNullOrEmpty(strOrderBy) Then strCommandText &= " ORDER BY " & strOrderBy
             Using scmCmd As New SqlClient.SqlCommand(strCommandText, scConnection)
                 scmCmd.CommandTimeout = 15

@@ -10,9 +10,7 @@ Partial Friend NotInheritable Class clsRalbetoDbOrdersDetails
 	''' expression skips the check and does not throw.
 	''' </summary>
 	Private Shared Sub CheckOrderByClause(strOrderBy As String)
-		' The pattern is anchored with ^ and $, so the whole expression must be such a list, not
-		' just a prefix of it.
-		If (Not String.IsNullOrEmpty(strOrderBy)) AndAlso (Not Regex.IsMatch(strOrderBy, "(?i)^\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*(?:,\s*(?:\[[^\[\]]+\]|\w+)(?:\.(?:\[[^\[\]]+\]|\w+))*(?:\s+(?:ASC|DESC))?\s*)*$")) Then Throw (New ApplicationException("Invalid sort expression: " & strOrderBy))
+		If (Not String.IsNullOrEmpty(strOrderBy)) Then CheckOrderByTerms(strOrderBy)
 	End Sub
 
 	Friend Shared Function GetDataSetSort(strOrderBy As String, scConnection As SqlConnection, ParamArray aspParams() As SqlParameter) As clsRalbetoDsOrdersDetails
