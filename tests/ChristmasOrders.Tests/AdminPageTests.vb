@@ -97,6 +97,10 @@ Public Class AdminPageTests
 
         Assert.Equal("/Deposit.aspx", s.Redirects(0))
         Assert.Equal(id.ToString(), s.Cookies.GetCookies(New Uri(Site.BaseUrl))("HeaderID").Value)
+
+        ' The shop's pages leave the admin signed in.
+        s.Get("/admin/UnpaidOrders.aspx")
+        Assert.Empty(s.Redirects)
     End Sub
 
     <Fact>
